@@ -1,0 +1,53 @@
+Public Class frmCloseDoorWarning
+  Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+ Public Sub New()
+   MyBase.New()
+
+   InitializeComponent()
+
+
+ End Sub
+
+
+#End Region
+
+#Region "Windows AF Definitions"
+
+ Enum ClickResult
+   Ok
+   Quit
+   Sleep
+ End Enum
+
+ Public ButtonPress As ClickResult
+
+
+#End Region
+
+
+#Region "Window Handlers"
+
+ Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+   ' Sleep is the default, so any way out other than Continue reads as a return to scan mode.
+   ButtonPress = ClickResult.Sleep
+Me.TopMost = True
+ End Sub
+
+ Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+   ButtonPress = ClickResult.Ok
+' Hide keeps the form alive so ButtonPress can still be read afterwards.
+Me.Hide()
+ End Sub
+
+ Private Sub btnSleep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSleep.Click
+   ButtonPress = ClickResult.Sleep
+Me.Hide()
+ End Sub
+
+#End Region
+
+End Class
