@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Starts one program of the suite: ./run.sh ProgramName [arguments]   (ProgramName as in install/, e.g. VFFCat)
+set -e
+source "$(dirname "$0")/env.sh"
+name=${1:?usage: ./run.sh ProgramName [arguments]}; shift
+prepare_registry "$ROOT/.run/registry"
+if [ -z "$DISPLAY" ]; then exec xvfb-run -a mono "$ROOT/install/$name.exe" "$@"; fi
+exec mono "$ROOT/install/$name.exe" "$@"
