@@ -10,6 +10,9 @@ Module Misc
 	Public Const SWP_NOSIZE As Integer = 1
 	Public Const SWP_NOMOVE As Short = 2
 	Public Const HWND_TOPMOST As Short = -1
+	' VB6 colour constants (OLE colour values, &HBBGGRR)
+	Public Const vbRed As Integer = &HFF
+	Public Const vbBlack As Integer = &H0
 	
 	Public Structure RECT
 		Dim Left_Renamed As Integer
