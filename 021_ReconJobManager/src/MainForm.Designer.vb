@@ -131,6 +131,11 @@ Partial Class MainForm
         Me.cmdQuit.TabIndex = 4
         Me.cmdQuit.Text = " Quit"
         '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 1000
+        '
         'Label9
         '
         Me.Label9.BackColor = System.Drawing.Color.White
