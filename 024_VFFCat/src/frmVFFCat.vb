@@ -338,8 +338,9 @@ Partial Friend Class frmVFFCat
 
     Private Sub btnStitchTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStitchTab.Click
         panelCat.Visible = False
-        panelStitchMulti.Visible = True
-        panelStitch.Visible = False
+        ' A second click on the tab switches between the list stitch and the two-file stitch.
+        panelStitch.Visible = panelStitchMulti.Visible
+        panelStitchMulti.Visible = Not panelStitch.Visible
         btnCatTab.BackColor = Color.FromArgb(186, 190, 204)
         btnStitchTab.BackColor = Color.FromArgb(104, 117, 163)
     End Sub
