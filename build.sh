@@ -14,6 +14,7 @@ for c in stubs/native/*.c; do
   gcc -shared -fPIC -O2 -o "build/native/lib$(basename "$c" .c).so" "$c"
 done
 dotnet build Suite.slnx -nologo -v q -clp:ErrorsOnly
+start_servers
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 passed=0; failed=0
 for dll in build/*.Tests/*.Tests.dll; do

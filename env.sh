@@ -17,3 +17,25 @@ prepare_registry() {
   mkdir -p "$ROOT/.run/Data" "$ROOT/.run/Logs"
   export MONO_REGISTRY_PATH="$dir"
 }
+
+# start_servers: starts the stand-in shutter and reconstruction servers (stubs/servers, built to
+# build/NAME/NAME.exe) in the background, each only where nothing listens on its port yet (the ports
+# of the registry's ShutterServer ClientUrl and ReconServer Port); their output goes to .run/Logs.
+start_servers() {
+  [ -n "$MONO_REGISTRY_PATH" ] || prepare_registry "$ROOT/.run/registry"
+  local reg=$MONO_REGISTRY_PATH/LocalMachine/software/gems sport rport
+  sport=$(sed -n 's|.*name="ClientUrl"[^>]*>[^<]*:\([0-9][0-9]*\)/*<.*|\1|p' "$reg/shutterserver/values.xml" 2>/dev/null)
+  rport=$(sed -n 's|.*name="Port"[^>]*>\([0-9][0-9]*\)<.*|\1|p' "$reg/reconserver/values.xml" 2>/dev/null)
+  _start_server ShutterServer "${sport:-8100}"
+  _start_server ReconServer "${rport:-8000}"
+}
+_listening() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+_start_server() {
+  local i
+  if _listening "$2"; then return 0; fi
+  mkdir -p "$ROOT/.run/Logs"
+  if [ ! -e "$ROOT/build/$1/$1.exe" ]; then echo "$1 is not built (./build.sh builds it)" >&2; return 0; fi
+  setsid nohup mono "$ROOT/build/$1/$1.exe" </dev/null >>"$ROOT/.run/Logs/$1.log" 2>&1 &
+  for i in $(seq 100); do if _listening "$2"; then return 0; fi; sleep 0.1; done
+  echo "$1 did not start (see .run/Logs/$1.log)" >&2
+}

@@ -81,6 +81,22 @@ namespace CookComputing.XmlRpc
     // Base of a server: each public method marked XmlRpcMethod answers the call of that name.
     public class XmlRpcService
     {
+        // Answers calls POSTed to url (e.g. http://localhost:8100) until the process ends;
+        // throws when the port is already taken.
+        public void Serve(string url)
+        {
+            var uri = new Uri(url);
+            var listener = new HttpListener();
+            listener.Prefixes.Add(uri.Scheme + "://" + uri.Host + ":" + uri.Port + "/");
+            if (uri.IsLoopback && uri.Host != "127.0.0.1") listener.Prefixes.Add(uri.Scheme + "://127.0.0.1:" + uri.Port + "/");
+            listener.Start();
+            while (true)
+            {
+                HttpListenerContext context = listener.GetContext();
+                System.Threading.ThreadPool.QueueUserWorkItem(c => ProcessRequest((HttpListenerContext)c), context);
+            }
+        }
+
         // Answers one HTTP POST holding an XML-RPC call.
         public void ProcessRequest(HttpListenerContext context)
         {
@@ -101,10 +117,17 @@ namespace CookComputing.XmlRpc
                 var f = e as XmlRpcFaultException;
                 answer = f != null ? XmlRpcSerializer.Fault(f.FaultCode, f.FaultString) : XmlRpcSerializer.Fault(1, e.Message);
             }
-            context.Response.ContentType = "text/xml";
-            context.Response.ContentLength64 = answer.Length;
-            context.Response.OutputStream.Write(answer, 0, answer.Length);
-            context.Response.OutputStream.Close();
+            try
+            {
+                context.Response.ContentType = "text/xml";
+                context.Response.ContentLength64 = answer.Length;
+                context.Response.OutputStream.Write(answer, 0, answer.Length);
+                context.Response.OutputStream.Close();
+            }
+            catch (Exception)
+            {
+                // The caller has gone (e.g. after its timeout).
+            }
         }
 
         private object Dispatch(string name, object[] args)
