@@ -12,7 +12,7 @@ namespace JalviLio {
     [System.Runtime.InteropServices.GuidAttribute("E150649E-D546-11D4-972B-000629431038")]
     [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
-    public interface _DEVS_FGT_Camera {
+    public partial interface _DEVS_FGT_Camera {
         
         /// <summary>
         /// PreserveSig hands the component's int result back unchanged instead of turning failure
@@ -220,36 +220,30 @@ namespace JalviLio {
     /// _DEVS_FGT_CameraEvents exactly, or the event cannot be wired to a sink. ComVisible(false)
     /// keeps these types out of what COM sees.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_ReadyStateChangeEventHandler();
     
     /// <summary>
     /// The int parameter mirrors UpdateCaptureProgress's PercentDone.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_UpdateCaptureProgressEventHandler(int PercentDone);
     
     /// <summary>
     /// The int parameter mirrors ScanFinished's lngSeconds.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_ScanFinishedEventHandler(int lngSeconds);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_DoorOpenedEventHandler();
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_EventsDoEventHandler();
     
     /// <summary>
     /// The int parameter mirrors AL_RemoveVialFromScanner's lData.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _DEVS_FGT_CameraEvents_AL_RemoveVialFromScannerEventHandler(int lData);
 }

@@ -379,7 +379,7 @@ namespace JalviLio
 	[ClassInterface(ClassInterfaceType.None)]
 	[ComSourceInterfaces("JalviLio._DEVS_FGT_CameraEvents\0\0")]
 	[ComImport()]
-	public class TORBETOR_FGT_CameraClass : _DEVS_FGT_Camera, TORBETOR_FGT_Camera, _DEVS_FGT_CameraEvents_Event
+	public partial class TORBETOR_FGT_CameraClass : _DEVS_FGT_Camera, TORBETOR_FGT_Camera, _DEVS_FGT_CameraEvents_Event
 	{
 		/// <summary>
 		/// With PreserveSig the int result is handed back as the raw value from the component and

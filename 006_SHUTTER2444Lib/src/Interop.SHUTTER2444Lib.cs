@@ -75,7 +75,7 @@ namespace SHUTTER2444Lib
 
 	[ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable), Guid("CAAF4AFB-FEEA-11D4-9741-000629431038")]
 	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-	public interface _DShutter2444
+	public partial interface _DShutter2444
 	{
 		[DispId(1)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]

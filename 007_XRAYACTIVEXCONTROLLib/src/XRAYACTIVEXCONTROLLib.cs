@@ -93,106 +93,106 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(1)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorConnectXray();
+    public virtual extern int evsConnectXray();
     
     [DispId(2)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorCloseComm();
+    public virtual extern void evsCloseComm();
     
     [DispId(3)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorWriteComm(
+    public virtual extern int evsWriteComm(
       int lLength, 
       [MarshalAs(UnmanagedType.BStr)] string sText);
     
     [DispId(4)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorReadComm(
+    public virtual extern int evsReadComm(
       int lLength, 
       [MarshalAs(UnmanagedType.BStr)] string sReply);
     
     [DispId(5)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorRefKvMonitor();
+    public virtual extern double evsRefKvMonitor();
     
     [DispId(6)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorRefMaMonitor();
+    public virtual extern double evsRefMaMonitor();
     
     [DispId(7)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorKvMonitor();
+    public virtual extern double evsKvMonitor();
     
     [DispId(8)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorMaMonitor();
+    public virtual extern double evsMaMonitor();
     
     [DispId(9)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorSwMaOrAu();
+    public virtual extern int evsSwMaOrAu();
     
     [DispId(10)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorSwMxrayOn();
+    public virtual extern int evsSwMxrayOn();
     
     [DispId(11)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorSwDr();
+    public virtual extern int evsSwDr();
     
     [DispId(12)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorXRayOff();
+    public virtual extern void evsXRayOff();
     
     [DispId(13)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorChangeMot(short which_mot);
+    public virtual extern void evsChangeMot(short which_mot);
     
     [DispId(14)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern short torbetorMtrChkLftLmt();
+    public virtual extern short evsMtrChkLftLmt();
     
     [DispId(15)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern short torbetorMtrChkRgtLmt();
+    public virtual extern short evsMtrChkRgtLmt();
     
     [DispId(16)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrLftLmtEnable();
+    public virtual extern void evsMtrLftLmtEnable();
     
     [DispId(17)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrRgtLmtEnable();
+    public virtual extern void evsMtrRgtLmtEnable();
     
     [DispId(18)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrLftLmtDisable();
+    public virtual extern void evsMtrLftLmtDisable();
     
     [DispId(19)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrRgtLmtDisable();
+    public virtual extern void evsMtrRgtLmtDisable();
     
     [DispId(20)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrRun(
+    public virtual extern void evsMtrRun(
       int mtr_Acc, 
       int mtr_Spd_Min, 
       int mtr_Spd_Max, 
@@ -203,17 +203,17 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(21)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern short torbetorMtrDone();
+    public virtual extern short evsMtrDone();
     
     [DispId(22)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrShutDn();
+    public virtual extern void evsMtrShutDn();
     
     [DispId(23)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorMtrStop();
+    public virtual extern void evsMtrStop();
     
     [DispId(24)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
@@ -238,7 +238,7 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(28)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorLinearStageMotion(
+    public virtual extern int evsLinearStageMotion(
       int lDirection, 
       int lStageMotorNumber, 
       double dDistance_mm, 
@@ -257,7 +257,7 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(31)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorRotationStageMotion(
+    public virtual extern int evsRotationStageMotion(
       int lDirection, 
       int lStageMotorNumber, 
       double dDegreesToMove, 
@@ -266,27 +266,27 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(32)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorLeftLinearHome(int lWhichMotor);
+    public virtual extern int evsLeftLinearHome(int lWhichMotor);
     
     [DispId(33)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorRightLinearHome(short lWhichMotor);
+    public virtual extern int evsRightLinearHome(short lWhichMotor);
      
     [DispId(34)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorCCWRotationHome(int lWhichMotor);
+    public virtual extern int evsCCWRotationHome(int lWhichMotor);
     
     [DispId(35)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorCWRotationHome(int lWhichMotor);
+    public virtual extern int evsCWRotationHome(int lWhichMotor);
     
     [DispId(36)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorRotationStageMotionAndSpeed(
+    public virtual extern int evsRotationStageMotionAndSpeed(
       int lDirection, 
       int lStageMotorNumber, 
       double dDegreesToMove, 
@@ -298,89 +298,89 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(37)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorReadAllMotorNumberFiles();
+    public virtual extern int evsReadAllMotorNumberFiles();
     
     [DispId(38)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorGetMotorNumberOfRotateStage();
+    public virtual extern int evsGetMotorNumberOfRotateStage();
     
     [DispId(39)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorGetMotorNumberOfMagStage();
+    public virtual extern int evsGetMotorNumberOfMagStage();
     
     [DispId(40)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorGetMotorNumberOfElevateStage();
+    public virtual extern int evsGetMotorNumberOfElevateStage();
     
     [DispId(41)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorGetMotorNumberOfCentreStage();
+    public virtual extern int evsGetMotorNumberOfCentreStage();
     
     [DispId(42)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorXRayOn(double dKVp, double dMa);
+    public virtual extern int evsXRayOn(double dKVp, double dMa);
     
     [DispId(43)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorFAILURE();
+    public virtual extern int evsFAILURE();
     
     [DispId(44)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorPASSED();
+    public virtual extern int evsPASSED();
     
     [DispId(45)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorCheckSerialPort();
+    public virtual extern int evsCheckSerialPort();
     
     [DispId(46)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorGetMaxKv();
+    public virtual extern double evsGetMaxKv();
     
     [DispId(47)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorGetMinKv();
+    public virtual extern double evsGetMinKv();
     
     [DispId(48)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorGetMaxMa();
+    public virtual extern double evsGetMaxMa();
     
     [DispId(49)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern double torbetorGetMinMa();
+    public virtual extern double evsGetMinMa();
     
     [DispId(50)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorProgramKv(double kv);
+    public virtual extern void evsProgramKv(double kv);
     
     [DispId(51)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorProgramMa(double ma);
+    public virtual extern void evsProgramMa(double ma);
     
     [DispId(52)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorRampDnWarmUp(
+    public virtual extern void evsRampDnWarmUp(
       double currKv, 
       double currMa);
     
     [DispId(53)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorRampUpWarmUp(
+    public virtual extern void evsRampUpWarmUp(
       double minKv, 
       double minUa, 
       double currKv, 
@@ -389,12 +389,12 @@ namespace XRAYACTIVEXCONTROLLib {
     [DispId(54)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern int torbetorXRayGoTo(double dKVp, double dMa);
+    public virtual extern int evsXRayGoTo(double dKVp, double dMa);
     
     [DispId(55)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 
       MethodCodeType=MethodCodeType.Runtime)]
-    public virtual extern void torbetorXRayImmediateOff();
+    public virtual extern void evsXRayImmediateOff();
     
     [DispId(56)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 

@@ -15,6 +15,12 @@ namespace SelectDirCtrl
     /// reordering it shifts every following slot.
     /// </summary>
     void _VtblGap7_482();
+
+    [DispId(1745027073)]
+    object Path { get; set; }
+
+    [DispId(1745027072)]
+    string GetStringPath { get; set; }
   }
 
   [ClassInterface(ClassInterfaceType.None)]

@@ -13,7 +13,7 @@ namespace AxJalviLio
     [AxHost.ClsidAttribute("{e15064a0-d546-11d4-972b-000629431038}")]
     [DesignTimeVisibleAttribute(true)]
     [DefaultEventAttribute("UpdateCaptureProgress")]
-    public class AxTORBETOR_FGT_Camera : AxHost
+    public class AxEVS_FGT_Camera : AxHost
     {
         /// <summary>
         /// This is the underlying COM interface, and it stays null until AttachInterfaces runs.
@@ -25,7 +25,7 @@ namespace AxJalviLio
         /// This receives COM events from the control and forwards them to the RaiseOn methods
         /// below.
         /// </summary>
-        private AxTORBETOR_FGT_CameraEventMulticaster eventMulticaster;
+        private AxEVS_FGT_CameraEventMulticaster eventMulticaster;
         /// <summary>
         /// This holds the event connection so that DetachSink can disconnect it. It remains null if
         /// CreateSink failed.
@@ -35,7 +35,7 @@ namespace AxJalviLio
         /// <summary>
         /// The GUID is written here without braces. It must name the same class as ClsidAttribute.
         /// </summary>
-        public AxTORBETOR_FGT_Camera() : base("e15064a0-d546-11d4-972b-000629431038")
+        public AxEVS_FGT_Camera() : base("e15064a0-d546-11d4-972b-000629431038")
         {
         }
 
@@ -584,19 +584,19 @@ namespace AxJalviLio
         /// </summary>
         [DispIdAttribute(76)]
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
-        public virtual int torbetorSuccess
+        public virtual int evsSuccess
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorSuccess", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorSuccess;
+                    throw new AxHost.InvalidActiveXStateException("evsSuccess", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsSuccess;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorSuccess", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorSuccess = value;
+                    throw new AxHost.InvalidActiveXStateException("evsSuccess", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsSuccess = value;
             }
         }
 
@@ -606,73 +606,73 @@ namespace AxJalviLio
         /// </summary>
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
         [DispIdAttribute(72)]
-        public virtual int torbetorErrorSnappingImage
+        public virtual int evsErrorSnappingImage
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorSnappingImage", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorSnappingImage;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorSnappingImage", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorSnappingImage;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorSnappingImage", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorSnappingImage = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorSnappingImage", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorSnappingImage = value;
             }
         }
 
         [DispIdAttribute(73)]
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
-        public virtual int torbetorErrorNoPath
+        public virtual int evsErrorNoPath
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorNoPath", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorNoPath;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorNoPath", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorNoPath;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorNoPath", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorNoPath = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorNoPath", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorNoPath = value;
             }
         }
 
         [DispIdAttribute(74)]
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
-        public virtual int torbetorErrorBadNumFramesToCapture
+        public virtual int evsErrorBadNumFramesToCapture
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorBadNumFramesToCapture", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorBadNumFramesToCapture;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorBadNumFramesToCapture", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorBadNumFramesToCapture;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorBadNumFramesToCapture", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorBadNumFramesToCapture = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorBadNumFramesToCapture", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorBadNumFramesToCapture = value;
             }
         }
 
         [DispIdAttribute(75)]
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
-        public virtual int torbetorErrorBadNumberFramesToAvg
+        public virtual int evsErrorBadNumberFramesToAvg
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorBadNumberFramesToAvg", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorBadNumberFramesToAvg;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorBadNumberFramesToAvg", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorBadNumberFramesToAvg;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorBadNumberFramesToAvg", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorBadNumberFramesToAvg = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorBadNumberFramesToAvg", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorBadNumberFramesToAvg = value;
             }
         }
 
@@ -718,73 +718,73 @@ namespace AxJalviLio
 
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
         [DispIdAttribute(83)]
-        public virtual int torbetorErrorNoTubeFile
+        public virtual int evsErrorNoTubeFile
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorNoTubeFile", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorNoTubeFile;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorNoTubeFile", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorNoTubeFile;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorNoTubeFile", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorNoTubeFile = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorNoTubeFile", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorNoTubeFile = value;
             }
         }
 
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
         [DispIdAttribute(84)]
-        public virtual int torbetorErrorTubeFileCorrupt
+        public virtual int evsErrorTubeFileCorrupt
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorTubeFileCorrupt", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorTubeFileCorrupt;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorTubeFileCorrupt", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorTubeFileCorrupt;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorTubeFileCorrupt", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorTubeFileCorrupt = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorTubeFileCorrupt", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorTubeFileCorrupt = value;
             }
         }
 
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
         [DispIdAttribute(85)]
-        public virtual int torbetorErrorUnknownTube
+        public virtual int evsErrorUnknownTube
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorUnknownTube", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorUnknownTube;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorUnknownTube", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorUnknownTube;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorUnknownTube", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorUnknownTube = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorUnknownTube", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorUnknownTube = value;
             }
         }
 
         [DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)]
         [DispIdAttribute(86)]
-        public virtual int torbetorErrorConnectingToController
+        public virtual int evsErrorConnectingToController
         {
             get
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorConnectingToController", AxHost.ActiveXInvokeKind.PropertyGet);
-                return this.ocx.torbetorErrorConnectingToController;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorConnectingToController", AxHost.ActiveXInvokeKind.PropertyGet);
+                return this.ocx.evsErrorConnectingToController;
             }
             set
             {
                 if (this.ocx == null)
-                    throw new AxHost.InvalidActiveXStateException("torbetorErrorConnectingToController", AxHost.ActiveXInvokeKind.PropertySet);
-                this.ocx.torbetorErrorConnectingToController = value;
+                    throw new AxHost.InvalidActiveXStateException("evsErrorConnectingToController", AxHost.ActiveXInvokeKind.PropertySet);
+                this.ocx.evsErrorConnectingToController = value;
             }
         }
 
@@ -909,7 +909,7 @@ namespace AxJalviLio
         public virtual int CheckErrors()
         {
             // The integer returned by this and the other methods is the control's status code. It
-            // should be compared with torbetorSuccess and the torbetorError properties.
+            // should be compared with evsSuccess and the evsError properties.
             if (this.ocx == null)
                 throw new AxHost.InvalidActiveXStateException("CheckErrors", AxHost.ActiveXInvokeKind.MethodInvoke);
             return this.ocx.CheckErrors();
@@ -983,7 +983,7 @@ namespace AxJalviLio
 
         /// <summary>
         /// The directory string is passed through as it is, and null or invalid paths are not
-        /// checked here. torbetorErrorNoPath is the control's code for a missing path.
+        /// checked here. evsErrorNoPath is the control's code for a missing path.
         /// </summary>
         public virtual int SetScanDirectory(string strScanDir)
         {
@@ -1115,7 +1115,7 @@ namespace AxJalviLio
             // but none of the six events will ever be raised, and no error reaches the caller.
             try
             {
-                this.eventMulticaster = new AxTORBETOR_FGT_CameraEventMulticaster(this);
+                this.eventMulticaster = new AxEVS_FGT_CameraEventMulticaster(this);
                 // The connection point is taken on this.ocx, so this only works if
                 // AttachInterfaces has already assigned it. If ocx is still null here, the cookie
                 // constructor throws, and the empty catch swallows the error, leaving

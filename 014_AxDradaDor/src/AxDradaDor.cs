@@ -13,7 +13,7 @@ namespace AxDradaDor
     /// </summary>
     [System.Windows.Forms.AxHost.ClsidAttribute("{87002846-be29-489a-a6d3-53c835629bc7}")]
     [System.ComponentModel.DesignTimeVisibleAttribute(true)]
-    public class AxQUARAREL_Xray_Control : System.Windows.Forms.AxHost
+    public class AxSRI_Xray_Control : System.Windows.Forms.AxHost
     {
         /// <summary>
         /// Null until AttachInterfaces succeeds; each public method checks it first and throws
@@ -21,11 +21,11 @@ namespace AxDradaDor
         /// </summary>
         private DradaDor._DSRI_Xray_Control ocx;
 
-        private AxQUARAREL_Xray_ControlEventMulticaster eventMulticaster;
+        private AxSRI_Xray_ControlEventMulticaster eventMulticaster;
 
         private System.Windows.Forms.AxHost.ConnectionPointCookie cookie;
         
-        public AxQUARAREL_Xray_Control() : 
+        public AxSRI_Xray_Control() : 
                 base("87002846-be29-489a-a6d3-53c835629bc7")
         {
         }
@@ -238,7 +238,7 @@ namespace AxDradaDor
         {
             try
             {
-                this.eventMulticaster = new AxQUARAREL_Xray_ControlEventMulticaster(this);
+                this.eventMulticaster = new AxSRI_Xray_ControlEventMulticaster(this);
                 // Subscribes the multicaster to the control's event interface; the cookie is kept
                 // so DetachSink can undo the connection. Any failure is swallowed, leaving the
                 // host with no event sink and cookie null.
@@ -281,11 +281,11 @@ namespace AxDradaDor
     /// Receives the control's events on the parent's behalf; it declares no handlers, so events
     /// reach no subscriber of the host.
     /// </summary>
-    public class AxQUARAREL_Xray_ControlEventMulticaster : DradaDor._DSRI_Xray_ControlEvents
+    public class AxSRI_Xray_ControlEventMulticaster : DradaDor._DSRI_Xray_ControlEvents
     {
-        private AxQUARAREL_Xray_Control parent;
+        private AxSRI_Xray_Control parent;
 
-        public AxQUARAREL_Xray_ControlEventMulticaster(AxQUARAREL_Xray_Control parent)
+        public AxSRI_Xray_ControlEventMulticaster(AxSRI_Xray_Control parent)
         {
             this.parent = parent;
         }
