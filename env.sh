@@ -39,3 +39,23 @@ _start_server() {
   for i in $(seq 100); do if _listening "$2"; then return 0; fi; sleep 0.1; done
   echo "$1 did not start (see .run/Logs/$1.log)" >&2
 }
+
+# start_autoloader: starts the stand-in vial autoloader (stubs/Rs232/AutoLoaderDevice, built to
+# build/AutoLoaderDevice) behind a pseudo-terminal that socat links at .run/autoloader-com, unless that link
+# already leads to a live one (output to .run/Logs/AutoLoader.log), and exports RS232_COM<n>=.run/autoloader-com
+# for the registry's AutoLoader Comm_Port n (default 2): the Rs232 stand-in opens port n there.
+start_autoloader() {
+  [ -n "$MONO_REGISTRY_PATH" ] || prepare_registry "$ROOT/.run/registry"
+  local port i
+  port=$(sed -n 's|.*name="Comm_Port"[^>]*>\([0-9][0-9]*\)<.*|\1|p' "$MONO_REGISTRY_PATH/LocalMachine/software/gems/autoloader/values.xml" 2>/dev/null)
+  export "RS232_COM${port:-2}=$ROOT/.run/autoloader-com"
+  if [ -e "$ROOT/.run/autoloader-com" ]; then return 0; fi
+  if [ ! -e "$ROOT/build/AutoLoaderDevice/AutoLoaderDevice.exe" ]; then echo "AutoLoaderDevice is not built (./build.sh builds it)" >&2; return 0; fi
+  if ! command -v socat >/dev/null; then echo "socat is missing (./build.sh installs it)" >&2; return 0; fi
+  mkdir -p "$ROOT/.run/Logs"
+  rm -f "$ROOT/.run/autoloader-com"
+  setsid nohup socat pty,raw,echo=0,link="$ROOT/.run/autoloader-com" EXEC:"mono $ROOT/build/AutoLoaderDevice/AutoLoaderDevice.exe" \
+    </dev/null >>"$ROOT/.run/Logs/AutoLoader.log" 2>&1 &
+  for i in $(seq 50); do if [ -e "$ROOT/.run/autoloader-com" ]; then return 0; fi; sleep 0.1; done
+  echo "the autoloader stand-in did not start (see .run/Logs/AutoLoader.log)" >&2
+}

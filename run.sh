@@ -5,5 +5,6 @@ source "$(dirname "$0")/env.sh"
 name=${1:?usage: ./run.sh ProgramName [arguments]}; shift
 prepare_registry "$ROOT/.run/registry"
 start_servers
+if [ "$name" = Evolver ]; then start_autoloader; fi
 if [ -z "$DISPLAY" ]; then exec xvfb-run -a mono "$ROOT/install/$name.exe" "$@"; fi
 exec mono "$ROOT/install/$name.exe" "$@"
