@@ -521,6 +521,74 @@ Public Class ProtocolClass
         Return True
     End Function
 
+    ''' <summary>
+    ''' Writes every key that ReadProtocolFile reads as KEY=VALUE, one a line. BRIGHTS comes before
+    ''' BRIGHT and DARK, since a reader that sets both flags from BRIGHTS lets them override it. A
+    ''' failure to write throws; the file name is recorded only once the file is written.
+    ''' </summary>
+    Public Sub WriteProtocolFile(ByVal sFileName As String)
+        Dim tw As IO.TextWriter
+        tw = IO.File.CreateText(sFileName)
+        Try
+            tw.WriteLine("HIGH_UA=" & CStr(m_iHighUA))
+            tw.WriteLine("LOW_UA=" & CStr(m_iLowUA))
+            tw.WriteLine("SPECIAL=" & YesNo(m_bSpecial))
+            tw.WriteLine("FRAMES=" & CStr(m_iFramesToAverage))
+            tw.WriteLine("VIEWS=" & CStr(m_iViews))
+            tw.WriteLine("ANG_INC=" & CStr(m_dAngleOfIncrement))
+            tw.WriteLine("KVP=" & CStr(m_iKVP))
+            tw.WriteLine("MA=" & CStr(m_iMA))
+            tw.WriteLine("INTEGRATION_TIME=" & CStr(m_iIntegrationTime))
+            If m_Method = ScanMethod.Full_360 Then
+                tw.WriteLine("METHOD=360")
+            Else
+                tw.WriteLine("METHOD=parker")
+            End If
+            tw.WriteLine("BIN_MODE=" & CStr(m_iBinning))
+            tw.WriteLine("CDS_GAIN=" & CStr(m_iCDSGain))
+            tw.WriteLine("CAMERA_GAIN=" & CStr(m_iCameraGain))
+            tw.WriteLine("AIR=" & CStr(m_fAir))
+            tw.WriteLine("WATER=" & CStr(m_fWater))
+            tw.WriteLine("BONEHU=" & CStr(m_fBoneHU))
+            tw.WriteLine("SCAN_BRIGHT_FIRST=" & YesNo(m_bScanBrightDarkFirst))
+            tw.WriteLine("MULTI_BRIGHTS=" & YesNo(m_bMultiBrights))
+            tw.WriteLine("BRIGHTS=" & YesNo(m_bBrights))
+            tw.WriteLine("BRIGHT=" & YesNo(m_bBright))
+            tw.WriteLine("DARK=" & YesNo(m_bDark))
+            tw.WriteLine("USE_PRE_DARK=" & YesNo(m_bUsePreDark))
+            tw.WriteLine("BED_INC=" & CStr(m_fBedInc))
+            tw.WriteLine("BED_NUM_POS=" & CStr(m_iBedNumPos))
+            If m_Trigger = TriggerMode.Edge Then
+                tw.WriteLine("TRIGGER=edge")
+            ElseIf m_Trigger = TriggerMode.BreathHold Then
+                tw.WriteLine("TRIGGER=breath_hold")
+            Else
+                tw.WriteLine("TRIGGER=internal")
+            End If
+            tw.WriteLine("CONTINUOUS=" & LCase(CStr(m_bContinuousScan)))
+            tw.WriteLine("DIVIDER=" & CStr(m_iDivider))
+            tw.WriteLine("DETECTOR_POS=" & CStr(m_dDetectorPosition))
+            tw.WriteLine("OBJECT_POS=" & CStr(m_dObjectPosition))
+            tw.WriteLine("DETECTOR_SPACING=" & CStr(m_dDetectorSpacing))
+            tw.WriteLine("HIGH_END_OUTLIER=" & YesNo(m_bHighEndOutlier))
+            tw.WriteLine("LOW_END_OUTLIER=" & YesNo(m_bLowEndOutlier))
+            tw.WriteLine("LONG_TERM_TREND=" & YesNo(m_bLongTermTrend))
+            tw.WriteLine("STRIP_NORMALIZE=" & YesNo(m_bStripNormalize))
+            tw.WriteLine("HIGH_DYNAMIC_RANGE=" & YesNo(m_bHighDynamicRange))
+        Finally
+            tw.Close()
+        End Try
+        m_sFileName = sFileName
+    End Sub
+
+    Private Function YesNo(ByVal bValue As Boolean) As String
+        If bValue Then
+            Return "yes"
+        Else
+            Return "no"
+        End If
+    End Function
+
     Public Property FileName() As String
         Get
             Return m_sFileName
@@ -608,12 +676,15 @@ Public Class ProtocolClass
     End Property
 
     ''' <summary>
-    ''' Set only from the defaults or an INTEGRATION_TIME line in a file.
+    ''' The minimum and maximum are checked by the editor, not here.
     ''' </summary>
-    Public ReadOnly Property IntegrationTime() As Integer
+    Public Property IntegrationTime() As Integer
         Get
             Return m_iIntegrationTime
         End Get
+        Set(ByVal Value As Integer)
+            m_iIntegrationTime = Value
+        End Set
     End Property
 
     Public Property Method() As ScanMethod

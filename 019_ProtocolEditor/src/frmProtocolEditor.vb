@@ -164,6 +164,9 @@ Public Class frmProtocolEditor
         chkStripNormalize.Checked = False
         chkHighDynamicRange.Checked = False
 
+        m_HelpText_KV = "Voltage:  The x-ray tube voltage, from " & m_protocolFile.Min_KV & " to " & m_protocolFile.Max_KV & " kVp.  Voltage times current must stay within the maximum tube power."
+        m_HelpText_MA = "Current:  The x-ray tube current, from " & m_protocolFile.Min_MA & " to " & m_protocolFile.Max_MA & " uA.  Voltage times current must stay within the maximum tube power."
+
         'Disable High UA - Mass Balancing for Locus machines for Upgrade 4.05.2
         If (m_TypeOfScanner = Scanner_Type.Locus) Then
             txtHighUA.Enabled = False
@@ -601,6 +604,89 @@ Public Class frmProtocolEditor
 
     End Sub
     ''' <summary>
+    ''' The text is saved on entry, as the last accepted text for TextBox_TextChanged and to tell
+    ''' in TextBox_Validating whether the field was edited.
+    ''' </summary>
+    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngleOfIncrement.Enter, txtKVP.Enter, txtMA.Enter, txtIntegrationTime.Enter, txtHighUA.Enter, txtLowUA.Enter, txtFramesToAverage.Enter, txtFOVRequired.Enter, txtObjectPosition.Enter, txtDivider.Enter, txtScansRequired.Enter
+        m_sBeforeText = CStr(sender.Text)
+        m_sWorkingText = CStr(sender.Text)
+
+        If sender.Name = txtKVP.Name Then
+            lblHelp.Text = m_HelpText_KV
+        ElseIf sender.Name = txtMA.Name Then
+            lblHelp.Text = m_HelpText_MA
+        ElseIf sender.Name = txtIntegrationTime.Name Then
+            lblHelp.Text = "Exposure time:  The time in milliseconds that the detector collects each frame, from " & CStr(m_protocolFile.Min_IntegrationTime(-1)) & " to " & CStr(m_protocolFile.Max_IntegrationTime(-1)) & " ms in this bin mode."
+        ElseIf sender.Name = txtAngleOfIncrement.Name Then
+            lblHelp.Text = "Angle of increment:  The rotation in degrees between two views, from " & m_protocolFile.Min_Angle_Of_Increment & " to " & m_protocolFile.Max_Angle_Of_Increment.ToString("#.0") & ".  A smaller angle takes more views."
+        ElseIf sender.Name = txtFramesToAverage.Name Then
+            lblHelp.Text = "Frames to average:  The number of frames averaged at each view.  More frames give less noise and a longer scan."
+        ElseIf sender.Name = txtHighUA.Name Then
+            lblHelp.Text = "High current:  The x-ray tube current in uA for the high part of the scan (mass balancing).  0 turns it off."
+        ElseIf sender.Name = txtLowUA.Name Then
+            lblHelp.Text = "Low current:  The x-ray tube current in uA for the low part of the scan (mass balancing).  0 turns it off."
+        ElseIf sender.Name = txtObjectPosition.Name Then
+            lblHelp.Text = "Object position:  The distance of the object in mm, at least " & m_protocolFile.MagDiff.ToString("#.0") & ".  It sets the magnification and the pixel size."
+        ElseIf sender.Name = txtDivider.Name Then
+            lblHelp.Text = "Divider:  The trigger divider of the scan type."
+        ElseIf sender.Name = txtScansRequired.Name Then
+            lblHelp.Text = "Scans required:  The number of bed positions scanned and stitched together, from " & CStr(txtScansRequired.Minimum) & " to " & CStr(txtScansRequired.Maximum) & "."
+        ElseIf sender.Name = txtFOVRequired.Name Then
+            lblHelp.Text = "FOV required:  The field of view in mm along the bed.  The number of scans that cover it is set from the bed movement."
+        End If
+    End Sub
+    ''' <summary>
+    ''' An edited field is written into the protocol when it loses focus. A value that the protocol
+    ''' refuses leaves the field marked with the reason and the protocol unchanged.
+    ''' </summary>
+    Private Sub TextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtAngleOfIncrement.Validating, txtKVP.Validating, txtMA.Validating, txtIntegrationTime.Validating, txtHighUA.Validating, txtLowUA.Validating, txtFramesToAverage.Validating, txtFOVRequired.Validating, txtObjectPosition.Validating, txtDivider.Validating, txtScansRequired.Validating
+        If sender.Text = m_sBeforeText Then Exit Sub
+
+        Try
+            If sender.Name = txtKVP.Name Then
+                m_protocolFile.KV = CInt(txtKVP.Text)
+            ElseIf sender.Name = txtMA.Name Then
+                m_protocolFile.MA = CInt(txtMA.Text)
+            ElseIf sender.Name = txtHighUA.Name Then
+                m_protocolFile.HighUA = CInt(txtHighUA.Text)
+            ElseIf sender.Name = txtLowUA.Name Then
+                m_protocolFile.LowUA = CInt(txtLowUA.Text)
+            ElseIf sender.Name = txtIntegrationTime.Name Then
+                m_protocolFile.IntegrationTime = CInt(txtIntegrationTime.Text)
+            ElseIf sender.Name = txtFramesToAverage.Name Then
+                m_protocolFile.FramesToAverage = CInt(txtFramesToAverage.Text)
+            ElseIf sender.Name = txtAngleOfIncrement.Name Then
+                m_protocolFile.AngleOfIncrement = CDbl(txtAngleOfIncrement.Text)
+                Call UpdateViews()
+            ElseIf sender.Name = txtObjectPosition.Name Then
+                m_protocolFile.ObjectPosition = CDbl(txtObjectPosition.Text)
+                Call CalculatePixelSize()
+            ElseIf sender.Name = txtDivider.Name Then
+                m_protocolFile.Divider = CInt(txtDivider.Text)
+            ElseIf sender.Name = txtScansRequired.Name Then
+                ' Reading Value takes the typed text, kept within Minimum and Maximum.
+                m_protocolFile.BedNumPos = CInt(txtScansRequired.Value)
+            ElseIf sender.Name = txtFOVRequired.Name Then
+                ' The scans that cover the field of view; setting them shows the FOV they give.
+                Dim iScans As Integer = CInt(Math.Ceiling(CDbl(txtFOVRequired.Text) / m_dBedMovement))
+                If (iScans < txtScansRequired.Minimum) Or (iScans > txtScansRequired.Maximum) Then
+                    Throw New Exception("The number of scans required must be between " & CStr(txtScansRequired.Minimum) & " and " & CStr(txtScansRequired.Maximum) & ".")
+                End If
+                txtScansRequired.Value = iScans
+                txtFOVRequired.Text = (CDbl(txtScansRequired.Value) * m_dBedMovement).ToString("#.######")
+                m_protocolFile.BedNumPos = iScans
+                TextFieldOkay(sender)
+            End If
+        Catch ex As Exception
+            TextFieldError(sender, ex.Message)
+            Exit Sub
+        End Try
+
+        m_bModified = True
+        Call CalculateEstimatedScanTime()
+        Call CalculateDiskSpaceRequired()
+    End Sub
+    ''' <summary>
     ''' m_sBeforeText and m_iBeforeIndex are captured on Enter. Typed text that matches no item is
     ''' reverted to the previous index and text.
     ''' </summary>
@@ -656,6 +742,57 @@ Public Class frmProtocolEditor
 
         Call CalculateEstimatedScanTime()
         Call CalculateDiskSpaceRequired()
+    End Sub
+    ''' <summary>
+    ''' A choice is written into the protocol; ComboBox_TextChanged marks it modified. While
+    ''' RefreshInterface sets the boxes from the protocol, nothing is written back.
+    ''' </summary>
+    Private Sub ComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxMethod.SelectedIndexChanged, cbxBinning.SelectedIndexChanged, cbxScanBrightDarkFirst.SelectedIndexChanged, cbxMultiBrights.SelectedIndexChanged, cbxScanType.SelectedIndexChanged
+        If m_bRefreshingInterface Or (sender.SelectedIndex < 0) Then Exit Sub
+
+        If sender.Name = cbxMethod.Name Then
+            If sender.SelectedIndex = 0 Then
+                m_protocolFile.Method = ScanMethod.Short_Scan
+            Else
+                m_protocolFile.Method = ScanMethod.Full_360
+            End If
+        ElseIf sender.Name = cbxBinning.Name Then
+            Select Case sender.SelectedIndex
+                Case 0 ' 1x1
+                    m_protocolFile.Binning = 1
+                Case 1 ' 2x2
+                    m_protocolFile.Binning = 2
+                Case 2 ' 4x4
+                    m_protocolFile.Binning = 4
+            End Select
+
+            ' The bed movement, and with it the FOV, is set per binning.
+            Dim regKey As Microsoft.Win32.RegistryKey
+            regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            txtBedMovement.Text = CStr(regKey.GetValue("MultiBedDistance_" & CStr(m_protocolFile.Binning), "0"))
+            m_dBedMovement = CDbl(txtBedMovement.Text) - 0.2
+            regKey.Close()
+            txtFOVRequired.Text = (CDbl(txtScansRequired.Text) * m_dBedMovement).ToString("#.######")
+
+            CalculatePixelSize()
+            CheckMinIntegrationMet()
+            CheckMaxIntegrationMet()
+            CalculateEstimatedScanTime()
+            CalculateDiskSpaceRequired()
+        ElseIf sender.Name = cbxScanBrightDarkFirst.Name Then
+            m_protocolFile.ScanBrightDarkFirst = (sender.SelectedIndex = 1)
+        ElseIf sender.Name = cbxMultiBrights.Name Then
+            m_protocolFile.MultiBrights = (sender.SelectedIndex = 1)
+        ElseIf sender.Name = cbxScanType.Name Then
+            ' Normal, Gated and Continuous, as RefreshInterface maps them.
+            If sender.SelectedIndex = 0 Then
+                m_protocolFile.Trigger = TriggerMode.Internal
+                m_protocolFile.ContinuousScan = False
+            Else
+                m_protocolFile.Trigger = TriggerMode.Edge
+                m_protocolFile.ContinuousScan = (sender.SelectedIndex = 2)
+            End If
+        End If
     End Sub
 #End Region
 
@@ -1040,11 +1177,23 @@ Start:
         Try
             If (CInt(txtIntegrationTime.Text) > m_protocolFile.Max_IntegrationTime(-1)) Then
                 TextFieldError(txtIntegrationTime, "Exposure time must be no more than " & CStr(m_protocolFile.Max_IntegrationTime(-1)) & " ms")
-            Else
+            ElseIf (CInt(txtIntegrationTime.Text) >= m_protocolFile.Min_IntegrationTime(-1)) Then
+                ' Runs after CheckMinIntegrationMet, so a time below the minimum stays marked.
                 TextFieldOkay(txtIntegrationTime)
             End If
         Catch
             TextFieldError(txtIntegrationTime, "Exposure time must be no more than " & CStr(m_protocolFile.Max_IntegrationTime(-1)) & " ms")
+        End Try
+    End Function
+    Private Function CheckMinIntegrationMet() As Boolean
+        Try
+            If (CInt(txtIntegrationTime.Text) < m_protocolFile.Min_IntegrationTime(-1)) Then
+                TextFieldError(txtIntegrationTime, "Exposure time must be at least " & CStr(m_protocolFile.Min_IntegrationTime(-1)) & " ms")
+            Else
+                TextFieldOkay(txtIntegrationTime)
+            End If
+        Catch
+            TextFieldError(txtIntegrationTime, "Exposure time must be at least " & CStr(m_protocolFile.Min_IntegrationTime(-1)) & " ms")
         End Try
     End Function
 #End Region
