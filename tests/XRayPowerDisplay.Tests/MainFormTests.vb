@@ -8,6 +8,20 @@ Public Class MainFormTests
 
     Private ReadOnly mSaved As New List(Of Object())
 
+    ' The screen saver's on/off flag as the system (here its stand-in) keeps it.
+    Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, ByRef lpvParam As Integer, ByVal fuWinIni As Integer) As Integer
+
+    Private Property ScreenSaverActive() As Boolean
+        Get
+            Dim active As Integer
+            SystemParametersInfo(16, 0, active, 0)
+            Return active <> 0
+        End Get
+        Set(ByVal value As Boolean)
+            SystemParametersInfo(17, If(value, 1, 0), 0, 0)
+        End Set
+    End Property
+
     Private Sub SetValue(ByVal key As String, ByVal name As String, ByVal value As Object)
         mSaved.Add(New Object() {key, name, SetGems(key, name, value)})
     End Sub
@@ -127,6 +141,29 @@ Public Class MainFormTests
             Assert.Equal("Do you wish to quit?", answers.Texts(1))
         End Using
         Assert.True(f.IsDisposed)
+    End Sub
+
+    ' Job: the screen saver is held off while the display runs.
+    <Fact>
+    Public Sub ScreenSaverIsHeldOffWhileRunning()
+        ScreenSaverActive = True
+        Dim f As MainForm = ShowDisplay()
+        Assert.False(ScreenSaverActive)
+        f.Close()
+        Assert.True(ScreenSaverActive)
+    End Sub
+
+    ' Rule: a screen saver that was already off stays off after exit.
+    <Fact>
+    Public Sub ScreenSaverAlreadyOffStaysOff()
+        ScreenSaverActive = False
+        Try
+            Dim f As MainForm = ShowDisplay()
+            f.Close()
+            Assert.False(ScreenSaverActive)
+        Finally
+            ScreenSaverActive = True
+        End Try
     End Sub
 
     ' Rule: ON only above 3 kV or 3 uA; the label rounds but the test uses the raw reading.
