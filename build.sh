@@ -13,6 +13,7 @@ for c in stubs/native/*.c; do
   [ -e "$c" ] || continue
   gcc -shared -fPIC -O2 -o "build/native/lib$(basename "$c" .c).so" "$c"
 done
+ln -sf libkernel32.so build/native/libKernel32.so   # Lib "Kernel32.dll" (file names are case-sensitive here)
 dotnet build Suite.slnx -nologo -v q -clp:ErrorsOnly
 start_servers
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
