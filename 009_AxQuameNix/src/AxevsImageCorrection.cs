@@ -11,7 +11,7 @@ namespace AxQuameNix
 	/// created.
 	/// </summary>
 	[DefaultEvent("UpdateCaptureProgress"), DesignTimeVisible(true), AxHost.ClsidAttribute("{3b3a2f0d-ffbe-11d4-9741-000629431038}")]
-	public class AxevsImageCorrection : AxHost
+	public class AxevsImageCorrection : ActiveX.AxContainer
 	{
 #region Private Member Variables
 		/// <summary>

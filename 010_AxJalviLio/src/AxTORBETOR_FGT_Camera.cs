@@ -13,7 +13,7 @@ namespace AxJalviLio
     [AxHost.ClsidAttribute("{e15064a0-d546-11d4-972b-000629431038}")]
     [DesignTimeVisibleAttribute(true)]
     [DefaultEventAttribute("UpdateCaptureProgress")]
-    public class AxEVS_FGT_Camera : AxHost
+    public class AxEVS_FGT_Camera : ActiveX.AxContainer
     {
         /// <summary>
         /// This is the underlying COM interface, and it stays null until AttachInterfaces runs.

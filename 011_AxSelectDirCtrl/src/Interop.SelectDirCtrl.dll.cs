@@ -12,7 +12,7 @@ namespace AxSelectDirCtrl {
     /// </summary>
     [System.ComponentModel.DesignTimeVisibleAttribute(true)]
     [System.Windows.Forms.AxHost.ClsidAttribute("{cb57eb73-89b3-4e38-bdfe-a37e1755e098}")]
-    public class AxSelectDir : System.Windows.Forms.AxHost {
+    public class AxSelectDir : ActiveX.AxContainer {
         
         private SelectDirCtrl._SelectDir ocx;
         

@@ -12,7 +12,7 @@ namespace AxSERVOROTATIONRS9Lib {
     /// </summary>
     [System.Windows.Forms.AxHost.ClsidAttribute("{cbf2eaef-0d0e-11d6-8e8c-00b0d0abb031}")]
     [System.ComponentModel.DesignTimeVisibleAttribute(true)]
-    public class AxServoRotationRS9 : System.Windows.Forms.AxHost {
+    public class AxServoRotationRS9 : ActiveX.AxContainer {
         /// <summary>
         /// Set only by AttachInterfaces; null until the underlying control has been created, and
         /// the guard in each method below relies on that.

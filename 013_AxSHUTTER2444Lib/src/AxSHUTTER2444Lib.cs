@@ -2,7 +2,7 @@ namespace AxSHUTTER2444Lib
 {
 	[System.ComponentModel.DesignTimeVisibleAttribute(true)]
 	[System.Windows.Forms.AxHost.ClsidAttribute("{caaf4afd-feea-11d4-9741-000629431038}")]
-	public class AxShutter2444 : System.Windows.Forms.AxHost
+	public class AxShutter2444 : ActiveX.AxContainer
 	{
 		private SHUTTER2444Lib._DShutter2444 ocx = null;
 		private AxShutter2444EventMulticaster eventMulticaster;

@@ -13,7 +13,7 @@ namespace AxDradaDor
     /// </summary>
     [System.Windows.Forms.AxHost.ClsidAttribute("{87002846-be29-489a-a6d3-53c835629bc7}")]
     [System.ComponentModel.DesignTimeVisibleAttribute(true)]
-    public class AxSRI_Xray_Control : System.Windows.Forms.AxHost
+    public class AxSRI_Xray_Control : ActiveX.AxContainer
     {
         /// <summary>
         /// Null until AttachInterfaces succeeds; each public method checks it first and throws

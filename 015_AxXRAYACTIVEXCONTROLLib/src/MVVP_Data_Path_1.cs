@@ -10,7 +10,7 @@ namespace AxXRAYACTIVEXCONTROLLib
 	/// as a Windows Forms control
 	/// </summary>
 	[DesignTimeVisible(true),System.Windows.Forms.AxHost.ClsidAttribute("{7fd23b6d-d2c0-11d4-bd0f-00d0b7e139d3}")]
-	public class AxXRayActiveXControl : System.Windows.Forms.AxHost
+	public class AxXRayActiveXControl : ActiveX.AxContainer
 	{
 		/// <summary>
 		/// Set only by AttachInterfaces; it stays null until the native control is created, or if
