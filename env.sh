@@ -24,8 +24,8 @@ prepare_registry() {
 start_servers() {
   [ -n "$MONO_REGISTRY_PATH" ] || prepare_registry "$ROOT/.run/registry"
   local reg=$MONO_REGISTRY_PATH/LocalMachine/software/gems sport rport
-  sport=$(sed -n 's|.*name="ClientUrl"[^>]*>[^<]*:\([0-9][0-9]*\)/*<.*|\1|p' "$reg/shutterserver/values.xml" 2>/dev/null)
-  rport=$(sed -n 's|.*name="Port"[^>]*>\([0-9][0-9]*\)<.*|\1|p' "$reg/reconserver/values.xml" 2>/dev/null)
+  sport=$(sed -n 's|.*name="ClientUrl"[^>]*>[^<]*:\([0-9][0-9]*\)/*<.*|\1|p' "$reg/shutterserver/values.xml" 2>/dev/null) || true
+  rport=$(sed -n 's|.*name="Port"[^>]*>\([0-9][0-9]*\)<.*|\1|p' "$reg/reconserver/values.xml" 2>/dev/null) || true
   _start_server ShutterServer "${sport:-8100}"
   _start_server ReconServer "${rport:-8000}"
 }
