@@ -527,10 +527,10 @@ Partial Friend Class AdvancedForm
         If Len(Trim(GetSelectedServerName())) Then
             ' Only reached when a server row is selected. With none, the previous server name
             ' stays in the registry and SetupXMLRPC is not called.
-            Dim objRegistry As EVS_Registry
-            objRegistry = New EVS_Registry
-            objRegistry.Initialize(objRegistry.EVS_REGISTRY_EVS_BEAM)
-            objRegistry.WriteString(objRegistry.EVS_REGISTRY_EVS_BEAM_PREVIOUS_SERVER_NAME, CStr(GetSelectedServerName()), objRegistry.EVS_REGISTRY_CURRENT_USER)
+            Dim objRegistry As TORBETOR_Registry
+            objRegistry = New TORBETOR_Registry
+            objRegistry.Initialize(objRegistry.TORBETOR_REGISTRY_TORBETOR_BEAM)
+            objRegistry.WriteString(objRegistry.TORBETOR_REGISTRY_TORBETOR_BEAM_PREVIOUS_SERVER_NAME, CStr(GetSelectedServerName()), objRegistry.TORBETOR_REGISTRY_CURRENT_USER)
             MainForm.DefInstance.SetupXMLRPC()
         End If
 
@@ -739,9 +739,9 @@ EventExitSub:
 
     Public Function UpdateServerList() As Integer
         ' Go searching for servers
-        Dim objBeamServer As EVSBeamServerInfo
+        Dim objBeamServer As TORBETORBeamServerInfo
         Dim SelectThisItem As Integer
-        Dim objRegistry As EVS_Registry = New EVS_Registry
+        Dim objRegistry As TORBETOR_Registry = New TORBETOR_Registry
         Dim strPreviousServer As String
         Dim strReconServer As String
 
@@ -752,10 +752,10 @@ EventExitSub:
 
             'When enumerating the servers on the network do not contact the Load balancer
             ' just the server on this machine
-            mcolServers = EVSBeamServer.GetListOfEVSBeamServersFromLocalServer(EVSBeamServer.GetLocalServer())
+            mcolServers = TORBETORBeamServer.GetListOfTORBETORBeamServersFromLocalServer(TORBETORBeamServer.GetLocalServer())
 
-            objRegistry.Initialize(objRegistry.EVS_REGISTRY_EVS_BEAM)
-            objRegistry.ReadString(objRegistry.EVS_REGISTRY_EVS_BEAM_PREVIOUS_SERVER_NAME, strPreviousServer, objRegistry.EVS_REGISTRY_CURRENT_USER)
+            objRegistry.Initialize(objRegistry.TORBETOR_REGISTRY_TORBETOR_BEAM)
+            objRegistry.ReadString(objRegistry.TORBETOR_REGISTRY_TORBETOR_BEAM_PREVIOUS_SERVER_NAME, strPreviousServer, objRegistry.TORBETOR_REGISTRY_CURRENT_USER)
 
             For Each objBeamServer In mcolServers
                 Dim lvItem As ListViewItem = New ListViewItem(objBeamServer.strComputerName)

@@ -52,7 +52,7 @@ Partial Public Class MainForm
             ' lines: this "1 1 host port volume" header, then the command line written below.
             oFile = gFileSystem.OpenTextFile(strQueueFileName, 8, True)
             If gbUseEVSBeamServer Then
-                oFile.WriteLine("1 1 " & EVSBeamServer.GetCurrentIPAddress() & " " & EVSBeamServer.GetCurrentPortNumber() & " " & UniversalPath(strVolumeSubdir & "\" & strVolumeFileName))
+                oFile.WriteLine("1 1 " & TORBETORBeamServer.GetCurrentIPAddress() & " " & TORBETORBeamServer.GetCurrentPortNumber() & " " & UniversalPath(strVolumeSubdir & "\" & strVolumeFileName))
             Else
                 oFile.WriteLine("1 1 localhost " & _
                                 gAdvancedOptions.strPortNumberLocal & " " & strVolumeSubdir & "\" & strVolumeFileName)
@@ -144,7 +144,7 @@ Partial Public Class MainForm
                         lblStatusLabel.Text = "Reconstruction Status"
                         Exit Sub
                     ElseIf lReconHandle < 0 Then    ' there is an error on the server
-                        EVSBeamServer.ShowReconServerError(gClient)
+                        TORBETORBeamServer.ShowReconServerError(gClient)
                         lblStatusLabel.Text = "Reconstruction Status"
                         Exit Sub
                     Else

@@ -153,12 +153,12 @@ Partial Public Class MainForm
 
         End If
 
-        gEVSReg.Initialize(gEVSReg.EVS_REGISTRY_ROOT)
+        gEVSReg.Initialize(gEVSReg.TORBETOR_REGISTRY_ROOT)
 
-        gEVSBeamRegistry.Initialize(gEVSReg.EVS_REGISTRY_EVS_BEAM)
+        gEVSBeamRegistry.Initialize(gEVSReg.TORBETOR_REGISTRY_TORBETOR_BEAM)
 
         'Initialize the commmon beamServer Code
-        EVSBeamServer.gEVSBeamServerRegistry.Initialize(gEVSReg.EVS_REGISTRY_EVS_BEAM_SERVER)
+        TORBETORBeamServer.gTORBETORBeamServerRegistry.Initialize(gEVSReg.TORBETOR_REGISTRY_TORBETOR_BEAM_SERVER)
 
         Me.CreateMyToolTip()
 

@@ -27,7 +27,7 @@ Partial Public Class MainForm
 		messageForm.Show()
 		' Lets the message form paint before the search blocks.
 		System.Windows.Forms.Application.DoEvents()
-		gClient = EVSBeamServer.GetPreviousServer() 'Connect to the server here
+		gClient = TORBETORBeamServer.GetPreviousServer() 'Connect to the server here
 		' With no server answering, the local DOS box method is forced and its checkbox locked so
 		' it cannot be switched back.
 		If gClient Is Nothing Then

@@ -129,8 +129,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private gsQueueFileName As String = "C:\Program Files\EVS\EVSBeam\Queue.txt"
     Private gbDone As Boolean = False
-    Private gEVSReg As EVS_Registry = New EVS_Registry
-    Private gEVSBeamRegistry As EVS_Registry = New EVS_Registry
+    Private gEVSReg As TORBETOR_Registry = New TORBETOR_Registry
+    Private gEVSBeamRegistry As TORBETOR_Registry = New TORBETOR_Registry
     Public gInstallPath As String = ""
     Private gWatcher As FileSystemWatcher = New FileSystemWatcher
     Private m_bCorrectAndReconstruct As Boolean = False
