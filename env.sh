@@ -5,6 +5,8 @@
 ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 export MONO_IOMAP=all
 export LD_LIBRARY_PATH="$ROOT/build/native${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
+# The Notepad stand-in (stubs/Notepad), which the programs start by name.
+export PATH="$ROOT/build/Notepad:$PATH"
 
 # prepare_registry DIR: a fresh copy of the shipped settings in DIR (kept where it exists already).
 prepare_registry() {
