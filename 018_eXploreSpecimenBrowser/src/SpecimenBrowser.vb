@@ -597,6 +597,42 @@ ErrorHandler:
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Lists the *.vff files of strPath (a scan's Volumes folder) in the volume list: each item's key
+    ''' is the file's full path and its text the file name, its tip what the file's header holds. The
+    ''' file watcher is pointed at the folder and turned on; a missing folder leaves the list empty
+    ''' and the watcher off. Called from the watcher's worker thread, it runs on the form's thread.
+    ''' </summary>
+    Private Sub UpdateVolumeView(ByVal strPath As String)
+        Dim fso As Object
+        Dim oFile As Object
+        Dim strTip As String
+        If lvVolumes.InvokeRequired Then
+            lvVolumes.Invoke(New Action(Of String)(AddressOf UpdateVolumeView), strPath)
+            Exit Sub
+        End If
+        m_strVolumePath = strPath
+        lvVolumes.ListItems.Clear()
+        fso = CreateObject("Scripting.FileSystemObject")
+        If Not fso.FolderExists(strPath) Then
+            m_FileWatcher.EnableRaisingEvents = False
+            Exit Sub
+        End If
+        For Each oFile In fso.GetFolder(strPath).Files
+            If LCase(fso.GetExtensionName(oFile.Name)) = "vff" Then
+                lvVolumes.ListItems.Add(, oFile.Path, oFile.Name)
+                If ReadVFFHeader.ReadTheVFFHeader(m_VFF_Header, oFile.Path) = 0 Then
+                    strTip = m_VFF_Header.lSizeX & " x " & m_VFF_Header.lSizeY & " x " & m_VFF_Header.lSizeZ & ", " & m_VFF_Header.lBits & " bits" & vbNewLine
+                    strTip = strTip & "Element size: " & m_VFF_Header.dElementSize & " mm" & vbNewLine & "Date: " & VB6.Format(m_VFF_Header.daDate, "Short Date")
+                    If Len(m_VFF_Header.strTitle) > 0 Then strTip = m_VFF_Header.strTitle & vbNewLine & strTip
+                    lvVolumes.Items(oFile.Path).ToolTipText = strTip
+                End If
+            End If
+        Next
+        m_FileWatcher.Path = strPath
+        m_FileWatcher.EnableRaisingEvents = True
+    End Sub
+
     Private Sub ClearScanInfoView()
         Try
             lblSystemType.Text = ""
