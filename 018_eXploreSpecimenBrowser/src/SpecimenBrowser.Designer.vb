@@ -160,7 +160,7 @@ Partial Class SpecimenBrowser
         Me.btnNewScan.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnNewScan.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.btnNewScan.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnNewScan.Location = New System.Drawing.Point(118, 280)
+        Me.btnNewScan.Location = New System.Drawing.Point(3, 136)
         Me.btnNewScan.Name = "btnNewScan"
         Me.btnNewScan.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.btnNewScan.Size = New System.Drawing.Size(233, 45)
@@ -173,13 +173,11 @@ Partial Class SpecimenBrowser
         Me.gbxInfo.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.gbxInfo.Controls.Add(Me.lblExposureTime)
-        Me.gbxInfo.Controls.Add(Me.lblDiskLocation_Label)
-        Me.gbxInfo.Controls.Add(Me.lblDiskSpaceUsed)
-        Me.gbxInfo.Controls.Add(Me.lblMA)
-        Me.gbxInfo.Controls.Add(Me.lblDiskLocation)
-        Me.gbxInfo.Controls.Add(Me.lblDiskSpaceFree)
-        Me.gbxInfo.Controls.Add(Me.lblDiskPercentFree)
+        Me.panelDiskInfo.Controls.Add(Me.lblDiskLocation_Label)
+        Me.panelDiskInfo.Controls.Add(Me.lblDiskSpaceUsed)
+        Me.panelDiskInfo.Controls.Add(Me.lblDiskLocation)
+        Me.panelDiskInfo.Controls.Add(Me.lblDiskSpaceFree)
+        Me.panelDiskInfo.Controls.Add(Me.lblDiskPercentFree)
         Me.gbxInfo.Location = New System.Drawing.Point(467, 82)
         Me.gbxInfo.Name = "gbxInfo"
         Me.gbxInfo.Size = New System.Drawing.Size(512, 527)
@@ -190,7 +188,7 @@ Partial Class SpecimenBrowser
         '
         Me.lblExposureTime.BackColor = System.Drawing.Color.Transparent
         Me.lblExposureTime.ImageAlign = System.Drawing.ContentAlignment.TopLeft
-        Me.lblExposureTime.Location = New System.Drawing.Point(223, 363)
+        Me.lblExposureTime.Location = New System.Drawing.Point(96, 151)
         Me.lblExposureTime.Name = "lblExposureTime"
         Me.lblExposureTime.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.lblExposureTime.Size = New System.Drawing.Size(267, 16)
@@ -223,7 +221,7 @@ Partial Class SpecimenBrowser
         '
         Me.lblMA.BackColor = System.Drawing.Color.Transparent
         Me.lblMA.ImageAlign = System.Drawing.ContentAlignment.TopLeft
-        Me.lblMA.Location = New System.Drawing.Point(223, 342)
+        Me.lblMA.Location = New System.Drawing.Point(96, 131)
         Me.lblMA.Name = "lblMA"
         Me.lblMA.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.lblMA.Size = New System.Drawing.Size(267, 16)
@@ -253,7 +251,7 @@ Partial Class SpecimenBrowser
         '
         Me.lblDiskPercentFree.BackColor = System.Drawing.Color.Transparent
         Me.lblDiskPercentFree.ImageAlign = System.Drawing.ContentAlignment.TopLeft
-        Me.lblDiskPercentFree.Location = New System.Drawing.Point(223, 39)
+        Me.lblDiskPercentFree.Location = New System.Drawing.Point(223, 115)
         Me.lblDiskPercentFree.Name = "lblDiskPercentFree"
         Me.lblDiskPercentFree.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.lblDiskPercentFree.Size = New System.Drawing.Size(267, 17)
@@ -340,49 +338,51 @@ Partial Class SpecimenBrowser
         '
         'panelGE
         '
-        Me.panelGE.Controls.Add(Me.lbl_MA)
-        Me.panelGE.Controls.Add(Me.lbl_NumberOfViews)
-        Me.panelGE.Controls.Add(Me.lblSubjectName)
-        Me.panelGE.Controls.Add(Me.lbl_FramesAveraged)
-        Me.panelGE.Controls.Add(Me.lblSubjectDescription)
-        Me.panelGE.Controls.Add(Me.lbl_AngleOfIncrement)
-        Me.panelGE.Controls.Add(Me.lbl_ExposureTime)
-        Me.panelGE.Controls.Add(Me.lbl_DetectorPosition)
-        Me.panelGE.Controls.Add(Me.lbl_ObjectPosition)
-        Me.panelGE.Controls.Add(Me.TreeView)
-        Me.panelGE.Controls.Add(Me.lbl_Binning)
-        Me.panelGE.Controls.Add(Me.lbl_Resolution)
-        Me.panelGE.Controls.Add(Me.lblSystemType)
-        Me.panelGE.Controls.Add(Me.lblDate)
-        Me.panelGE.Controls.Add(Me.lblObjectPosition)
-        Me.panelGE.Controls.Add(Me.lblDetectorPosition)
-        Me.panelGE.Controls.Add(Me.lblProtocolName)
-        Me.panelGE.Controls.Add(Me.lblAngleOfIncrement)
-        Me.panelGE.Controls.Add(Me.cmdQuit)
-        Me.panelGE.Controls.Add(Me.lbl_SystemType)
-        Me.panelGE.Controls.Add(Me.lbl_ProtocolName)
-        Me.panelGE.Controls.Add(Me.lbl_Date)
-        Me.panelGE.Controls.Add(Me.lbl_Time)
-        Me.panelGE.Controls.Add(Me.lbl_KV)
-        Me.panelGE.Controls.Add(Me.lblFramesAveraged)
-        Me.panelGE.Controls.Add(Me.lblNumberOfViews)
-        Me.panelGE.Controls.Add(Me.lblKV)
-        Me.panelGE.Controls.Add(Me.lblResolution)
-        Me.panelGE.Controls.Add(Me.lblBinning)
-        Me.panelGE.Controls.Add(Me.lblTime)
-        Me.panelGE.Controls.Add(Me.lbl_DetectorSpacing)
-        Me.panelGE.Controls.Add(Me.Label1)
-        Me.panelGE.Controls.Add(Me.lblDetectorSpacing)
-        Me.panelGE.Controls.Add(Me.Label2)
-        Me.panelGE.Controls.Add(Me.lbl_BedPosition)
-        Me.panelGE.Controls.Add(Me.Label15)
-        Me.panelGE.Controls.Add(Me.lblBedPosition)
-        Me.panelGE.Controls.Add(Me.Label3)
+        Me.panelScanInfo.Controls.Add(Me.lbl_MA)
+        Me.panelScanInfo.Controls.Add(Me.lbl_NumberOfViews)
+        Me.Controls.Add(Me.lblSubjectName)
+        Me.panelScanInfo.Controls.Add(Me.lbl_FramesAveraged)
+        Me.Controls.Add(Me.lblSubjectDescription)
+        Me.panelScanInfo.Controls.Add(Me.lbl_AngleOfIncrement)
+        Me.panelScanInfo.Controls.Add(Me.lbl_ExposureTime)
+        Me.panelScanInfo.Controls.Add(Me.lbl_DetectorPosition)
+        Me.panelScanInfo.Controls.Add(Me.lbl_ObjectPosition)
+        Me.Controls.Add(Me.TreeView)
+        Me.panelScanInfo.Controls.Add(Me.lbl_Binning)
+        Me.panelScanInfo.Controls.Add(Me.lbl_Resolution)
+        Me.panelScanInfo.Controls.Add(Me.lblSystemType)
+        Me.panelScanInfo.Controls.Add(Me.lbl_Time)
+        Me.panelScanInfo.Controls.Add(Me.lblDate)
+        Me.panelScanInfo.Controls.Add(Me.lblObjectPosition)
+        Me.panelScanInfo.Controls.Add(Me.lblDetectorPosition)
+        Me.panelScanInfo.Controls.Add(Me.lblProtocolName)
+        Me.panelScanInfo.Controls.Add(Me.lblAngleOfIncrement)
+        Me.Controls.Add(Me.cmdQuit)
+        Me.panelScanInfo.Controls.Add(Me.lbl_SystemType)
+        Me.panelScanInfo.Controls.Add(Me.lbl_ProtocolName)
+        Me.panelScanInfo.Controls.Add(Me.lbl_Date)
+        Me.panelScanInfo.Controls.Add(Me.lbl_KV)
+        Me.panelScanInfo.Controls.Add(Me.lblFramesAveraged)
+        Me.panelScanInfo.Controls.Add(Me.lblNumberOfViews)
+        Me.panelScanInfo.Controls.Add(Me.lblKV)
+        Me.panelScanInfo.Controls.Add(Me.lblResolution)
+        Me.panelScanInfo.Controls.Add(Me.lblBinning)
+        Me.panelScanInfo.Controls.Add(Me.lblTime)
+        Me.panelScanInfo.Controls.Add(Me.lbl_DetectorSpacing)
+        Me.panelScanInfo.Controls.Add(Me.Label1)
+        Me.panelScanInfo.Controls.Add(Me.lblDetectorSpacing)
+        Me.panelScanInfo.Controls.Add(Me.Label2)
+        Me.panelScanInfo.Controls.Add(Me.lbl_BedPosition)
+        Me.panelScanInfo.Controls.Add(Me.Label15)
+        Me.panelScanInfo.Controls.Add(Me.lblBedPosition)
+        Me.panelScanInfo.Controls.Add(Me.Label3)
+        Me.panelScanInfo.Controls.Add(Me.lblExposureTime)
+        Me.panelScanInfo.Controls.Add(Me.lblMA)
         Me.panelGE.ForeColor = System.Drawing.SystemColors.ControlText
         Me.panelGE.Location = New System.Drawing.Point(3, 36)
         Me.panelGE.Name = "panelGE"
         Me.panelGE.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.panelGE.Size = New System.Drawing.Size(337, 527)
+        Me.panelGE.Size = New System.Drawing.Size(337, 184)
         Me.panelGE.TabIndex = 56
         '
         'lbl_MA
@@ -417,7 +417,7 @@ Partial Class SpecimenBrowser
         '
         Me.lblSubjectName.AutoSize = True
         Me.lblSubjectName.BackColor = System.Drawing.Color.Transparent
-        Me.lblSubjectName.Location = New System.Drawing.Point(1, 349)
+        Me.lblSubjectName.Location = New System.Drawing.Point(344, 3)
         Me.lblSubjectName.Name = "lblSubjectName"
         Me.lblSubjectName.Size = New System.Drawing.Size(11, 16)
         Me.lblSubjectName.TabIndex = 58
@@ -440,7 +440,7 @@ Partial Class SpecimenBrowser
         'lblSubjectDescription
         '
         Me.lblSubjectDescription.BackColor = System.Drawing.Color.Transparent
-        Me.lblSubjectDescription.Location = New System.Drawing.Point(1, 371)
+        Me.lblSubjectDescription.Location = New System.Drawing.Point(344, 25)
         Me.lblSubjectDescription.Name = "lblSubjectDescription"
         Me.lblSubjectDescription.Size = New System.Drawing.Size(328, 78)
         Me.lblSubjectDescription.TabIndex = 57
@@ -608,10 +608,10 @@ Partial Class SpecimenBrowser
         Me.cmdQuit.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdQuit.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.249999!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdQuit.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.cmdQuit.Location = New System.Drawing.Point(290, 3)
+        Me.cmdQuit.Location = New System.Drawing.Point(205, 616)
         Me.cmdQuit.Name = "cmdQuit"
         Me.cmdQuit.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdQuit.Size = New System.Drawing.Size(46, 21)
+        Me.cmdQuit.Size = New System.Drawing.Size(90, 30)
         Me.cmdQuit.TabIndex = 32
         Me.cmdQuit.Text = "Exit"
         Me.cmdQuit.UseVisualStyleBackColor = False
@@ -792,7 +792,7 @@ Partial Class SpecimenBrowser
         'panelDiskInfo
         '
         Me.panelDiskInfo.BackColor = System.Drawing.Color.Transparent
-        Me.panelDiskInfo.Controls.Add(Me.lvVolumes)
+        Me.panelVolumes.Controls.Add(Me.lvVolumes)
         Me.panelDiskInfo.Location = New System.Drawing.Point(368, 699)
         Me.panelDiskInfo.Name = "panelDiskInfo"
         Me.panelDiskInfo.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -833,7 +833,7 @@ Partial Class SpecimenBrowser
         Me.cmdRefresh.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdRefresh.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.249999!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdRefresh.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.cmdRefresh.Location = New System.Drawing.Point(384, 616)
+        Me.cmdRefresh.Location = New System.Drawing.Point(110, 616)
         Me.cmdRefresh.Name = "cmdRefresh"
         Me.cmdRefresh.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cmdRefresh.Size = New System.Drawing.Size(90, 30)
@@ -844,7 +844,7 @@ Partial Class SpecimenBrowser
         'panelVolumes
         '
         Me.panelVolumes.BackColor = System.Drawing.Color.Transparent
-        Me.panelVolumes.Controls.Add(Me.btnNewScan)
+        Me.panelGE.Controls.Add(Me.btnNewScan)
         Me.panelVolumes.Location = New System.Drawing.Point(773, 538)
         Me.panelVolumes.Name = "panelVolumes"
         Me.panelVolumes.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -878,8 +878,8 @@ Partial Class SpecimenBrowser
         'panelScanInfo
         '
         Me.panelScanInfo.BackColor = System.Drawing.Color.Transparent
-        Me.panelScanInfo.Controls.Add(Me.panelGE)
-        Me.panelScanInfo.Location = New System.Drawing.Point(20, 552)
+        Me.Controls.Add(Me.panelGE)
+        Me.panelScanInfo.Location = New System.Drawing.Point(4, 32)
         Me.panelScanInfo.Name = "panelScanInfo"
         Me.panelScanInfo.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.panelScanInfo.Size = New System.Drawing.Size(599, 696)
@@ -920,18 +920,18 @@ Partial Class SpecimenBrowser
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 15)
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(238, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(991, 662)
-        Me.Controls.Add(Me.btnVolumes)
-        Me.Controls.Add(Me.btnDiskInfo)
-        Me.Controls.Add(Me.btnScanInfo)
+        Me.gbxInfo.Controls.Add(Me.btnVolumes)
+        Me.gbxInfo.Controls.Add(Me.btnDiskInfo)
+        Me.gbxInfo.Controls.Add(Me.btnScanInfo)
         Me.Controls.Add(Me.cmdFolders)
-        Me.Controls.Add(Me.panelVolumes)
+        Me.gbxInfo.Controls.Add(Me.panelVolumes)
         Me.Controls.Add(Me.cmdTORBETORBeam)
         Me.Controls.Add(Me.cmdQueueManager)
         Me.Controls.Add(Me.cmdRefresh)
-        Me.Controls.Add(Me.panelDiskInfo)
+        Me.gbxInfo.Controls.Add(Me.panelDiskInfo)
         Me.Controls.Add(Me.cmdExplore)
         Me.Controls.Add(Me.lblAppName)
-        Me.Controls.Add(Me.panelScanInfo)
+        Me.gbxInfo.Controls.Add(Me.panelScanInfo)
         Me.Controls.Add(Me.gbxInfo)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.249999!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Location = New System.Drawing.Point(87, 102)

@@ -202,7 +202,6 @@ Partial Friend Class SpecimenBrowser
             frmLoading.lblStatus.Text = "No data folders found."
             MsgBox("The data directory could not be found.", MsgBoxStyle.Critical, m_sAppName)
             frmLoading.Close()
-            FoldersDialog.Close()
             TreeView.EndUpdate()
             Exit Sub
         End If
@@ -243,7 +242,6 @@ Partial Friend Class SpecimenBrowser
         btnDiskInfo.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
         frmLoading.Hide()
         frmLoading.Close()
-        FoldersDialog.Close()
         ' Polls once a second whether the scan controller is running, to enable or disable New
         ' Scan.
         Timer.Interval = 1000
