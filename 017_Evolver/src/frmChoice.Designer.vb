@@ -96,7 +96,7 @@
 		Me.Label15.Size = New System.Drawing.Size(61, 29)
 		Me.Label15.TabIndex = 0
 		Me.Label4.BackColor = System.Drawing.Color.FromArgb(CType(141, Byte), CType(152, Byte), CType(190, Byte))
-		Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Italic Or System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12!, System.Drawing.FontStyle.Italic Or System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label4.ForeColor = System.Drawing.Color.Black
 		Me.Label4.Location = New System.Drawing.Point(62, 2)
 		Me.Label4.Name = "Label4"
