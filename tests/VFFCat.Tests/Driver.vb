@@ -73,6 +73,7 @@ Public Class MessageBoxes
     Private WithEvents mTimer As New Timer With {.Interval = 50}
     Private ReadOnly mAnswer As String
     Public ReadOnly Texts As New List(Of String)
+    Private Shared ReadOnly Answered As New HashSet(Of Form)
 
     Public Sub New(Optional ByVal answer As String = "OK")
         mAnswer = answer
@@ -81,7 +82,7 @@ Public Class MessageBoxes
 
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
         For Each f As Form In Application.OpenForms
-            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso Answered.Add(f) Then
                 For Each c As Control In f.Controls
                     If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = mAnswer Then
                         Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
