@@ -29,9 +29,10 @@ Partial Public Class MainForm
             bFoundEvolverLog = True
 
             ' The process's current drive and directory are set to the scan directory. The drive
-            ' comes from the first character of the path.
+            ' comes from the first character of a path that has one ("C:\..."); a path without a
+            ' drive letter ("/...") has only the directory to set.
             ChDir(gstrScanDirectory)
-            ChDrive(Microsoft.VisualBasic.Left(gstrScanDirectory, 1))
+            If Mid(gstrScanDirectory, 2, 1) = ":" Then ChDrive(Microsoft.VisualBasic.Left(gstrScanDirectory, 1))
         End If
 
 
