@@ -265,7 +265,7 @@ Partial Class frmVFFCat
 		Me.cmdStart.Name = "cmdStart"
 		Me.cmdStart.Size = New System.Drawing.Size(130, 28)
 		Me.cmdStart.TabIndex = 4
-		Me.cmdStart.Text = "&Concatenate sequence"
+		Me.cmdStart.Text = "&Concatenate"
 		Me.ToolTip1.SetToolTip(Me.cmdStart, "Join the 16-bit files start to end of the spec into the output volume")
 		'
 		'cmdStartTwo3D
