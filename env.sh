@@ -7,6 +7,8 @@ export MONO_IOMAP=all
 export LD_LIBRARY_PATH="$ROOT/build/native${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 # The Notepad stand-in (stubs/Notepad), which the programs start by name.
 export PATH="$ROOT/build/Notepad:$PATH"
+# The file manager stand-in (stubs/Explorer), which 018 starts by name as "explorer".
+export PATH="$ROOT/build/Explorer:$PATH"
 
 # prepare_registry DIR: a fresh copy of the shipped settings in DIR (kept where it exists already).
 prepare_registry() {

@@ -263,6 +263,7 @@ Partial Class SpecimenBrowser
         Me.lvVolumes.Name = "lvVolumes"
         Me.lvVolumes.OcxState = CType(resources.GetObject("lvVolumes.OcxState"), System.Windows.Forms.AxHost.State)
         Me.lvVolumes.Size = New System.Drawing.Size(485, 338)
+        Me.lvVolumes.ShowItemToolTips = True
         Me.lvVolumes.TabIndex = 5
         Me.ToolTip.SetToolTip(Me.lvVolumes, "Double click to open image.")
         '
@@ -351,9 +352,6 @@ Partial Class SpecimenBrowser
         Me.panelScanInfo.Controls.Add(Me.lbl_Binning)
         Me.panelScanInfo.Controls.Add(Me.lbl_Resolution)
         Me.panelScanInfo.Controls.Add(Me.lblSystemType)
-        Me.panelScanInfo.Controls.Add(Me.lbl_Time)
-        Me.panelScanInfo.Controls.Add(Me.lblDate)
-        Me.panelScanInfo.Controls.Add(Me.lblObjectPosition)
         Me.panelScanInfo.Controls.Add(Me.lblDetectorPosition)
         Me.panelScanInfo.Controls.Add(Me.lblProtocolName)
         Me.panelScanInfo.Controls.Add(Me.lblAngleOfIncrement)
@@ -361,12 +359,11 @@ Partial Class SpecimenBrowser
         Me.panelScanInfo.Controls.Add(Me.lbl_SystemType)
         Me.panelScanInfo.Controls.Add(Me.lbl_ProtocolName)
         Me.panelScanInfo.Controls.Add(Me.lbl_Date)
+        Me.panelScanInfo.Controls.Add(Me.lbl_Time)
         Me.panelScanInfo.Controls.Add(Me.lbl_KV)
         Me.panelScanInfo.Controls.Add(Me.lblFramesAveraged)
         Me.panelScanInfo.Controls.Add(Me.lblNumberOfViews)
-        Me.panelScanInfo.Controls.Add(Me.lblKV)
         Me.panelScanInfo.Controls.Add(Me.lblResolution)
-        Me.panelScanInfo.Controls.Add(Me.lblBinning)
         Me.panelScanInfo.Controls.Add(Me.lblTime)
         Me.panelScanInfo.Controls.Add(Me.lbl_DetectorSpacing)
         Me.panelScanInfo.Controls.Add(Me.Label1)
@@ -374,8 +371,12 @@ Partial Class SpecimenBrowser
         Me.panelScanInfo.Controls.Add(Me.Label2)
         Me.panelScanInfo.Controls.Add(Me.lbl_BedPosition)
         Me.panelScanInfo.Controls.Add(Me.Label15)
-        Me.panelScanInfo.Controls.Add(Me.lblBedPosition)
         Me.panelScanInfo.Controls.Add(Me.Label3)
+        Me.panelScanInfo.Controls.Add(Me.lblDate)
+        Me.panelScanInfo.Controls.Add(Me.lblObjectPosition)
+        Me.panelScanInfo.Controls.Add(Me.lblKV)
+        Me.panelScanInfo.Controls.Add(Me.lblBinning)
+        Me.panelScanInfo.Controls.Add(Me.lblBedPosition)
         Me.panelScanInfo.Controls.Add(Me.lblExposureTime)
         Me.panelScanInfo.Controls.Add(Me.lblMA)
         Me.panelGE.ForeColor = System.Drawing.SystemColors.ControlText
@@ -415,7 +416,6 @@ Partial Class SpecimenBrowser
         '
         'lblSubjectName
         '
-        Me.lblSubjectName.AutoSize = True
         Me.lblSubjectName.BackColor = System.Drawing.Color.Transparent
         Me.lblSubjectName.Location = New System.Drawing.Point(344, 3)
         Me.lblSubjectName.Name = "lblSubjectName"

@@ -715,8 +715,9 @@ ErrorHandler:
             strExe = regKey.GetValue("ReconInterfaceExe", "")
         End If
         If File.Exists(strExe) = True Then
-            ' The current folder's evolver.log path is passed as the program's argument.
-            Shell(strExe & " " & lblDiskLocation.Text & "\evolver.log", AppWinStyle.NormalFocus)
+            ' The current folder's evolver.log path is passed as the program's argument, joined with
+            ' this machine's separator (where "/" is, a "\" would not survive the argument split).
+            Shell(strExe & " " & lblDiskLocation.Text & Path.DirectorySeparatorChar & "evolver.log", AppWinStyle.NormalFocus)
         Else
             MsgBox("Reconstruction Utility software is not installed on this computer.", MsgBoxStyle.Critical, "Error")
         End If
