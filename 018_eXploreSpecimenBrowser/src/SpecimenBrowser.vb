@@ -792,8 +792,9 @@ ErrorHandler:
         Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", False)
         Dim strExe As String
         If Not regKey Is Nothing Then
-            ' The scan controller is expected as Evolver.exe inside the registered AppPath.
-            strExe = regKey.GetValue("AppPath", "") & "\Evolver.exe"
+            ' The scan controller is expected as Evolver.exe inside the registered AppPath (joined
+            ' with this machine's separator, which Shell's command line keeps).
+            strExe = regKey.GetValue("AppPath", "") & Path.DirectorySeparatorChar & "Evolver.exe"
         End If
         If Not File.Exists(strExe) Then
             MsgBox("Scan Controller software is not installed on this computer.", MsgBoxStyle.Critical, "Error")
