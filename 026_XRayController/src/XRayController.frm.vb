@@ -83,11 +83,11 @@ Partial Friend Class XRayController
 			
 			'Step the Motor Clockwise
 			System.Windows.Forms.Application.DoEvents()
-			evsRotationStageMotionAndSpeed(CW, iMotor, lDistance, FULLSTEP, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
+			XRayMotor.evsRotationStageMotionAndSpeed(XRayMotor.CW, iMotor, lDistance, XRayMotor.FULLSTEP, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
 			System.Windows.Forms.Application.DoEvents()
 			' A nonzero evsMtrDone means the motor is still running. DoEvents keeps the form
 			' responsive so a stop can set mbMotorStopped.
-			Do While (evsMtrDone() <> 0)
+			Do While (XRayMotor.evsMtrDone() <> 0)
 				System.Windows.Forms.Application.DoEvents()
 				Sleep(100)
 			Loop 
@@ -99,9 +99,9 @@ Partial Friend Class XRayController
 			
 			'Step the Motor Counter Clockwise
 			System.Windows.Forms.Application.DoEvents()
-			evsRotationStageMotionAndSpeed(CCW, iMotor, lDistance, FULLSTEP, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
+			XRayMotor.evsRotationStageMotionAndSpeed(XRayMotor.CCW, iMotor, lDistance, XRayMotor.FULLSTEP, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
 			System.Windows.Forms.Application.DoEvents()
-			Do While (evsMtrDone() <> 0)
+			Do While (XRayMotor.evsMtrDone() <> 0)
 				System.Windows.Forms.Application.DoEvents()
 				Sleep(100)
 			Loop 
@@ -158,14 +158,14 @@ ErrHandler:
 			VB6.ShowForm(MessageForm.DefInstance, 0, Me)
 			iMotor = cmbMotor.SelectedIndex
 			System.Windows.Forms.Application.DoEvents()
-			iRetCode = evsCWRotationHome(iMotor)
+			iRetCode = XRayMotor.evsCWRotationHome(iMotor)
 			Call MessageForm.DefInstance.Hide()
 		Else
 			MessageForm.DefInstance.lblMessage.Text = "Please wait while the home position is found."
 			VB6.ShowForm(MessageForm.DefInstance, 0, Me)
 			iMotor = cmbMotor.SelectedIndex
 			System.Windows.Forms.Application.DoEvents()
-			iRetCode = evsLeftLinearHome((iMotor))
+			iRetCode = XRayMotor.evsLeftLinearHome((iMotor))
 			Call MessageForm.DefInstance.Hide()
 		End If
 		
@@ -183,29 +183,29 @@ ErrHandler:
 			iMotor = cmbMotor.SelectedIndex
 			lDistance = CDbl(txtDistance.Text)
 			If OptLinearDirection(0).Checked = True Then
-				iDirection = CW
+				iDirection = XRayMotor.CW
 			Else
-				iDirection = CCW
+				iDirection = XRayMotor.CCW
 			End If
 			' If neither step option is checked, iSteps stays 0.
 			If optStep(0).Checked = True Then
-				iSteps = FULLSTEP
+				iSteps = XRayMotor.FULLSTEP
 			ElseIf optStep(1).Checked = True Then 
-				iSteps = HALFSTEP
+				iSteps = XRayMotor.HALFSTEP
 			End If
 			System.Windows.Forms.Application.DoEvents()
-			Call evsRotationStageMotionAndSpeed(iDirection, iMotor, lDistance, iSteps, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
+			Call XRayMotor.evsRotationStageMotionAndSpeed(iDirection, iMotor, lDistance, iSteps, CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text))
 		Else
 			iMotor = cmbMotor.SelectedIndex
 			lDistance = CDbl(txtDistance.Text)
 			If OptLinearDirection(0).Checked = True Then
-				iDirection = MOTORLEFT
+				iDirection = XRayMotor.MOTORLEFT
 			Else
-				iDirection = MOTORRIGHT
+				iDirection = XRayMotor.MOTORRIGHT
 			End If
 			System.Windows.Forms.Application.DoEvents()
 			' Linear moves always use half steps, whatever step option is selected.
-			Call evsLinearStageMotion((iDirection), iMotor, lDistance, HALFSTEP)
+			Call XRayMotor.evsLinearStageMotion((iDirection), iMotor, lDistance, XRayMotor.HALFSTEP)
 		End If
 		
 		Exit Sub
@@ -225,14 +225,14 @@ ErrHandler:
 			VB6.ShowForm(MessageForm.DefInstance, 0, Me)
 			iMotor = cmbMotor.SelectedIndex
 			System.Windows.Forms.Application.DoEvents()
-			iRetCode = evsCCWRotationHome(iMotor)
+			iRetCode = XRayMotor.evsCCWRotationHome(iMotor)
 			Call MessageForm.DefInstance.Hide()
 		Else
 			MessageForm.DefInstance.lblMessage.Text = "Please wait while the home position is found."
 			VB6.ShowForm(MessageForm.DefInstance, 0, Me)
 			iMotor = cmbMotor.SelectedIndex
 			System.Windows.Forms.Application.DoEvents()
-			iRetCode = evsRightLinearHome(CShort(iMotor))
+			iRetCode = XRayMotor.evsRightLinearHome(CShort(iMotor))
 			Call MessageForm.DefInstance.Hide()
 		End If
 		
@@ -324,12 +324,12 @@ ErrHandler:
 		' Runs until the stop button sets mbStopStress. The flag is only checked while a move is
 		' in progress, and it is cleared on exit so the next test can start.
 		Do While (mbStopStress = False)
-			iDirection = CW
-			iSteps = FULLSTEP
+			iDirection = XRayMotor.CW
+			iSteps = XRayMotor.FULLSTEP
 			System.Windows.Forms.Application.DoEvents()
-			Call evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), iStepTravel, iDirection, iSteps)
+			Call XRayMotor.evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), iStepTravel, iDirection, iSteps)
 			System.Windows.Forms.Application.DoEvents()
-			Do While (evsMtrDone() <> 0)
+			Do While (XRayMotor.evsMtrDone() <> 0)
 				System.Windows.Forms.Application.DoEvents()
 				Sleep(100)
 				If mbStopStress = True Then
@@ -338,11 +338,11 @@ ErrHandler:
 				End If
 			Loop 
 			
-			iDirection = CCW
+			iDirection = XRayMotor.CCW
 			System.Windows.Forms.Application.DoEvents()
-			Call evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), iStepTravel, iDirection, iSteps)
+			Call XRayMotor.evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), iStepTravel, iDirection, iSteps)
 			System.Windows.Forms.Application.DoEvents()
-			Do While (evsMtrDone() <> 0)
+			Do While (XRayMotor.evsMtrDone() <> 0)
 				System.Windows.Forms.Application.DoEvents()
 				Sleep(100)
 				If mbStopStress = True Then
@@ -373,7 +373,7 @@ ErrHandler:
 			
 			'Check the safety door or interlock (on an MS90 the interlock secures the safety door)
 			System.Windows.Forms.Application.DoEvents()
-			If (evsSwDr() = 0) Then
+			If (XRayMotor.evsSwDr() = 0) Then
 				UnHighlightControl(lblSafetyDoor(0))
 				HighlightControl(lblSafetyDoor(1))
 			Else
@@ -384,7 +384,7 @@ ErrHandler:
 			
 			'Check whether the MA or Auto switch has been pressed.  If pressed, pre-set KVp and Current is selected
 			System.Windows.Forms.Application.DoEvents()
-			If (evsSwMaOrAu() = 0) Then
+			If (XRayMotor.evsSwMaOrAu() = 0) Then
 				UnHighlightControl(lblMode(0))
 				HighlightControl(lblMode(1))
 			Else
@@ -394,15 +394,15 @@ ErrHandler:
 			
 			'Check for X-Ray Power by measuring the KVp value
 			System.Windows.Forms.Application.DoEvents()
-			lblKVpStatus.Text = CStr(evsKvMonitor())
+			lblKVpStatus.Text = CStr(XRayMotor.evsKvMonitor())
 			
 			'Check for X-Ray Power by measuring the Current value
 			System.Windows.Forms.Application.DoEvents()
-			lblUAStatus.Text = CStr(evsMaMonitor())
+			lblUAStatus.Text = CStr(XRayMotor.evsMaMonitor())
 			
 			'Check for X-Ray Power by sensing whether the X-Ray tube is turned on or off.
 			System.Windows.Forms.Application.DoEvents()
-			If (evsSwMxrayOn() = 0) Then
+			If (XRayMotor.evsSwMxrayOn() = 0) Then
 				HighlightControl(lblXRayStatus(0))
 				UnHighlightControl(lblXRayStatus(1))
 			Else
@@ -415,7 +415,7 @@ ErrHandler:
 		'Check the limit switches only if the motor controls are shown.
 		If Strings.Left(cmdShowMotorControls.Text, 4) = "Hide" Then
 			System.Windows.Forms.Application.DoEvents()
-			If (evsMtrChkLftLmt() = 1) Then
+			If (XRayMotor.evsMtrChkLftLmt() = 1) Then
 				lblLimitSwitchLeft.Text = "Left (CW) is On"
 				HighlightControl(lblLimitSwitchLeft)
 			Else
@@ -424,7 +424,7 @@ ErrHandler:
 			End If
 			
 			System.Windows.Forms.Application.DoEvents()
-			If (evsMtrChkRgtLmt() = 1) Then
+			If (XRayMotor.evsMtrChkRgtLmt() = 1) Then
 				lblLimitSwitchRight.Text = "Right (CCW) is On"
 				HighlightControl(lblLimitSwitchRight)
 			Else
@@ -435,7 +435,7 @@ ErrHandler:
 		
 		'Check the motor status
 		System.Windows.Forms.Application.DoEvents()
-		If (evsMtrDone() = 0) Then
+		If (XRayMotor.evsMtrDone() = 0) Then
 			lblMotorStatus.Text = "Idle"
 			UnHighlightControl(lblMotorStatus)
 		Else
@@ -476,28 +476,28 @@ ErrHandler:
 		MessageForm.DefInstance.lblMessage.Text = "Initializing the X-Ray controller"
 		VB6.ShowForm(MessageForm.DefInstance, 0, Me)
 		System.Windows.Forms.Application.DoEvents()
-		ret = evsConnectXray()
+		ret = XRayMotor.evsConnectXray()
 		gbInitialized = True
 		
 		' -101 means the tube file is missing and -102 that it is corrupt. Both close the link and
 		' end the program.
 		If ret = -101 Then
-			Call evsCloseComm()
+			Call XRayMotor.evsCloseComm()
 			MsgBox("The X-Ray tube file could not be found." & vbCrLf & "The application will now terminate.", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
 			Me.Close()
 			Exit Sub
 		ElseIf ret = -102 Then
-			Call evsCloseComm()
+			Call XRayMotor.evsCloseComm()
 			MsgBox("The X-Ray tube file is corrupt." & vbCrLf & "The application will now terminate.", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
 			Me.Close()
 			Exit Sub
 		End If
 		
 		'Check the communication port
-		lRet = evsCheckSerialPort
+		lRet = XRayMotor.evsCheckSerialPort
 		' Any nonzero result is treated as a failed controller link.
 		If lRet Then
-			Call evsCloseComm()
+			Call XRayMotor.evsCloseComm()
 			MsgBox("The X-Ray / Motor Controller could not be initialized." & vbCrLf & "The application will now terminate.", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
 			Me.Close()
 			Exit Sub
@@ -511,7 +511,7 @@ ErrHandler:
 				Exit Sub
 			End If
 			System.Windows.Forms.Application.DoEvents()
-			ret = evsConnectXray()
+			ret = XRayMotor.evsConnectXray()
 		Loop 
 		
 		System.Windows.Forms.Application.DoEvents()
@@ -520,20 +520,20 @@ ErrHandler:
 		bXRayIsOn = False
 		
 		'Initialize the global variables
-		miPreviousProgrammedKv = evsGetMinKv()
-		miPreviousProgrammedMa = evsGetMinMa()
+		miPreviousProgrammedKv = XRayMotor.evsGetMinKv()
+		miPreviousProgrammedMa = XRayMotor.evsGetMinMa()
 		
 		mlPowerAdjustmentCounterKv = 0
 		mlPowerAdjustmentCounterMa = 0
 		
 		'SETTING THE MIN TO MAX KvP TO BE DISPLAYED IN THE COMBOBOX
-		For iKVP = evsGetMinKv() To evsGetMaxKv() Step 5
+		For iKVP = XRayMotor.evsGetMinKv() To XRayMotor.evsGetMaxKv() Step 5
 			cmbKVp.Items.Add(CStr(iKVP))
 			cmbKVp.SelectedIndex = 0
 		Next iKVP
 		
 		'SETTING THE MIN TO MAX CURRENT(uA) TO BE DISPLAYED IN THE COMBOBOX
-		For iUA = evsGetMinMa() To evsGetMaxMa() Step 10
+		For iUA = XRayMotor.evsGetMinMa() To XRayMotor.evsGetMaxMa() Step 10
 			cmbUA.Items.Add(CStr(iUA))
 			cmbUA.SelectedIndex = 0
 		Next iUA
@@ -570,7 +570,7 @@ ErrHandler:
 		cmbMotor.SelectedIndex = 0
 		
 		System.Windows.Forms.Application.DoEvents()
-		evsChangeMot((CShort(CStr(cmbMotor.SelectedIndex))))
+		XRayMotor.evsChangeMot((CShort(CStr(cmbMotor.SelectedIndex))))
 		
 		'SET SCREEN SETTING FOR A STEP MOTOR (RIGHT)((LEFT))
 		OptDirection(0).Checked = True
@@ -585,10 +585,10 @@ ErrHandler:
 		chkLimitRight.CheckState = System.Windows.Forms.CheckState.Checked
 		
 		System.Windows.Forms.Application.DoEvents()
-		evsMtrLftLmtEnable()
+		XRayMotor.evsMtrLftLmtEnable()
 		
 		System.Windows.Forms.Application.DoEvents()
-		evsMtrRgtLmtEnable()
+		XRayMotor.evsMtrRgtLmtEnable()
 		
 		'SET SCREEN SETTING FOR HOW MANY STEPS YOU WANT THE MOTOR TO GO
 		txtStepTravel.Text = CStr(3000)
