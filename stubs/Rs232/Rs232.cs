@@ -203,8 +203,14 @@ public class Rs232
     private int ReadPseudoTerminal(byte[] buffer)
     {
         PollFd[] fds = { new PollFd { fd = ptyFd, events = POLLIN } };
-        if (poll(fds, 1, 100) <= 0 || (fds[0].revents & POLLIN) == 0)
+        if (poll(fds, 1, 100) <= 0)
             return 0;
+        if ((fds[0].revents & POLLIN) == 0)
+        {
+            // The far end is gone (hang-up): wait for it rather than spin.
+            Thread.Sleep(100);
+            return 0;
+        }
         return (int)read(ptyFd, buffer, (IntPtr)buffer.Length).ToInt64();
     }
 }
