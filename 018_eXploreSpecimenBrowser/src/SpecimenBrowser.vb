@@ -603,6 +603,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub UpdateVolumeView(ByVal strPath As String)
         Dim fso As Object
+        Dim oFolder As Object
         Dim oFile As Object
         Dim strTip As String
         If lvVolumes.InvokeRequired Then
@@ -616,7 +617,8 @@ ErrorHandler:
             m_FileWatcher.EnableRaisingEvents = False
             Exit Sub
         End If
-        For Each oFile In fso.GetFolder(strPath).Files
+        oFolder = fso.GetFolder(strPath)
+        For Each oFile In oFolder.Files
             If LCase(fso.GetExtensionName(oFile.Name)) = "vff" Then
                 lvVolumes.ListItems.Add(, oFile.Path, oFile.Name)
                 If ReadVFFHeader.ReadTheVFFHeader(m_VFF_Header, oFile.Path) = 0 Then
@@ -627,7 +629,7 @@ ErrorHandler:
                 End If
             End If
         Next
-        m_FileWatcher.Path = strPath
+        m_FileWatcher.Path = oFolder.Path
         m_FileWatcher.EnableRaisingEvents = True
     End Sub
 
