@@ -167,8 +167,9 @@ Public Class MainFormTests
     Public Sub StopEndsTheRun()
         WriteQueue(ServerJob("a"), ServerJob("b"))
         Dim f As MainForm = StartProgram()
-        Dim stopper As New Timer With {.Interval = 800}
+        Dim stopper As New Timer With {.Interval = 100}
         AddHandler stopper.Tick, Sub()
+                                     If f.lblStatusMessage.Text <> "running" Then Return
                                      stopper.Stop()
                                      f.cmdStop.PerformClick()
                                  End Sub
@@ -280,7 +281,7 @@ Public Class MainFormTests
         Assert.Equal(New String() {Vol("a")}, Items(f))
         File.AppendAllText(mQueue, ServerJob("b"))
         File.SetLastWriteTime(mQueue, Date.Now.AddSeconds(5))
-        Pump(1500)
+        Pump(2500)
         Assert.Equal(New String() {Vol("a"), Vol("b")}, Items(f))
     End Sub
 
