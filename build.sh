@@ -3,15 +3,15 @@
 set -e
 cd "$(dirname "$0")"
 source ./env.sh
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v gcc >/dev/null || ! command -v socat >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v gcc >/dev/null || ! command -v socat >/dev/null || [ ! -e /usr/include/X11/Xlib.h ]; then
   export DEBIAN_FRONTEND=noninteractive
-  apt-get update -qq && apt-get install -y -qq mono-complete xvfb xauth gcc socat >/dev/null
+  apt-get update -qq && apt-get install -y -qq mono-complete xvfb xauth gcc socat libx11-dev >/dev/null
 fi
 # Native stand-ins: stubs/native/NAME.c -> build/native/libNAME.so
 mkdir -p build/native
 for c in stubs/native/*.c; do
   [ -e "$c" ] || continue
-  gcc -shared -fPIC -O2 -o "build/native/lib$(basename "$c" .c).so" "$c"
+  gcc -shared -fPIC -O2 -o "build/native/lib$(basename "$c" .c).so" "$c" $([ "$c" = stubs/native/user32.c ] && echo -lX11)
 done
 ln -sf libkernel32.so build/native/libKernel32.so   # Lib "Kernel32.dll" (file names are case-sensitive here)
 dotnet build Suite.slnx -nologo -v q -clp:ErrorsOnly

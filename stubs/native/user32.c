@@ -3,14 +3,19 @@
  * GetDesktopWindow gives the desktop's handle and GetWindowRect its real size (the X display's,
  * read through libX11 when there is a display); RegisterWindowMessageA one id (0xC000-0xFFFF) per
  * message name, the same in every program; SystemParametersInfoA keeps the screen saver's
- * on/off flag; SetWindowPos, PostMessageA and SendMessageA go through without effect.
- * Built by build.sh to build/native/libuser32.so. */
+ * on/off flag; PostMessageA to HWND_BROADCAST reaches every program's forms (an X11 ClientMessage
+ * "_SWF_PostMessageAtom" to each form's client window, which Mono's WinForms hands to its WndProc); other
+ * PostMessageA, SetWindowPos and SendMessageA go through without effect.
+ * Built by build.sh (linked with libX11) to build/native/libuser32.so. */
 #include <ctype.h>
 #include <dlfcn.h>
 #include <stdint.h>
 #include <stddef.h>
+#include <string.h>
+#include <X11/Xlib.h>
 
 #define DESKTOP 0x10010
+#define HWND_BROADCAST 0xFFFF
 #define SPI_GETSCREENSAVEACTIVE 16
 #define SPI_SETSCREENSAVEACTIVE 17
 
@@ -77,8 +82,43 @@ int32_t RegisterWindowMessageA(const char *lpString)
     return 0xC000 + (int32_t)(h % 0x4000);
 }
 
+/* A form's client window, which is its Handle in Mono's WinForms: the child of a top-level window that
+ * carries WM_PROTOCOLS, under the root or in a window manager's frame (depth 2). */
+static void post_to_forms(Display *d, Window w, int depth, XEvent *e)
+{
+    Window root, parent, *children = NULL;
+    Atom *protocols = NULL;
+    unsigned int n, i;
+    int count;
+    if (!XQueryTree(d, w, &root, &parent, &children, &n)) return;
+    if (depth > 0 && XGetWMProtocols(d, w, &protocols, &count)) {
+        if (n > 0) {
+            e->xclient.window = children[0];
+            e->xclient.data.l[0] = (long)children[0];
+            XSendEvent(d, children[0], False, NoEventMask, e);
+        }
+        XFree(protocols);
+    } else if (depth < 2) {
+        for (i = 0; i < n; i++) post_to_forms(d, children[i], depth + 1, e);
+    }
+    if (children) XFree(children);
+}
+
+/* A broadcast: a ClientMessage "_SWF_PostMessageAtom" {window, Msg, wParam, lParam} to every form. */
 int32_t PostMessageA(void *hWnd, int32_t Msg, int32_t wParam, int32_t lParam)
 {
+    Display *d;
+    XEvent e;
+    if ((int32_t)(intptr_t)hWnd != HWND_BROADCAST || !(d = XOpenDisplay(NULL))) return 1;
+    memset(&e, 0, sizeof e);
+    e.xclient.type = ClientMessage;
+    e.xclient.message_type = XInternAtom(d, "_SWF_PostMessageAtom", False);
+    e.xclient.format = 32;
+    e.xclient.data.l[1] = Msg;
+    e.xclient.data.l[2] = wParam;
+    e.xclient.data.l[3] = lParam;
+    post_to_forms(d, DefaultRootWindow(d), 0, &e);
+    XCloseDisplay(d);
     return 1;
 }
 
