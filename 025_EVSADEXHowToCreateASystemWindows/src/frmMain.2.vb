@@ -26,6 +26,19 @@ Partial Public Class frmMain
 #End Region
 	Public Sub New()
 		MyBase.New()
+		If m_vb6FormDefInstance Is Nothing Then
+			If m_InitializingDefInstance Then
+				m_vb6FormDefInstance = Me
+			Else
+				Try
+					'For the start-up form, the first instance created is the default instance.
+					If System.Reflection.Assembly.GetExecutingAssembly.EntryPoint.DeclaringType Is Me.GetType Then
+						m_vb6FormDefInstance = Me
+					End If
+				Catch
+				End Try
+			End If
+		End If
 
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()

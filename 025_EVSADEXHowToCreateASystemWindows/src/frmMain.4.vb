@@ -9,13 +9,6 @@ Imports System.Diagnostics
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Functions exported by the image acquisition DLL
-    Private Declare Function CreateImageAcquisitionDLL Lib "ImageAcquisitionDLL.dll" () As Integer
-    Private Declare Sub DestroyImageAcquisitionDLL Lib "ImageAcquisitionDLL.dll" (ByVal objptr As Integer)
-    Private Declare Function InitializeImageAcquisitionDLL Lib "ImageAcquisitionDLL.dll" (ByVal objptr As Integer, ByVal binning As Integer) As Short
-    Private Declare Function StartImageAcquisitionDLL Lib "ImageAcquisitionDLL.dll" (ByVal objptr As Integer) As Short
-    Private Declare Function StopImageAcquisitionDLL Lib "ImageAcquisitionDLL.dll" (ByVal objptr As Integer) As Short
-
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         '*** Generated in VS2005 with minor tweaks ***
