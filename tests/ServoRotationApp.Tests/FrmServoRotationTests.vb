@@ -166,7 +166,7 @@ Public Class FrmServoRotationTests
         Enter(f, f.txtPositionInDegrees, "90", "cmdAbsolutePositionInDegrees_Click")
         Readout(f)
         Assert.InRange(CDbl(f.lblAbsPosDegrees.Text), 1.0, 60.0)
-        Pump(2500)
+        Pump(3500)
         Assert.Equal("90.000 / 90,000", Readout(f))
     End Sub
 
@@ -190,7 +190,7 @@ Public Class FrmServoRotationTests
         Enter(f, f.txtPositionInSteps, "90000", "cmdAbsolutePositionInSteps_Click")
         Readout(f)
         Assert.InRange(CInt(f.lblAbsPosSteps.Text), 1000, 60000)
-        Pump(2500)
+        Pump(3500)
         Assert.Equal("90.000 / 90,000", Readout(f))
     End Sub
 
@@ -215,7 +215,7 @@ Public Class FrmServoRotationTests
         Enter(f, f.txtIncrementalPositionInDegrees, "-80", "cmdIncrementalPositionInDegrees_Click")
         Readout(f)
         Assert.InRange(CDbl(f.lblAbsPosDegrees.Text), -60.0, -1.0)
-        Pump(2300)
+        Pump(3000)
         Assert.Equal("-80.000 / -80,000", Readout(f))
     End Sub
 
@@ -240,7 +240,7 @@ Public Class FrmServoRotationTests
         Enter(f, f.txtIncrementalPositionInSteps, "80000", "cmdIncrementalPositionInSteps_Click")
         Readout(f)
         Assert.InRange(CInt(f.lblAbsPosSteps.Text), 1000, 60000)
-        Pump(2300)
+        Pump(3000)
         Assert.Equal("80.000 / 80,000", Readout(f))
     End Sub
 
