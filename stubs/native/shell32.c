@@ -18,17 +18,19 @@ static void *reap(void *arg)
     return NULL;
 }
 
-/* The opener, when one is on the PATH. */
+/* The opener, when one is on the PATH (its file then in opener). */
+static char opener[4200];
+
 static int have_opener(void)
 {
     const char *path = getenv("PATH");
-    char dir[4096], file[4200];
+    char dir[4096];
     const char *p = path, *e;
     while (p && *p) {
         e = strchr(p, ':');
         snprintf(dir, sizeof dir, "%.*s", (int)(e ? e - p : (long)strlen(p)), p);
-        snprintf(file, sizeof file, "%s/xdg-open", *dir ? dir : ".");
-        if (access(file, X_OK) == 0) return 1;
+        snprintf(opener, sizeof opener, "%s/xdg-open", *dir ? dir : ".");
+        if (access(opener, X_OK) == 0) return 1;
         p = e ? e + 1 : NULL;
     }
     return 0;
@@ -41,12 +43,12 @@ int32_t ShellExecuteA(int32_t hwnd, const char *lpOperation, const char *lpFile,
     pid_t pid = -1;
     pthread_t t;
     if (!*file || access(file, F_OK) != 0) { free(file); return SE_ERR_FNF; }
-    cmd = malloc(strlen(file) + strlen(lpParameters ? lpParameters : "") + 16);
+    cmd = malloc(strlen(file) + strlen(lpParameters ? lpParameters : "") + sizeof opener + 16);
     if (ends_with_exe(file)) {
         sprintf(cmd, "\"%s\" %s", file, lpParameters ? lpParameters : "");
         pid = suite_spawn(cmd, lpDirectory);
     } else if (have_opener()) {
-        sprintf(cmd, "xdg-open \"%s\"", file);
+        sprintf(cmd, "\"%s\" \"%s\"", opener, file);
         pid = suite_spawn(cmd, lpDirectory);
     }
     if (pid > 0 && pthread_create(&t, NULL, reap, (void *)(intptr_t)pid) == 0) pthread_detach(t);
