@@ -48,6 +48,25 @@ Public Module EvolverDriver
         End Using
     End Function
 
+    ' Sets a value under HKLM\SOFTWARE\GEMS\<key>, named as the program names its keys (Mono keeps
+    ' one cached copy of a key per name), and gives back the old one (Nothing when absent).
+    Public Function SetKey(ByVal key As String, ByVal name As String, ByVal value As Object) As Object
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\" & key)
+            SetKey = k.GetValue(name)
+            If value Is Nothing Then
+                k.DeleteValue(name, False)
+            Else
+                k.SetValue(name, value)
+            End If
+        End Using
+    End Function
+
+    Public Function GetKey(ByVal key As String, ByVal name As String) As Object
+        Using k As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\" & key)
+            Return k.GetValue(name)
+        End Using
+    End Function
+
     ' A value under HKLM\SOFTWARE\GEMS\<key> as the registry files hold it (values a child process
     ' wrote, which this process's registry cache doesn't see).
     Public Function GemsOnDisk(ByVal key As String, ByVal name As String) As String

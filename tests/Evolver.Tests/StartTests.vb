@@ -11,7 +11,7 @@ Public Class StartTests
     Private ReadOnly mData As String = Path.Combine(Path.GetTempPath(), "evstart" & Guid.NewGuid().ToString("N"))
 
     Private Sub SetValue(ByVal key As String, ByVal name As String, ByVal value As Object)
-        mSaved.Add(New Object() {key, name, SetGems(key, name, value)})
+        mSaved.Add(New Object() {key, name, SetKey(key, name, value)})
     End Sub
 
     Public Sub New()
@@ -23,7 +23,7 @@ Public Class StartTests
             f.Dispose()
         Next
         For i As Integer = mSaved.Count - 1 To 0 Step -1
-            SetGems(CStr(mSaved(i)(0)), CStr(mSaved(i)(1)), mSaved(i)(2))
+            SetKey(CStr(mSaved(i)(0)), CStr(mSaved(i)(1)), mSaved(i)(2))
         Next
         Directory.Delete(mData, True)
     End Sub
@@ -45,7 +45,7 @@ Public Class StartTests
         End Using
         Assert.Equal(mData, gstrDataPath)
         Assert.Equal(mData & "\Protocols", gstrProtocolPath)
-        Assert.Equal(Application.StartupPath, CStr(GetGems("Evolver", "AppPath")))
+        Assert.Equal(Application.StartupPath, CStr(GetKey("Evolver", "AppPath")))
         Assert.Equal(ScannerType.MS_8, CInt(gTypeOfScanner))
         Assert.Equal(ScannerType.KEVEX, gTypeOfXRayGenerator)
         Assert.Equal(ScannerType.CAMERA_8M, CInt(gCameraType))
@@ -70,7 +70,7 @@ Public Class StartTests
             Assert.True(f.IsDisposed)
         End Using
         Assert.True(CLng(freeShown) > 0)
-        Assert.Equal(mData & "\gone", CStr(GetGems("Evolver", "DataPath")))
+        Assert.Equal(mData & "\gone", CStr(GetKey("Evolver", "DataPath")))
     End Sub
 
     ' Rule: the data drive's free space is shown in MB; a drive showing none is refused, another
