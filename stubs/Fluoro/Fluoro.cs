@@ -1,4 +1,4 @@
-// Stands in for the fluoroscopy program (live X-ray images) that 026 and 017 start from the registry's
+// Stands in for the fluoroscopy program (live X-ray images) that 026 starts from the registry's
 // HKLM\SOFTWARE\GEMS\Acquisition FluoroExe: no camera here, it shows the parameters it was started with
 // (FluoroParams: exposure ms, bin factor, then the other fields as the caller wrote them) until closed.
 using System;
