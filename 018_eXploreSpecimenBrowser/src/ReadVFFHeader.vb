@@ -57,7 +57,8 @@ Module ReadVFFHeader
 	
 	''' <summary>
 	''' Returns -1 if the file cannot be opened, else 0. The first pass reads only the rank, because
-	''' origin and size parsing depend on it wherever it appears.
+	''' origin and size parsing depend on it wherever it appears. Each pass reads to the form feed
+	''' line that ends the header, or to the end of a file that has none.
 	''' </summary>
 	Public Function ReadTheVFFHeader(ByRef vffFileHeader As VFFHeader, ByRef strFileName As String) As Integer
 		Dim strBuffer As String
@@ -98,7 +99,7 @@ Module ReadVFFHeader
 			ElseIf InStr(1, LCase(strBuffer), "rank=3", 1) > 0 Then 
 				vffFileHeader.iRank = 3
 			End If
-		Loop Until Asc(strBuffer) = 12
+		Loop Until Asc(strBuffer) = 12 Or objTextStream.AtEndOfStream
 		
 		strBuffer = ""
 		objTextStream.Close()
@@ -197,7 +198,7 @@ Module ReadVFFHeader
 						If Len(Trim(strValue)) > 0 Then vffFileHeader.strOther = vffFileHeader.strOther & strName & ": " & vbTab & strValue & vbNewLine
 				End Select
 			End If
-		Loop Until Asc(strBuffer) = 12
+		Loop Until Asc(strBuffer) = 12 Or objTextStream.AtEndOfStream
 		
 		objTextStream.Close()
 		
