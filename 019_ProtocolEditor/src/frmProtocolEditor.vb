@@ -663,19 +663,21 @@ Public Class frmProtocolEditor
                 Call CalculatePixelSize()
             ElseIf sender.Name = txtDivider.Name Then
                 m_protocolFile.Divider = CInt(txtDivider.Text)
-            ElseIf sender.Name = txtScansRequired.Name Then
-                ' Reading Value takes the typed text, kept within Minimum and Maximum.
-                m_protocolFile.BedNumPos = CInt(txtScansRequired.Value)
-            ElseIf sender.Name = txtFOVRequired.Name Then
-                ' The scans that cover the field of view; setting them shows the FOV they give.
-                Dim iScans As Integer = CInt(Math.Ceiling(CDbl(txtFOVRequired.Text) / m_dBedMovement))
+            ElseIf (sender.Name = txtScansRequired.Name) Or (sender.Name = txtFOVRequired.Name) Then
+                ' A field of view is met by the scans that cover it; the FOV shown is then theirs.
+                Dim iScans As Integer
+                If sender.Name = txtScansRequired.Name Then
+                    iScans = CInt(txtScansRequired.Text)
+                Else
+                    iScans = CInt(Math.Ceiling(CDbl(txtFOVRequired.Text) / m_dBedMovement))
+                End If
                 If (iScans < txtScansRequired.Minimum) Or (iScans > txtScansRequired.Maximum) Then
                     Throw New Exception("The number of scans required must be between " & CStr(txtScansRequired.Minimum) & " and " & CStr(txtScansRequired.Maximum) & ".")
                 End If
                 txtScansRequired.Value = iScans
-                txtFOVRequired.Text = (CDbl(txtScansRequired.Value) * m_dBedMovement).ToString("#.######")
+                txtFOVRequired.Text = (iScans * m_dBedMovement).ToString("#.######")
+                TextFieldOkay(txtFOVRequired)
                 m_protocolFile.BedNumPos = iScans
-                TextFieldOkay(sender)
             End If
         Catch ex As Exception
             TextFieldError(sender, ex.Message)
