@@ -223,8 +223,8 @@ Partial Public Class MainForm
         ' Mirroring applies only to multi-scan sessions. Each call attaches another Changed
         ' handler, so call this once per watcher.
         If gEvolverLog.iNumberOfScans > 1 Then
-            'set the directory to be watched.
-            gWatcher.Path = gstrScanDirectory & "\Volumes"
+            'set the directory to be watched (as a full path: the watcher takes no "\" for "/").
+            gWatcher.Path = gFileSystem.GetAbsolutePathName(gstrScanDirectory & "\Volumes")
 
             ' Watch for changes in LastWrite times.
             gWatcher.Filter = "SubVolumeCoordinates"

@@ -9,6 +9,15 @@ Partial Public Class MainForm
 	Private Const SW_SHOWNORMAL As Integer = 1
 
 	''' <summary>
+	''' Closing the form validates its children here (Mono's Form does so on close); only the
+	''' enabled ones take part, as on Windows, where the empty origin and size boxes of a disabled
+	''' panel are never validated and so never keep the program from quitting.
+	''' </summary>
+	Public Overrides Function ValidateChildren() As Boolean
+		Return MyBase.ValidateChildren(ValidationConstraints.Selectable Or ValidationConstraints.Enabled)
+	End Function
+
+	''' <summary>
 	''' Reconstructs the loaded, corrected scan into its Volumes folder through ReconstructVolume: as
 	''' the mini volume (mini_vol.vff) while "Mini volume" is checked, else under the name asked for
 	''' with EnterVolumeName. A multi-bed scan first asks through ReconStitchForm which beds to
