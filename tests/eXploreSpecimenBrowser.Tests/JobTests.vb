@@ -220,11 +220,13 @@ Public Class JobTests
         Assert.Same(Browser.panelGE, Browser.btnNewScan.Parent)
     End Sub
 
-    ' A copy of sleep at file, running (its process is named by the file).
+    ' A copy of sleep at file, running (its process is named by the file once it has started it).
     Friend Shared Function RunAs(ByVal file As String) As Process
         IO.File.Copy("/bin/sleep", file)
         Process.Start("chmod", "+x """ & file & """").WaitForExit()
-        Return Process.Start(file, "60")
+        RunAs = Process.Start(file, "60")
+        Dim pid As Integer = RunAs.Id
+        WaitFor(Function() IO.File.ReadAllText("/proc/" & pid & "/cmdline").StartsWith(file))
     End Function
 End Class
 
