@@ -104,7 +104,7 @@ Public MustInherit Class EditorFixture
         For i As Integer = mSaved.Count - 1 To 0 Step -1
             SetValue(CStr(mSaved(i)(0)), CStr(mSaved(i)(1)), mSaved(i)(2))
         Next
-        Directory.Delete(ProtocolDir, True)
+        If Directory.Exists(ProtocolDir) Then Directory.Delete(ProtocolDir, True)
     End Sub
 End Class
 
