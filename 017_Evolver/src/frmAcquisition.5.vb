@@ -93,6 +93,9 @@ Partial Friend Class frmAcquisition
         EVS_FGT_Camera.AL_MoveMagToPosition(EVS_FGT_Camera.protocolObjectPosition)
 
         'Save the value to resume the scan
+        ' Opened again: SaveStateToRegistry closed the autoloader's own handle of this key, and
+        ' Mono's registry then refuses the handles still open on it.
+        objAutoloaderRegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
         objAutoloaderRegistryKey.SetValue("FGT_ResumeScan", "True")
         ' This closes only the key opened last; the flag above goes into that same key.
         objAutoloaderRegistryKey.Close()
@@ -258,11 +261,11 @@ Partial Friend Class frmAcquisition
                     If EVS_FGT_Camera.protocolBedNumPos > 1 Then
                         astrCommandLine(0) += "\" & "1" & "\"
                     End If
-                    astrCommandLine(0) += "\Evolver.log"
+                    astrCommandLine(0) += "\evolver.log"
                     gLogging.Write("130070: Evolver.log file = " & astrCommandLine(0), LoggingClass.eLoggingInfo.Trace)
                     objReconInterfaceFileInfo = New IO.FileInfo(astrCommandLine(0))
                     If Not objReconInterfaceFileInfo.Exists Then
-                        astrCommandLine(0) = gstrDataPath & "\" & gstrSubjectID & "\" & gstrScanNumber & "\..\Evolver.log"
+                        astrCommandLine(0) = gstrDataPath & "\" & gstrSubjectID & "\" & gstrScanNumber & "\..\evolver.log"
                         gLogging.Write("Launching this data in Recon Interface: " & astrCommandLine(0), LoggingClass.eLoggingInfo.Trace)
                         objReconInterfaceFileInfo = New IO.FileInfo(astrCommandLine(0))
                         If Not objReconInterfaceFileInfo.Exists Then

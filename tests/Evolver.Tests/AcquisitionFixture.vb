@@ -7,9 +7,12 @@ Imports Evolver
 Friend Class AcquisitionFixture
     Implements IDisposable
 
-    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "evacq" & Guid.NewGuid().ToString("N"))
+    ' The temporary folder: a child run (see EvolverDriver.RunInChild) takes the one its parent names.
+    Public ReadOnly Root As String = If(Environment.GetEnvironmentVariable("EVOLVER_TESTS_ROOT"), Path.Combine(Path.GetTempPath(), "evacq" & Guid.NewGuid().ToString("N")))
     Public ReadOnly Data As String = Path.Combine(Root, "Data")
     Public ReadOnly Install As String = Path.Combine(Root, "install")
+    ' install/ of this checkout (the tests are built to build/Evolver.Tests/).
+    Public Shared ReadOnly Shipped As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(AcquisitionFixture).Assembly.Location), "..", "..", "install"))
     Private ReadOnly mSaved As New List(Of Object())
 
     Public Const TestProtocol As String =
@@ -19,12 +22,11 @@ Friend Class AcquisitionFixture
         "BRIGHTS=yes" & vbCrLf & "TRIGGER=internal" & vbCrLf & "CONTINUOUS=false" & vbCrLf
 
     Public Sub New()
-        Dim shipped As String = CStr(GetKey("Acquisition", "InstallPath"))
         For Each folder As String In New String() {"Parameters", "Motors", "Protocols"}
             Directory.CreateDirectory(Path.Combine(Install, folder))
         Next
         For Each folder As String In New String() {"Parameters", "Motors"}
-            For Each f As String In Directory.GetFiles(Path.Combine(shipped, folder))
+            For Each f As String In Directory.GetFiles(Path.Combine(Shipped, folder))
                 File.Copy(f, Path.Combine(Install, folder, Path.GetFileName(f)))
             Next
         Next
