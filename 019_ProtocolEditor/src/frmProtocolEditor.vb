@@ -419,6 +419,7 @@ Public Class frmProtocolEditor
         ElseIf (m_protocolFile.Trigger = TriggerMode.BreathHold) Then
             ' NON - Existant
         End If
+        txtDivider.Text = CStr(m_protocolFile.Divider)
 
         txtObjectPosition.Text = CStr(m_protocolFile.ObjectPosition)
 

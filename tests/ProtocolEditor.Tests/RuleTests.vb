@@ -27,6 +27,16 @@ Public Class RuleTests
         Assert.Equal(kept, Saved("Standard", key))
     End Sub
 
+    ' Every field shows the chosen protocol's value, the trigger divider included.
+    <Fact>
+    Public Sub ChosenProtocolShowsItsDivider()
+        File.WriteAllText(ProtocolFile("High_Res"), File.ReadAllText(ProtocolFile("High_Res")).Replace("DIVIDER=1", "DIVIDER=3"))
+        Dim f As frmProtocolEditor = StartEditor("RS80")
+        Assert.Equal("1", f.txtDivider.Text)
+        f.cmbProtocol.SelectedIndex = f.cmbProtocol.FindStringExact("High_Res")
+        Assert.Equal("3", f.txtDivider.Text)
+    End Sub
+
     ' The exposure time must lie between the minimum and maximum of the bin mode (1600 to 60000 ms
     ' in 2 x 2 on the Locus SP); the maximum check does not clear a minimum error.
     <Theory>
