@@ -440,7 +440,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label13.Location = New System.Drawing.Point(256, 48)
 		Me.Label13.Name = "Label13"
-		Me.Label13.Size = New System.Drawing.Size(120, 16)
+		Me.Label13.Size = New System.Drawing.Size(60, 16)
 		Me.Label13.TabIndex = 4
 		Me.Label13.Text = "kVp"
 		'
@@ -464,7 +464,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label8.Location = New System.Drawing.Point(256, 74)
 		Me.Label8.Name = "Label8"
-		Me.Label8.Size = New System.Drawing.Size(120, 16)
+		Me.Label8.Size = New System.Drawing.Size(60, 16)
 		Me.Label8.TabIndex = 7
 		Me.Label8.Text = "uA"
 		'
@@ -488,7 +488,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label6.Location = New System.Drawing.Point(256, 100)
 		Me.Label6.Name = "Label6"
-		Me.Label6.Size = New System.Drawing.Size(120, 16)
+		Me.Label6.Size = New System.Drawing.Size(60, 16)
 		Me.Label6.TabIndex = 10
 		Me.Label6.Text = "ms"
 		'
@@ -599,7 +599,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label3.Location = New System.Drawing.Point(256, 30)
 		Me.Label3.Name = "Label3"
-		Me.Label3.Size = New System.Drawing.Size(120, 16)
+		Me.Label3.Size = New System.Drawing.Size(60, 16)
 		Me.Label3.TabIndex = 3
 		Me.Label3.Text = "degrees"
 		'
@@ -623,7 +623,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label4.Location = New System.Drawing.Point(256, 54)
 		Me.Label4.Name = "Label4"
-		Me.Label4.Size = New System.Drawing.Size(120, 16)
+		Me.Label4.Size = New System.Drawing.Size(60, 16)
 		Me.Label4.TabIndex = 6
 		Me.Label4.Text = "frames"
 		'
@@ -647,7 +647,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label33.Location = New System.Drawing.Point(256, 78)
 		Me.Label33.Name = "Label33"
-		Me.Label33.Size = New System.Drawing.Size(120, 16)
+		Me.Label33.Size = New System.Drawing.Size(60, 16)
 		Me.Label33.TabIndex = 9
 		Me.Label33.Text = "uA"
 		'
@@ -671,7 +671,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label34.Location = New System.Drawing.Point(256, 102)
 		Me.Label34.Name = "Label34"
-		Me.Label34.Size = New System.Drawing.Size(120, 16)
+		Me.Label34.Size = New System.Drawing.Size(60, 16)
 		Me.Label34.TabIndex = 12
 		Me.Label34.Text = "uA"
 		'
@@ -768,7 +768,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.lblObjectPositionMM.Location = New System.Drawing.Point(256, 224)
 		Me.lblObjectPositionMM.Name = "lblObjectPositionMM"
-		Me.lblObjectPositionMM.Size = New System.Drawing.Size(120, 16)
+		Me.lblObjectPositionMM.Size = New System.Drawing.Size(60, 16)
 		Me.lblObjectPositionMM.TabIndex = 20
 		Me.lblObjectPositionMM.Text = "mm"
 		'
@@ -829,7 +829,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label27.Location = New System.Drawing.Point(256, 30)
 		Me.Label27.Name = "Label27"
-		Me.Label27.Size = New System.Drawing.Size(120, 16)
+		Me.Label27.Size = New System.Drawing.Size(60, 16)
 		Me.Label27.TabIndex = 3
 		Me.Label27.Text = "mm"
 		'
@@ -869,7 +869,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label54.Location = New System.Drawing.Point(256, 82)
 		Me.Label54.Name = "Label54"
-		Me.Label54.Size = New System.Drawing.Size(120, 16)
+		Me.Label54.Size = New System.Drawing.Size(60, 16)
 		Me.Label54.TabIndex = 8
 		Me.Label54.Text = "mm"
 		'
@@ -1064,7 +1064,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.lblEstimatedTime2.Location = New System.Drawing.Point(256, 46)
 		Me.lblEstimatedTime2.Name = "lblEstimatedTime2"
-		Me.lblEstimatedTime2.Size = New System.Drawing.Size(120, 16)
+		Me.lblEstimatedTime2.Size = New System.Drawing.Size(60, 16)
 		Me.lblEstimatedTime2.TabIndex = 5
 		Me.lblEstimatedTime2.Text = "min"
 		'
@@ -1089,7 +1089,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label12.Location = New System.Drawing.Point(256, 66)
 		Me.Label12.Name = "Label12"
-		Me.Label12.Size = New System.Drawing.Size(120, 16)
+		Me.Label12.Size = New System.Drawing.Size(60, 16)
 		Me.Label12.TabIndex = 8
 		Me.Label12.Text = "mm"
 		'
@@ -1114,7 +1114,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.lblXrayTubePower2.Location = New System.Drawing.Point(256, 86)
 		Me.lblXrayTubePower2.Name = "lblXrayTubePower2"
-		Me.lblXrayTubePower2.Size = New System.Drawing.Size(120, 16)
+		Me.lblXrayTubePower2.Size = New System.Drawing.Size(60, 16)
 		Me.lblXrayTubePower2.TabIndex = 11
 		Me.lblXrayTubePower2.Text = "W"
 		'
@@ -1139,7 +1139,7 @@ Partial Class frmProtocolEditor
 		'
 		Me.Label19.Location = New System.Drawing.Point(256, 106)
 		Me.Label19.Name = "Label19"
-		Me.Label19.Size = New System.Drawing.Size(120, 16)
+		Me.Label19.Size = New System.Drawing.Size(60, 16)
 		Me.Label19.TabIndex = 14
 		Me.Label19.Text = "MB"
 		'
