@@ -22,8 +22,9 @@ for dll in build/*.Tests/*.Tests.dll; do
   [ -e "$dll" ] || continue
   rm -rf .run/test-registry
   prepare_registry "$ROOT/.run/test-registry"
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1) || true
-  echo "$out"
+  # A test assembly that hangs is ended after 15 minutes and counts as failed.
+  xvfb-run -a timeout -k 10 900 mono "$runner" "$dll" -noshadow -parallel none > .run/test.log 2>&1 || true
+  out=$(cat .run/test.log); echo "$out"
   line=$(echo "$out" | grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
