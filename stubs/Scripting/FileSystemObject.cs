@@ -423,6 +423,8 @@ namespace IWshRuntimeLibrary
 
         internal Files(FileInfo[] files)
         {
+            // In name order, as Windows' file system lists them.
+            Array.Sort(files, (a, b) => string.Compare(a.Name, b.Name, StringComparison.OrdinalIgnoreCase));
             foreach (FileInfo file in files)
                 items.Add(new File(file.FullName));
         }
@@ -437,6 +439,7 @@ namespace IWshRuntimeLibrary
 
         internal Folders(DirectoryInfo[] folders)
         {
+            Array.Sort(folders, (a, b) => string.Compare(a.Name, b.Name, StringComparison.OrdinalIgnoreCase));
             foreach (DirectoryInfo folder in folders)
                 items.Add(new Folder(folder.FullName));
         }
