@@ -27,6 +27,17 @@ Public Class RuleTests
         Assert.Equal(kept, Saved("Standard", key))
     End Sub
 
+    ' At start the editor opens the protocol Evolver last selected (Acquisition\ProtocolSelected),
+    ' else the first in the list.
+    <Theory>
+    <InlineData("High_Res.protocol", "High_Res")>
+    <InlineData("Gone.protocol", Nothing)>
+    Public Sub StartOpensTheProtocolLastSelected(ByVal selected As String, ByVal expected As String)
+        SetValue("Acquisition", "ProtocolSelected", Path.Combine(ProtocolDir, selected))
+        Dim f As frmProtocolEditor = StartEditor()
+        Assert.Equal(If(expected, CStr(f.cmbProtocol.Items(0))), f.cmbProtocol.Text)
+    End Sub
+
     ' Every field shows the chosen protocol's value, the trigger divider included.
     <Fact>
     Public Sub ChosenProtocolShowsItsDivider()
