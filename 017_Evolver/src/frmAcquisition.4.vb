@@ -45,7 +45,7 @@ Partial Friend Class frmAcquisition
         End If
 
         ' check to see if there is enough disk space for the scan
-        Dim iDiskSpaceRequired As Short
+        Dim iDiskSpaceRequired As Integer
         ' A nonzero result is shown to the user as the megabytes required, and 0 lets the scan go
         ' ahead.
         iDiskSpaceRequired = EnoughDiskSpaceForScan()
@@ -123,7 +123,7 @@ Partial Friend Class frmAcquisition
                     End If
 
                     ' Copy the Description.txt file to each of the new subdirectories.
-                    If CopyFile(gstrDataPath & "\" & gstrSubjectID & "\" & gstrScanNumber & "\Description.txt", _
+                    If Not CopyFile(gstrDataPath & "\" & gstrSubjectID & "\" & gstrScanNumber & "\Description.txt", _
                     strSubDirectory & "\Description.txt") Then
                         Call MsgBox("Could not copy the file Description.txt to" & vbCrLf & strSubDirectory, _
                         MsgBoxStyle.Critical, "WELVIVEX eXplore Scan Control - Warning")

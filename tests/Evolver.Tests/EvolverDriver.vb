@@ -24,6 +24,12 @@ Public Module EvolverDriver
         Return tm
     End Function
 
+    ' Calls the form's own handler of a camera event, with that event's arguments.
+    Public Sub RaiseCamera(ByVal target As Object, ByVal handler As String, ByVal args As Object)
+        Dim m As MethodInfo = target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        m.Invoke(target, New Object() {target, args})
+    End Sub
+
     ' Whether this is the child run of a test (see RunInChild).
     Public ReadOnly Property InChild() As Boolean
         Get
