@@ -120,4 +120,26 @@ Public Class StartTests
         f.cmdQuit.PerformClick()
         Assert.True(f.IsDisposed)
     End Sub
+
+    ' Rule of the single-instance check: the running copies of the program are counted by their
+    ' executable, a started one included.
+    <Fact>
+    Public Sub RunningCopiesOfTheProgramAreCounted()
+        ' As at the program's start, the scanner parameters (and the log) come first.
+        InitializeScannerParams()
+        Dim before As Integer = modListNT.IsProgramRunning("Evolver.exe")
+        Dim exe As String = Path.Combine(AcquisitionFixture.Shipped, "Evolver.exe")
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """")
+        psi.UseShellExecute = False
+        Using p As Process = Process.Start(psi)
+            Try
+                Assert.True(AcquisitionFixture.PumpUntil(Function() modListNT.IsProgramRunning("Evolver.exe") = before + 1, 20))
+                Assert.Equal(CShort(0), modListNT.IsProgramRunning("NoSuchProgram.exe"))
+            Finally
+                p.Kill()
+                p.WaitForExit()
+            End Try
+        End Using
+        Assert.Equal(before, CInt(modListNT.IsProgramRunning("Evolver.exe")))
+    End Sub
 End Class
