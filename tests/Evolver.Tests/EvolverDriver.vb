@@ -38,16 +38,16 @@ Public Module EvolverDriver
     End Property
 
     ' Runs the test method (full name) again in a child test run, in which InChild is True, so that
-    ' it can go through a job that ends the process, with its temporary files in root; waits for it
+    ' it can go through a job that ends the process, with its temporary files in root (when given); waits for it
     ' and gives back its output.
-    Public Function RunInChild(ByVal testMethod As String, ByVal root As String, Optional ByVal timeoutSeconds As Integer = 120) As String
+    Public Function RunInChild(ByVal testMethod As String, Optional ByVal root As String = Nothing, Optional ByVal timeoutSeconds As Integer = 120) As String
         Dim runner As String = Environment.GetCommandLineArgs()(0)
         Dim psi As New ProcessStartInfo("mono", """" & runner & """ """ & GetType(EvolverDriver).Assembly.Location & """ -noshadow -parallel none -method " & testMethod)
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         psi.RedirectStandardError = True
         psi.EnvironmentVariables("EVOLVER_TESTS_CHILD") = "1"
-        psi.EnvironmentVariables("EVOLVER_TESTS_ROOT") = root
+        If root IsNot Nothing Then psi.EnvironmentVariables("EVOLVER_TESTS_ROOT") = root
         Using p As Process = Process.Start(psi)
             Dim err As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
             Dim out As String = p.StandardOutput.ReadToEnd()
