@@ -39,13 +39,14 @@ Me.TopMost = True
 
  Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
    ButtonPress = ClickResult.Ok
-' Hide keeps the form alive so ButtonPress can still be read afterwards.
-Me.Hide()
+' Ending the dialog hides the form and keeps it alive, so ButtonPress can still be read
+' afterwards (and, unlike Hide under Mono, gives the main form back its input).
+Me.DialogResult = DialogResult.OK
  End Sub
 
  Private Sub btnSleep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSleep.Click
    ButtonPress = ClickResult.Sleep
-Me.Hide()
+Me.DialogResult = DialogResult.OK
  End Sub
 
 #End Region

@@ -401,9 +401,12 @@ Partial Public Class frmMain
 
         ' Nothing in this method changes m_State. The loop exits only after code run during
         ' DoEvents sets it to XRAY_OFF, and until then the UI thread stays inside this handler.
+        ' Called with no sender from the warm notice's Scan Control button, it runs inside
+        ' Timer_Tick, whose timer does not tick again until that returns: there it runs the tick.
         While m_State <> STATES.XRAY_OFF
             System.Threading.Thread.Sleep(250)
             Application.DoEvents()
+            If sender Is Nothing Then Timer_Tick(Timer, EventArgs.Empty)
         End While
         FreeDevices()
 

@@ -486,7 +486,7 @@ Partial Public Class frmMain
                         ' throws. A missing key and a failed Shell therefore end in the same
                         ' message.
                         rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", True)
-                        strPath = rk.GetValue("AppPath", "") & "\Evolver.exe"
+                        strPath = rk.GetValue("AppPath", "") & System.IO.Path.DirectorySeparatorChar & "Evolver.exe"
                         rk.Close()
                         Call Shell(ControlChars.Quote & strPath & ControlChars.Quote, AppWinStyle.NormalFocus, False, -1)
                      Catch
@@ -626,7 +626,7 @@ Partial Public Class frmMain
 
                      Try
                         rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", True)
-                        strPath = rk.GetValue("AppPath", "") & "\Evolver.exe"
+                        strPath = rk.GetValue("AppPath", "") & System.IO.Path.DirectorySeparatorChar & "Evolver.exe"
                         rk.Close()
                         Call Shell(ControlChars.Quote & strPath & ControlChars.Quote, AppWinStyle.NormalFocus, False, -1)
                      Catch

@@ -126,9 +126,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnTray_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btnTray.KeyDown
-        ' KeyValue as text parses back to the key code and is compared with Asc("B") = 66, so
-        ' Ctrl+Alt+Shift+B is needed.
-        If e.Alt And e.Control And e.Shift And CType(e.KeyValue.ToString.ToUpper, Double) = Asc("B") Then
+        ' KeyValue (its key code: Mono's KeyValue also holds the modifiers) as text parses back to
+        ' the key code and is compared with Asc("B") = 66, so Ctrl+Alt+Shift+B is needed.
+        If e.Alt And e.Control And e.Shift And CType((e.KeyValue And Keys.KeyCode).ToString.ToUpper, Double) = Asc("B") Then
             ' Grows the form to show lblWndProc: with Top 200 and Height 16, Height becomes 248.
             Me.Height = Me.lblWndProc.Top + (CType(Me.lblWndProc.Height, Integer) * 3)
         End If

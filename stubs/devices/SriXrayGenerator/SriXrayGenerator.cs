@@ -1,7 +1,7 @@
 // Stands in for the SRI X-ray generator control (the ActiveX control behind AxDradaDor.AxSRI_Xray_Control, clsid
 // 87002846-...) and the tube it drives over its serial link: the link opens and closes, kV and uA are taken within
-// the tube's range, the X-rays go on and off, and the status reads answer from that state (the door is closed and
-// the tube shows no arc, over-voltage or over-current). Codes as the callers read them: 0 is success, -1 the link
+// the tube's range, the X-rays go on and off, and the status reads answer from that state (the door is closed
+// unless DoorOpen is set, as a test opens it, and the tube shows no arc, over-voltage or over-current). Codes as the callers read them: 0 is success, -1 the link
 // not open, 1 a value out of range; the status flags give 0 for Yes/On/Detected and 1 for No/Off/Okay.
 using System;
 using System.Runtime.InteropServices;
@@ -114,9 +114,11 @@ namespace Devices
             return linkOpen ? lineVoltage : 0f;
         }
 
+        public bool DoorOpen { get; set; }
+
         public float GetStatusInterLock()
         {
-            return linkOpen ? interlockClosed : 0f;
+            return linkOpen && !DoorOpen ? interlockClosed : 0f;
         }
 
         public float MinKV()

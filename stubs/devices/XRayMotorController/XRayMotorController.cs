@@ -1,8 +1,8 @@
 // Stands in for the X-ray and motor controller control (the ActiveX control behind
 // AxXRAYACTIVEXCONTROLLib.AxXRayActiveXControl, clsid 7fd23b6d-...), its serial link, its X-ray tube and its stepper
 // motors. The link opens with evsConnectXray; the tube takes kV and uA within its range and goes on and off, and
-// the monitors read what it gives; the door stays closed and the panel switch on Automatic (the switch reads give
-// 0 for closed, Automatic and on). Each motor keeps its position in steps and its move: moves run on the UI thread
+// the monitors read what it gives; the door stays closed unless DoorOpen is set (the scanner's door, as a test
+// opens it) and the panel switch on Automatic (the switch reads give 0 for closed, Automatic and on). Each motor keeps its position in steps and its move: moves run on the UI thread
 // at their speed (evsMtrDone reads nonzero until the selected motor has arrived) and stop at an enabled limit
 // switch; a limit switch reads 1 while its motor stands on it (Left is the CW end, Right the CCW end, 20000 steps
 // either side of where the motor started). Homing moves to the switch at once. The stage calls select their motor
@@ -140,9 +140,11 @@ namespace Devices
             return linkOpen && xrayOn ? 0 : 1;
         }
 
+        public bool DoorOpen { get; set; }
+
         public int evsSwDr()
         {
-            return 0;
+            return DoorOpen ? 1 : 0;
         }
 
         public int evsXRayOn(double dKVp, double dMa)
