@@ -358,9 +358,9 @@ Partial Public Class MainForm
 
             If (FileOpen.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 If (Len(FileOpen.FileName) >= Len("evolver.log")) Then
-                    ' Comparing with the leading backslash rejects names like "myevolver.log". The
-                    ' comparison is case-insensitive.
-                    If (LCase(Microsoft.VisualBasic.Right(Trim(FileOpen.FileName), Len("evolver.log") + 1)) = LCase("\evolver.log")) Then
+                    ' Comparing with the leading separator ("\" on Windows) rejects names like
+                    ' "myevolver.log". The comparison is case-insensitive.
+                    If (LCase(Microsoft.VisualBasic.Right(Trim(FileOpen.FileName), Len("evolver.log") + 1)) = LCase(System.IO.Path.DirectorySeparatorChar & "evolver.log")) Then
                         bEvolverLogFound = True
                     End If
                 End If

@@ -39,6 +39,41 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' Types the file name into the open-file dialog and presses Open (Cancel where there is none).
+    Friend Shared Sub ChooseFile(ByVal dialog As Form, ByVal file As String)
+        Dim all As New List(Of Control)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             all.Add(c)
+                                             For Each child As Control In c.Controls
+                                                 walk(child)
+                                             Next
+                                         End Sub
+        walk(dialog)
+        If file IsNot Nothing Then all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = If(file Is Nothing, "Cancel", "Open")).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub LoadsScanChosenInTheFileDialog()
+        Dim d As String = NewFolder()
+        Dim log As String = WriteScan(d & "/Rat/001")
+        File.WriteAllText(d & "/Rat/001/notes.log", "")
+        Dim files As New Queue(Of String)({d & "/Rat/001/notes.log", log})
+        Using a As New Answerer()
+            a.OnDialog("DialogForm", Sub(dlg) ChooseFile(dlg, If(files.Count > 0, files.Dequeue(), Nothing)))
+            Dim f As MainForm = StartForm()
+            Try
+                f.cmdLoadScan.PerformClick()
+                Assert.Equal({"The file chosen is not an evolver.log file.  Please choose a file named evolver.log."}, a.Texts)
+                Assert.Equal("Mouse 12", f.lblSubjectName.Text)
+                Assert.Equal(d & "/Rat/001", gstrScanDirectory)
+                Assert.True(f.cmdCorrect.Enabled)
+            Finally
+                CloseForm(f)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LoadsScanDroppedOnTheForm()
         Dim d As String = NewFolder()
