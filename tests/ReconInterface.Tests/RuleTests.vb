@@ -372,4 +372,42 @@ Public Class RuleTests
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StoppingTheCorrectionLeavesItUnfinished()
+        Dim d As String = NewFolder()
+        Using a As New Answerer()
+            Dim f As MainForm = StartForm(WriteScan(d & "/Mouse12/115", views:=20))
+            AddHandler f.ImageCorrection.UpdateCaptureProgress, Sub(s, e)
+                                                                    If e.lPercentDone = 50 Then f.cmdCorrect.PerformClick()
+                                                                End Sub
+            Try
+                f.cmdCorrect.PerformClick()
+                Assert.Equal("Correct", f.cmdCorrect.Text)
+                Assert.Equal(10, Directory.GetFiles(d & "/Mouse12/115/Corrected").Length)
+                Assert.False(f.cmdStart.Enabled)
+                Assert.Equal("0 %", f.lblPercentDone.Text)
+                Assert.Empty(a.Texts)
+            Finally
+                CloseForm(f)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ACorrectionErrorIsReportedWithItsCode()
+        Dim d As String = NewFolder()
+        Dim log As String = WriteScan(d & "/Mouse12/116")
+        File.WriteAllText(d & "/Mouse12/116/Corrected", "")
+        Using a As New Answerer()
+            Dim f As MainForm = StartForm(log)
+            Try
+                f.cmdCorrect.PerformClick()
+                Assert.Equal({"Error: -1" & vbCrLf & "cmdCorrect_Click from ImageCorrection.evsImageCorrection"}, a.Texts)
+                Assert.False(f.cmdStart.Enabled)
+            Finally
+                CloseForm(f)
+            End Try
+        End Using
+    End Sub
 End Class
