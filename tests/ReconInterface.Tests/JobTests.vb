@@ -144,8 +144,10 @@ Public Class JobTests
     Public Sub AppendsTheJobToTheQueue()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/005")
-        Dim queue As String = CStr(GetGems("Recon", "QueueFileName"))
-        Dim before As Integer = If(File.Exists(queue), File.ReadAllLines(queue).Length, 0)
+        Dim queue As String = d & "/Queue.txt"
+        File.WriteAllText(queue, "1 1 localhost 8000 /other/job.vff" & vbLf & "evsbeam.exe -i x" & vbLf)
+        Dim before As Integer = 2
+        Dim old As Object = SetGems("Recon", "QueueFileName", queue)
         Using a As New Answerer()
             Dim f As MainForm = StartForm(log)
             Try
@@ -160,6 +162,7 @@ Public Class JobTests
                 Assert.False(File.Exists(d & "/Mouse12/005/Volumes/mini_vol.vff"))
             Finally
                 CloseForm(f)
+                SetGems("Recon", "QueueFileName", old)
             End Try
         End Using
     End Sub
