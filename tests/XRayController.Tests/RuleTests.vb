@@ -20,6 +20,22 @@ Public Class RuleTests
         Assert.False(Highlighted(f.lblXRayStatus(1)))
     End Sub
 
+    ' With the door open the X-rays stay off, without a message, and the timer shows the door open.
+    <Fact>
+    Public Sub AnOpenDoorKeepsTheXRaysOff()
+        Dim f As XRayController = StartProgram()
+        f.XRayMotor.GetOcx().DoorOpen = True
+        Using answers As New MessageBoxAnswerer("OK")
+            f.cmdXRayOnOff.PerformClick()
+            Pump(1000)
+            Assert.Equal(0, answers.Count)
+        End Using
+        Assert.Equal("Turn &X-Ray On", f.cmdXRayOnOff.Text)
+        Assert.Equal(0.0, f.XRayMotor.evsKvMonitor())
+        Assert.True(Highlighted(f.lblSafetyDoor(0)))
+        Assert.False(Highlighted(f.lblSafetyDoor(1)))
+    End Sub
+
     ' A shutter server that can't be reached: the user is told, the shutter part is cut off and
     ' its controls disabled.
     <Fact>
