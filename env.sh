@@ -63,3 +63,12 @@ start_autoloader() {
   for i in $(seq 50); do if [ -e "$ROOT/.run/autoloader-com" ]; then return 0; fi; sleep 0.1; done
   echo "the autoloader stand-in did not start (see .run/Logs/AutoLoader.log)" >&2
 }
+
+# start_tray: starts a system tray (Debian's trayer) in the background on $DISPLAY, for a program that
+# lives in the tray (025's tray icon and its menu are reached there); run.sh starts it on the display
+# it makes for such a program, and it ends with that display.
+start_tray() {
+  if ! command -v trayer >/dev/null; then echo "trayer is missing (./build.sh installs it)" >&2; return 0; fi
+  trayer --edge bottom --align right --widthtype request --height 24 --transparent false >/dev/null 2>&1 &
+  sleep 0.5
+}

@@ -63,6 +63,10 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        ' Mono raises Load again when the window is made anew (ShowInTaskbar, on restoring from the
+        ' tray); the first Load makes the mutex and is the only one that runs, as on Windows.
+        If gAppMutex IsNot Nothing Then Exit Sub
+
         m_Logging.Write("----- frmMain_Load -----", 0)
 
         ' For checking if an instance is already running
@@ -192,6 +196,7 @@ Partial Public Class frmMain
                 m_Logging.Write("Initializing the MS90 X-Ray/Motor controller", 0)
                 m_XrayTube = New MS90_XRay
             Catch ex As Exception
+                ntfSystemInfo.Visible = True
                 m_Logging.Write("Error:  " & ex.Message, 0)
                 m_MSNPopup.ShowModal(ex.Message & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
                 FreeDevices()
@@ -203,6 +208,7 @@ Partial Public Class frmMain
                 m_Logging.Write("Initializing the  RS80 X-Ray controller", 0)
                 m_XrayTube = New RS80_XRay
             Catch ex As Exception
+                ntfSystemInfo.Visible = True
                 m_Logging.Write("Error:  " & ex.Message, 0)
                 m_MSNPopup.ShowModal(ex.Message & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
                 FreeDevices()
@@ -210,6 +216,9 @@ Partial Public Class frmMain
                 Throw New ApplicationException(ex.Message)
             End Try
         End If
+        ' The X-ray classes hide the tray icon while the controller starts: it is shown again, so
+        ' that its menu can be reached.
+        ntfSystemInfo.Visible = True
         '================================
         Application.DoEvents()
         SetStatusText("Initializing the shutter")

@@ -216,6 +216,7 @@ Public Class WarmUpTests
         f.btnIdle.PerformClick()
         Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
         Assert.Equal(45.0, f.m_XRayControl.evsMaMonitor())
+        Assert.True(f.ntfSystemInfo.Visible)
         Assert.True(WaitFor(Function() f.lbl_kVp.Text = "80" AndAlso f.lbl_uA.Text = "45"))
         Assert.True(WaitFor(Function() f.lblToolTip.Text.StartsWith("Idling for ")))
         Assert.True(f.btnLessThanXX.Enabled AndAlso f.btnSleep.Enabled)
@@ -253,17 +254,24 @@ Public Class WarmUpTests
         Assert.Contains("Shutting down the X-ray tube", text)
     End Sub
 
-    ' Job: hide to the tray, and restore by double-clicking the tray icon.
+    ' Job: hide to the tray, and restore by double-clicking the tray icon; the warm-up goes on as it
+    ' was (the restored window does not start the program over).
     <Fact>
     Public Sub TrayButtonHidesAndTheIconsDoubleClickRestores()
         Dim f As frmMain = StartProgram()
+        f.btnIdle.PerformClick()
+        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
         f.btnTray.PerformClick()
         Assert.False(f.Visible)
         Raise(f, "ntfSystemInfo_DoubleClick")
+        Pump(300)
         Assert.True(f.Visible)
         Assert.Equal(1.0, f.Opacity)
         Assert.Equal(FormWindowState.Normal, f.WindowState)
         Assert.True(f.ShowInTaskbar)
+        Assert.Equal("XRAY_WARMING", f.lblState.Text)
+        Assert.Equal("CONNECTED", f.lblConnectedState.Text)
+        Assert.Single(Text.RegularExpressions.Regex.Matches(Log(), "frmMain_Load"))
     End Sub
 
     ' Job: the debug view: Ctrl+Alt+Shift+B on the tray button grows the form down to the state
@@ -359,6 +367,7 @@ Public Class WarmUpTests
         Assert.Contains("X-rays cannot be turned on at this time.", mPopups(0))
         Assert.Equal("DISCONNECTED", f.lblConnectedState.Text)
         Assert.Equal("Scan Mode", f.lblToolTip.Text)
+        Assert.True(f.ntfSystemInfo.Visible)
         Assert.Equal(-1, f.m_XRayControl.evsCheckSerialPort())
         Assert.True(f.btnLessThanXX.Enabled AndAlso f.btnIdle.Enabled)
         Assert.False(f.btnSleep.Enabled)
