@@ -21,6 +21,18 @@ Public Class FlowTests
         fx.Dispose()
     End Sub
 
+    ' The first form, shown as the program starts it; a message there (such as another copy of the
+    ' program running) fails the test.
+    Friend Shared Function ShowChoice() As frmChoice
+        Dim f As frmChoice = frmChoice.DefInstance
+        Using answers As New MessageBoxAnswerer("OK")
+            f.Show()
+            Application.DoEvents()
+            Assert.True(answers.Count = 0, String.Join(" / ", answers.Texts))
+        End Using
+        Return f
+    End Function
+
     ' What the acquisition form shows when it opens; it is then closed.
     Private Function SeeAcquisition(ByVal seen As List(Of String)) As IDisposable
         Return WhenShown(Of frmAcquisition)(Sub(a)
@@ -43,9 +55,7 @@ Public Class FlowTests
     <Fact>
     Public Sub NewSubjectLeadsThroughIDAndDescriptionToTheAcquisition()
         Dim seen As New List(Of String)
-        Dim f As frmChoice = frmChoice.DefInstance
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmChoice = ShowChoice()
         Using id As IDisposable = WhenShown(Of frmSubjectID)(Sub(s)
                                                                 s.txtSubjectID.SelectedText = "Rat"
                                                                 s.txtSubjectID.SelectedText = " "
@@ -68,9 +78,7 @@ Public Class FlowTests
         Directory.CreateDirectory(Path.Combine(fx.Data, "Rat_5", "001"))
         Directory.CreateDirectory(Path.Combine(fx.Data, "Mouse_2", "001"))
         Dim seen As New List(Of String)
-        Dim f As frmChoice = frmChoice.DefInstance
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmChoice = ShowChoice()
         Using s As IDisposable = WhenShown(Of frmSelectSubject)(Sub(l)
                                                                    l.lstSubjects.SelectedIndex = l.lstSubjects.FindStringExact("Rat_5")
                                                                    l.cmdAccept.PerformClick()
@@ -88,9 +96,7 @@ Public Class FlowTests
     ' that there is no help file.
     <Fact>
     Public Sub HelpNeedsTheInstallPath()
-        Dim f As frmChoice = frmChoice.DefInstance
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmChoice = ShowChoice()
         Using answers As New MessageBoxAnswerer("OK")
             Raise(f, "cmdHelp_Click")
             Assert.Equal(0, answers.Count)

@@ -39,7 +39,7 @@ Public Class StartTests
             Dim f As frmChoice = frmChoice.DefInstance
             f.Show()
             Application.DoEvents()
-            Assert.Equal(0, answers.Count)
+            Assert.True(answers.Count = 0, String.Join(" / ", answers.Texts))
             Assert.True(f.Visible)
             Assert.Equal("Scan Control", f.lblAppName.Text)
         End Using
@@ -65,7 +65,7 @@ Public Class StartTests
             Dim f As frmChoice = frmChoice.DefInstance
             f.Show()
             Application.DoEvents()
-            Assert.Equal(1, answers.Count)
+            Assert.True(answers.Count = 1, String.Join(" / ", answers.Texts))
             Assert.Contains("could not be found", answers.Texts(0))
             Assert.True(f.IsDisposed)
         End Using
@@ -114,9 +114,7 @@ Public Class StartTests
     <Fact>
     Public Sub QuitClosesTheChoice()
         SetValue("Evolver", "DataPath", mData)
-        Dim f As frmChoice = frmChoice.DefInstance
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmChoice = FlowTests.ShowChoice()
         f.cmdQuit.PerformClick()
         Assert.True(f.IsDisposed)
     End Sub
