@@ -21,7 +21,7 @@ Public Class JobTests
         Dim log As String = CorrectedScan(d & "/Mouse12/001")
         Directory.CreateDirectory(d & "/Mouse12/001/Volumes")
         WriteVff(d & "/Mouse12/001/Volumes/mini_vol.vff", 4, 4, 3)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.Equal("Mouse 12", f.lblSubjectName.Text)
@@ -59,7 +59,7 @@ Public Class JobTests
         Dim log As String = WriteScan(d & "/Rat/001")
         File.WriteAllText(d & "/Rat/001/notes.log", "")
         Dim files As New Queue(Of String)({d & "/Rat/001/notes.log", log})
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             a.OnDialog("DialogForm", Sub(dlg) ChooseFile(dlg, If(files.Count > 0, files.Dequeue(), Nothing)))
             Dim f As MainForm = StartForm()
             Try
@@ -78,7 +78,7 @@ Public Class JobTests
     Public Sub LoadsScanDroppedOnTheForm()
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Rat/002")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm()
             Try
                 Assert.False(f.cmdStart.Enabled)
@@ -99,7 +99,7 @@ Public Class JobTests
     Public Sub CorrectsTheScanWithProgressAndStatus()
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Mouse12/003")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdCorrect.PerformClick()
@@ -122,7 +122,7 @@ Public Class JobTests
     Public Sub ReconstructsTheMiniVolumeOnTheServerAndOffersToViewIt()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/004")
-        Using a As New Answerer("No")
+        Using a As New MessageBoxAnswerer("No")
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.True(f.gbUseEVSBeamServer)
@@ -148,7 +148,7 @@ Public Class JobTests
         File.WriteAllText(queue, "1 1 localhost 8000 /other/job.vff" & vbLf & "evsbeam.exe -i x" & vbLf)
         Dim before As Integer = 2
         Dim old As Object = SetGems("Recon", "QueueFileName", queue)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.chkQueue.Checked = True
@@ -171,7 +171,7 @@ Public Class JobTests
     Public Sub ReconstructsAVolumeUnderTheNameEntered()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/006")
-        Using a As New Answerer("No")
+        Using a As New MessageBoxAnswerer("No")
             a.OnDialog("EnterVolumeName", Sub(dlg) CType(dlg, EnterVolumeName).cmdAccept.PerformClick())
             Dim f As MainForm = StartForm(log)
             Try
@@ -198,7 +198,7 @@ Public Class JobTests
     Public Sub ReconstructsTheBedsChosenInReconStitchForm()
         Dim d As String = NewFolder()
         Dim log As String = MultiBedScan(d & "/Mouse12/007", 3)
-        Using a As New Answerer("No")
+        Using a As New MessageBoxAnswerer("No")
             a.OnDialog("ReconStitchForm", Sub(dlg)
                                               Dim r As ReconStitchForm = CType(dlg, ReconStitchForm)
                                               r.chkScan2.Checked = False
@@ -225,7 +225,7 @@ Public Class JobTests
         For b As Integer = 1 To 2
             WriteScan(d & "/Mouse12/008/" & b, beds:=2)
         Next
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             a.OnDialog("CorrectionStitchForm", Sub(dlg)
                                                    Dim c As CorrectionStitchForm = CType(dlg, CorrectionStitchForm)
                                                    c.chkScan1.Checked = False
@@ -250,7 +250,7 @@ Public Class JobTests
         Dim log As String = CorrectedScan(d & "/Mouse12/009")
         Directory.CreateDirectory(d & "/Mouse12/009/Volumes")
         File.WriteAllText(d & "/Mouse12/009/Volumes/SubVolumeCoordinates", "1.2 2.7 0.4" & vbLf & "3 3 2" & vbLf)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdThumbNail.PerformClick()
@@ -278,7 +278,7 @@ Public Class JobTests
         Dim d As String = NewFolder()
         Dim log As String = MultiBedScan(d & "/Mouse12/010", 2)
         WriteVff(d & "/Mouse12/010/1/Volumes/mini_vol.vff", 4, 4, 3)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.True(f.cmdViewMiniVol.Enabled)
@@ -299,7 +299,7 @@ Public Class JobTests
     Public Sub SavesAdvancedOptionsAndWritesTheCentreOfRotation()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/011")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdAdvanced.PerformClick()
@@ -334,7 +334,7 @@ Public Class JobTests
     Public Sub ChoosesTheServerFromTheNetworkList()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/012")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdAdvanced.PerformClick()
@@ -361,7 +361,7 @@ Public Class JobTests
         For Each m As String In {"air", "water", "bone"}
             File.WriteAllText(d & "/Mouse12/013/Volumes/CropCoordinates." & m, "1 1 1" & vbLf & "3 3 2" & vbLf)
         Next
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdAdvanced.PerformClick()
@@ -386,7 +386,7 @@ Public Class JobTests
     Public Sub CleansUpTheChosenIntermediateFiles()
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/014")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             a.OnDialog("CleanUpForm", Sub(dlg)
                                           Dim c As CleanUpForm = CType(dlg, CleanUpForm)
                                           c.chkCorrectedAcqData.Checked = True
@@ -412,7 +412,7 @@ Public Class JobTests
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Mouse12/015")
         SetGems("Recon", "CorrectAndReconstruct", "True")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 Raise(f, "MainForm_Activated")
@@ -439,7 +439,7 @@ Public Class JobTests
         SetGems("AutoLoader", "CompletedScan_1", log1)
         SetGems("AutoLoader", "CompletedScan_2", "NULL")
         SetGems("AutoLoader", "CompletedScan_3", log3)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log1)
             Dim quit As New Timer With {.Interval = 100}
             AddHandler quit.Tick, Sub()
@@ -472,7 +472,7 @@ Public Class JobTests
         Dim d As String = NewFolder()
         Dim log As String = CorrectedScan(d & "/Mouse12/016")
         Dim xml As String = d & "/settings.xml"
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.txtOrigin_X.Text = "2"
@@ -503,7 +503,7 @@ Public Class JobTests
         File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch '" & d & "/started'" & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         Dim old As Object = SetGems("Recon", "QueueManagerExe", script)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(WriteScan(d & "/Mouse12/017"))
             Try
                 f.btnJobManager.PerformClick()

@@ -9,7 +9,7 @@ Public Class RuleTests
     Public Sub LicenceCheckAsTheConstantsSetItLetsTheFullVersionRun()
         Dim before As Object = GetGems("Recon", DemoConstants.REG_KEY_NAME)
         Assert.False(DemoConstants.CHECK_FOR_DEMO)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm()
             Try
                 Assert.True(DemoCheck.CheckDemoTimeOut())
@@ -29,7 +29,7 @@ Public Class RuleTests
     Public Sub EvolverLogValuesEndAtATabAndAMissingLastProjectionIsReported()
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Mouse12/101", extraLog:="ANGLE_INC=1.5" & vbTab & "degrees" & vbLf & "METHOD=360" & vbLf)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.Equal(1.5, gEvolverLog.dAngleInc)
@@ -54,7 +54,7 @@ Public Class RuleTests
         Dim log As String = WriteScan(d & "/Mouse12/102/1")
         File.Move(d & "/Mouse12/102/1/full.slice", d & "/Mouse12/102/full.slice")
         File.WriteAllText(d & "/Mouse12/102/1/Recon.Tilt", "0.75" & vbLf)
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.Equal(2.6, gReconParameters.Slice)
@@ -74,7 +74,7 @@ Public Class RuleTests
     <Fact>
     Public Sub VolumePropertiesFollowSizeBinningAndByteVolume()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/103"))
             Try
                 f.txtSize_X.Text = "1024"
@@ -96,7 +96,7 @@ Public Class RuleTests
     <Fact>
     Public Sub ReconstructionCommandLineFollowsTheOptions()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/104"))
             Try
                 f.txtOrigin_X.Text = "2"
@@ -128,7 +128,7 @@ Public Class RuleTests
     <Fact>
     Public Sub CropIsScaledByTheLastBinningAndKeptInsideTheVolume()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/105"))
             Try
                 glLastXBin = 2
@@ -153,7 +153,7 @@ Public Class RuleTests
         Dim d As String = NewFolder()
         Dim left As Object = SetGems("Acquisition", "MultiBedZReconOffset_Left_2", "2")
         Dim right As Object = SetGems("Acquisition", "MultiBedZReconOffset_Right_2", "4")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.MultiBedScan(d & "/Mouse12/106", 2))
             Try
                 Assert.Equal({"2", "3"}, {f.txtOrigin_Z.Text, f.txtSize_Z.Text})
@@ -170,7 +170,7 @@ Public Class RuleTests
     <Fact>
     Public Sub RecorrectingAScanAsksBeforeOverwriting()
         Dim d As String = NewFolder()
-        Using a As New Answerer("No")
+        Using a As New MessageBoxAnswerer("No")
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/107"))
             Try
                 Dim written As Date = File.GetLastWriteTime(d & "/Mouse12/107/Corrected/uwarp0000.vff")
@@ -188,7 +188,7 @@ Public Class RuleTests
     <Fact>
     Public Sub AServerThatCannotBeReachedIsReported()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/108"))
             Try
                 f.gClient.Url = "http://localhost:1"
@@ -206,7 +206,7 @@ Public Class RuleTests
     <Fact>
     Public Sub LocalReconstructionNeedsTheEngineProgram()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/109"))
             Try
                 f.gbUseEVSBeamServer = False
@@ -222,7 +222,7 @@ Public Class RuleTests
     <Fact>
     Public Sub StoppingTheReconstructionLeavesNoVolumeAndNoError()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/110"))
             Dim stopper As New Timer With {.Interval = 300}
             AddHandler stopper.Tick, Sub()
@@ -248,7 +248,7 @@ Public Class RuleTests
     <Fact>
     Public Sub VolumeNameDialogCancelsAndKeepsFileNamesValid()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             a.OnDialog("EnterVolumeName", Sub(dlg)
                                               Dim v As EnterVolumeName = CType(dlg, EnterVolumeName)
                                               v.txtSubjectFileName.Text = "a b:c?d"
@@ -271,7 +271,7 @@ Public Class RuleTests
     <Fact>
     Public Sub StitchedBedsMustBeConsecutiveAndCorrectedBedsAreSkipped()
         Dim r As New ReconStitchForm()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             r.Initialize()
             r.SetNumberOfScans(3)
             r.chkStitch2.Checked = False
@@ -300,7 +300,7 @@ Public Class RuleTests
     <Fact>
     Public Sub OriginsAndSizesOutsideTheVolumeAreRefused()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/112"))
             Try
                 Dim e As New ComponentModel.CancelEventArgs()
@@ -323,7 +323,7 @@ Public Class RuleTests
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Mouse12/113")
         File.SetAttributes(d & "/Mouse12/113/acq0001.vff", FileAttributes.ReadOnly)
-        Using a As New Answerer("Yes")
+        Using a As New MessageBoxAnswerer("Yes")
             Dim f As MainForm = StartForm(log)
             Try
                 Assert.StartsWith("Read-only files were found.", a.Texts.Single())
@@ -338,7 +338,7 @@ Public Class RuleTests
     <Fact>
     Public Sub HelpWithoutAnInstallPathIsReported()
         Dim old As Object = SetGems("Acquisition", "InstallPath", "")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm()
             Try
                 f.cmdHelp.PerformClick()
@@ -353,7 +353,7 @@ Public Class RuleTests
     <Fact>
     Public Sub KernelSizeIsKeptWithinTheImageWidth()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(JobTests.CorrectedScan(d & "/Mouse12/114"))
             Try
                 f.cmdAdvanced.PerformClick()
@@ -376,7 +376,7 @@ Public Class RuleTests
     <Fact>
     Public Sub StoppingTheCorrectionLeavesItUnfinished()
         Dim d As String = NewFolder()
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(WriteScan(d & "/Mouse12/115", views:=20))
             AddHandler f.ImageCorrection.UpdateCaptureProgress, Sub(s, e)
                                                                     If e.lPercentDone = 50 Then f.cmdCorrect.PerformClick()
@@ -399,7 +399,7 @@ Public Class RuleTests
         Dim d As String = NewFolder()
         Dim log As String = WriteScan(d & "/Mouse12/116")
         File.WriteAllText(d & "/Mouse12/116/Corrected", "")
-        Using a As New Answerer()
+        Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
                 f.cmdCorrect.PerformClick()

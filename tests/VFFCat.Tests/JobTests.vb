@@ -136,7 +136,7 @@ Public Class JobTests
             WriteVff(d & "/" & n & ".vff", 3, 2, 3, 100 * Asc(n))
             File.WriteAllText(d & "/" & n & ".vff.MultiBedMatrix.txt", "1 0 0 0 0 1 0 0 0 0 1 2 0 0 0 1")
         Next
-        Dim old As String = SetStitchMethod("Matrix")
+        Dim old As Object = SetGems("Acquisition", "StitchMethod", "Matrix")
         Dim f = StartForm()
         Try
             Assert.StartsWith("Transformation matrix", f.lblTransform.Text)
@@ -153,7 +153,7 @@ Public Class JobTests
             Assert.Equal(Title & " - Finished Stitching", f.Text)
         Finally
             f.Close()
-            SetStitchMethod(old)
+            SetGems("Acquisition", "StitchMethod", old)
         End Try
     End Sub
 

@@ -19,14 +19,14 @@ Public Class RuleTests
             Next
             f.txtStartNumber.Text = ""
             Dim e As New CancelEventArgs()
-            Using boxes As New MessageBoxes("Cancel")
+            Using boxes As New MessageBoxAnswerer("Cancel")
                 Raise(f, "txtStartNumber_Validating", e)
                 Assert.Equal({"The start number is not a valid number."}, boxes.Texts)
             End Using
             Assert.Equal("0", f.txtStartNumber.Text)
             Assert.False(e.Cancel)
             f.txtEndNumber.Text = ""
-            Using boxes As New MessageBoxes("OK")
+            Using boxes As New MessageBoxAnswerer("OK")
                 Raise(f, "txtEndNumber_Validating", e)
                 Assert.Equal({"The end number is not a valid number."}, boxes.Texts)
             End Using
@@ -45,7 +45,7 @@ Public Class RuleTests
         File.WriteAllText(d & "/b.raw", "data")
         Dim f = StartForm()
         Try
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 Raise(f, "lbxInputFiles_DragDrop", Drop(d & "/sub/none.vff"))
                 ' The output follows a file dropped on the empty list, though it is rejected.
                 Assert.Equal(d & "/sub\Stitched.vff", f.txtStitchOutputMulti.Text)
@@ -92,18 +92,18 @@ Public Class RuleTests
         File.WriteAllText(d & "/empty.vff", "ncaa")
         File.WriteAllLines(d & "/list.txt", {d & "/a.vff", d & "/gone.vff"})
         Dim f As VFFCat.frmVFFCat
-        Using boxes As New MessageBoxes()
+        Using boxes As New MessageBoxAnswerer()
             f = StartForm(d & "/list.txt")
             Assert.Equal({"The file " & d & "/gone.vff does not exist."}, boxes.Texts)
         End Using
         Try
             f.lbxInputFiles.Items.RemoveAt(1)
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 f.btnStitchMulti.PerformClick()
                 Assert.Equal({"There must be at least two files to stitch together."}, boxes.Texts)
             End Using
             f.lbxInputFiles.Items.Add(d & "/empty.vff")
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 f.btnStitchMulti.PerformClick()
                 Assert.Equal({"The file " & d & "/empty.vff is empty."}, boxes.Texts)
             End Using
@@ -123,7 +123,7 @@ Public Class RuleTests
         Try
             Raise(f, "lbxInputFiles_DragDrop", Drop(d & "/a.vff", d & "/b.vff"))
             f.txtMatrixMulti.Text = "5"
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 f.btnStitchMulti.PerformClick()
                 Assert.Equal({"The Z-Offset value 5 is too large." & vbCrLf & "The maximum value is 3."}, boxes.Texts)
             End Using
@@ -169,7 +169,7 @@ Public Class RuleTests
             f.lbxInputFiles.Items.Add(d & "/gone.vff")
             f.lbxInputFiles.SelectedIndex = 0
             f.txtStitchOutputMulti.Text = d & "/out.vff"
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 f.btnMVInputFiles.PerformClick()
                 f.btnViewVolume.PerformClick()
                 Assert.Equal({"The file " & d & "/gone.vff does not exist.", "The file " & d & "/out.vff does not exist."}, boxes.Texts)

@@ -1,8 +1,7 @@
 ' Drives the specimen browser from tests: a copy of the test tree (Data\) as the data folder, the
 ' registry values the browser reads (restored afterwards), the form as the program starts it, its
-' private handlers, the message boxes it shows, and small programs that record how they were started.
-Imports System.Reflection
-Imports Microsoft.Win32
+' private handlers and message boxes (through FormDriver.vb), and small programs that record how they
+' were started.
 Imports eXploreSpecimenBrowser
 
 Public MustInherit Class BrowserTest
@@ -35,19 +34,6 @@ Public MustInherit Class BrowserTest
     Protected Sub SetValue(ByVal key As String, ByVal name As String, ByVal value As Object)
         mSaved.Add(New Object() {key, name, SetGems(key, name, value)})
     End Sub
-
-    Protected Shared Function SetGems(ByVal key As String, ByVal name As String, ByVal value As Object) As Object
-        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\GEMS\" & key)
-            SetGems = k.GetValue(name)
-            If value Is Nothing Then k.DeleteValue(name, False) Else k.SetValue(name, value)
-        End Using
-    End Function
-
-    Protected Shared Function GetGems(ByVal key As String, ByVal name As String) As Object
-        Using k As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\GEMS\" & key)
-            Return k.GetValue(name)
-        End Using
-    End Function
 
     ' The browser as the program starts it: shown, after its Load.
     Friend Function Start() As SpecimenBrowser
@@ -100,11 +86,6 @@ Public MustInherit Class BrowserTest
         Browser.lvVolumes.FindItem(name).Selected = True
     End Sub
 
-    ' Calls the form's own handler of an event, as the control does.
-    Protected Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal args As Object)
-        target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, New Object() {target, args})
-    End Sub
-
     ' Runs the message loop until the condition holds (or the time is up).
     Protected Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000) As Boolean
         Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
@@ -149,37 +130,5 @@ Public MustInherit Class BrowserTest
             Directory.Delete(Work, True)
         Catch ex As IOException
         End Try
-    End Sub
-End Class
-
-' Answers the message boxes shown while it lives (with OK) and keeps their texts.
-Public Class MessageBoxes
-    Implements IDisposable
-
-    Private WithEvents mTimer As New Timer With {.Interval = 50}
-    Public ReadOnly Texts As New List(Of String)
-
-    Public Sub New()
-        mTimer.Start()
-    End Sub
-
-    Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-        For Each f As Form In Application.OpenForms
-            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                Dim t As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Texts.Add(If(t Is Nothing, "", CStr(t.GetValue(f))))
-                For Each c As Control In f.Controls
-                    If TypeOf c Is Button Then
-                        CType(c, Button).PerformClick()
-                        Exit Sub
-                    End If
-                Next
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mTimer.Stop()
-        mTimer.Dispose()
     End Sub
 End Class

@@ -129,7 +129,7 @@ Public Class RuleTests
     <Fact>
     Public Sub NoDataFolderShowsAMessage()
         SetValue("Evolver", "DataPath", Path.Combine(Work, "none"))
-        Using boxes As New MessageBoxes()
+        Using boxes As New MessageBoxAnswerer()
             Start()
             Assert.Equal({"The data directory could not be found."}, boxes.Texts)
         End Using
@@ -166,7 +166,7 @@ Public Class RuleTests
         SetValue("Evolver", "AppPath", Path.Combine(Work, "none"))
         Start()
         SelectNode(Data, "Rat7", "Rat 7 knee")
-        Using boxes As New MessageBoxes()
+        Using boxes As New MessageBoxAnswerer()
             Browser.cmdTORBETORBeam.PerformClick()
             Browser.btnNewScan.PerformClick()
             Assert.Equal({"Reconstruction Utility software is not installed on this computer.",
@@ -177,7 +177,7 @@ Public Class RuleTests
         SetGems("Evolver", "AppPath", Path.Combine(Work, "app"))
         Dim running As Process = JobTests.RunAs(Path.Combine(Work, "Evolver"))
         Try
-            Using boxes As New MessageBoxes()
+            Using boxes As New MessageBoxAnswerer()
                 Browser.btnNewScan.PerformClick()
                 Assert.Equal({"Evolver is already running."}, boxes.Texts)
             End Using
