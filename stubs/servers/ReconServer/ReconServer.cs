@@ -3,9 +3,9 @@
 // HKLM\SOFTWARE\GEMS\ReconServer Url:Port (default http://localhost:8000) and keeps a queue of jobs,
 // run one after the other, each taking JobSeconds (App.config): getJobStatus gives
 // [state, fraction] with state "queued", "running", then "done" (or "error"). It does no
-// reconstruction: a finished job writes the files its command line names (-o volume and -O copy,
-// 16 bit; -b 8 bit; -w 32-bit float slices, one file per slice for a %d pattern) as VFF volumes of
-// the command line's size (-c -d -e, binned by -j and -k), every element the mean of the job's
+// reconstruction: a finished job writes the files its command line names as the engine stand-in does
+// (stubs/evsbeam/EvsbeamOutputs.cs: -o volume and -O copy, 16 bit; -b 8 bit; -w 32-bit float slices,
+// one file per slice for a %d pattern, of the command line's size), every element the mean of the job's
 // first input image (-i pattern, -f first number). getImageSequenceMean reads VFF files for real
 // (data big-endian as in the VFF format: 8 bit unsigned, 16 bit signed, 32 bit float).
 // Started by start_servers in env.sh.
@@ -15,7 +15,6 @@ using System.Configuration;
 using System.Globalization;
 using System.IO;
 using System.Text;
-using System.Text.RegularExpressions;
 using System.Threading;
 using CookComputing.XmlRpc;
 using Microsoft.Win32;
@@ -124,7 +123,7 @@ class ReconServer : XmlRpcService
     {
         lock (state)
         {
-            Dictionary<string, string> args = Parse(commandLine);
+            Dictionary<string, string> args = EvsbeamOutputs.Parse(commandLine);
             if (!args.ContainsKey("-o") && !args.ContainsKey("-O"))
             {
                 lastError = "No output volume (-o) in the command line.";
@@ -186,7 +185,7 @@ class ReconServer : XmlRpcService
         long count = 0;
         for (int i = first; i <= last; i++)
         {
-            string file = Numbered(pattern, i);
+            string file = EvsbeamOutputs.Numbered(pattern, i);
             try
             {
                 double s; long n;
@@ -216,91 +215,18 @@ class ReconServer : XmlRpcService
         return new object[] { url, name, ConfigurationManager.AppSettings["Description"], getServerVersion() };
     }
 
-    // Options of an evsbeam command line: "-x value" pairs, quoted values kept whole.
-    static Dictionary<string, string> Parse(string commandLine)
-    {
-        var args = new Dictionary<string, string>();
-        var tokens = new List<string>();
-        foreach (Match m in Regex.Matches(commandLine ?? "", "\"([^\"]*)\"|(\\S+)"))
-            tokens.Add(m.Groups[1].Success ? m.Groups[1].Value : m.Groups[2].Value);
-        for (int i = 0; i < tokens.Count; i++)
-        {
-            if (tokens[i].Length != 2 || tokens[i][0] != '-') continue;
-            bool hasValue = i + 1 < tokens.Count && !(tokens[i + 1].Length == 2 && tokens[i + 1][0] == '-' && !char.IsDigit(tokens[i + 1][1]));
-            args[tokens[i]] = hasValue ? tokens[++i] : "";
-        }
-        return args;
-    }
-
-    static string LocalPath(string path)
-    {
-        return path.Replace('\\', '/');
-    }
-
-    // pattern with its %d / %04d replaced by n.
-    static string Numbered(string pattern, int n)
-    {
-        return LocalPath(Regex.Replace(pattern, "%(0?)(\\d*)d", m =>
-            n.ToString(CultureInfo.InvariantCulture).PadLeft(m.Groups[2].Value == "" ? 1 : int.Parse(m.Groups[2].Value), m.Groups[1].Value == "0" ? '0' : ' ')));
-    }
-
-    static int Int(Dictionary<string, string> args, string key, int fallback)
-    {
-        string v;
-        double d;
-        if (args.TryGetValue(key, out v) && double.TryParse(v, NumberStyles.Float, CultureInfo.InvariantCulture, out d) && d >= 1) return (int)d;
-        return fallback;
-    }
-
     void WriteOutputs(string commandLine)
     {
-        Dictionary<string, string> args = Parse(commandLine);
-        int xbin = Int(args, "-j", 1), ybin = Int(args, "-k", 1);
-        int nx = Math.Max(1, Int(args, "-c", 1) / xbin), ny = Math.Max(1, Int(args, "-d", 1) / xbin), nz = Math.Max(1, Int(args, "-e", 1) / ybin);
-        int z0 = (args.ContainsKey("-z") ? Int(args, "-z", 0) : 0) / ybin;
-
+        Dictionary<string, string> args = EvsbeamOutputs.Parse(commandLine);
         double value = 0;
         string input;
         if (args.TryGetValue("-i", out input))
         {
             double s; long n;
-            SumVff(Numbered(input, Int(args, "-f", 0)), out s, out n);
+            SumVff(EvsbeamOutputs.Numbered(input, EvsbeamOutputs.Int(args, "-f", 0)), out s, out n);
             value = n > 0 ? s / n : 0;
         }
-
-        string file;
-        if (args.TryGetValue("-o", out file)) WriteVff(LocalPath(file), nx, ny, nz, 16, value);
-        if (args.TryGetValue("-O", out file)) WriteVff(LocalPath(file), nx, ny, nz, 16, value);
-        if (args.TryGetValue("-b", out file)) WriteVff(LocalPath(file), nx, ny, nz, 8, value);
-        if (args.TryGetValue("-w", out file))
-        {
-            if (Regex.IsMatch(file, "%0?\\d*d"))
-                for (int z = 0; z < nz; z++) WriteVff(Numbered(file, z0 + z), nx, ny, 1, 32, value);
-            else WriteVff(LocalPath(file), nx, ny, nz, 32, value);
-        }
-    }
-
-    static void WriteVff(string path, int nx, int ny, int nz, int bits, double value)
-    {
-        var header = new StringBuilder("ncaa\n");
-        header.Append(nz > 1 ? "rank=3;\n" : "rank=2;\n");
-        header.Append("type=raster;\nformat=slice;\n");
-        header.Append("bits=").Append(bits).Append(";\n");
-        header.Append(nz > 1 ? string.Format("size={0} {1} {2};\n", nx, ny, nz) : string.Format("size={0} {1};\n", nx, ny));
-        header.Append("\f\n");
-        byte[] one;
-        if (bits == 8) one = new[] { (byte)Math.Max(0, Math.Min(255, Math.Round(value))) };
-        else if (bits == 16) one = BitConverter.GetBytes((short)Math.Max(short.MinValue, Math.Min(short.MaxValue, Math.Round(value))));
-        else one = BitConverter.GetBytes((float)value);
-        if (BitConverter.IsLittleEndian) Array.Reverse(one);
-        using (var f = new FileStream(path, FileMode.Create, FileAccess.Write))
-        {
-            byte[] h = Encoding.ASCII.GetBytes(header.ToString());
-            f.Write(h, 0, h.Length);
-            var row = new byte[one.Length * nx];
-            for (int i = 0; i < nx; i++) Buffer.BlockCopy(one, 0, row, i * one.Length, one.Length);
-            for (long r = 0; r < (long)ny * nz; r++) f.Write(row, 0, row.Length);
-        }
+        EvsbeamOutputs.Write(args, value);
     }
 
     // Sum and number of the data elements of a VFF file.
