@@ -5,7 +5,8 @@
 // rod) through the detector's own gain and dark pattern, as 16-bit big-endian VFF files (a text header of
 // "name=value;" lines ending in a form-feed line, then the data) named as the scan's evolver.log gives them:
 // <scan>\acq0000.vff .. acq<views-1>.vff (with several bed positions <scan>\<bed>\acq....vff), <scan>\bright.vff and
-// <scan>\dark.vff when captured (first or last as bScanBrightDarkFirst says), plus full.center and full.slice. It
+// <scan>\dark.vff when captured (first or last as bScanBrightDarkFirst says), plus full.center and full.slice, and
+// with the bright <scan>\uAs (the tube current, then the first and last index of the bright's frames: 0 0). It
 // raises UpdateCaptureProgress in hundredths of a percent, up to 10000, and ScanFinished with the seconds taken
 // (also after StopScanning). In automatic mode it asks for the vial to be taken out (AL_RemoveVialFromScanner)
 // before the bright after the scan. The door stays closed and nothing fails, so CheckErrors gives 0 and DoorOpened
@@ -307,7 +308,10 @@ namespace Devices
         private void QueueBrightAndDark()
         {
             if (bCaptureBright)
+            {
                 frames.Enqueue(new Frame { Kind = FrameKind.Bright, Path = Path.Combine(scanDirectory, "bright.vff") });
+                File.WriteAllText(Path.Combine(scanDirectory, "uAs"), protocolMA.ToString(CultureInfo.InvariantCulture) + "\r\n0\r\n0\r\n");
+            }
             if (bCaptureDark)
                 frames.Enqueue(new Frame { Kind = FrameKind.Dark, Path = Path.Combine(scanDirectory, "dark.vff") });
         }
