@@ -83,16 +83,6 @@ Public Class WarmUpTests
         Return f
     End Function
 
-    Private Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until condition()
-            If Date.Now > until Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return True
-    End Function
-
     Private Function Log(Optional ByVal name As String = "Warm-Up App.log") As String
         Using s As New FileStream(Path.Combine(mDir, name), FileMode.Open, FileAccess.Read, FileShare.ReadWrite), r As New StreamReader(s)
             Return r.ReadToEnd()
@@ -176,14 +166,14 @@ Public Class WarmUpTests
         Dim f As frmMain = StartProgram()
         f.mnuXXMinutesToScan.PerformClick()
         Assert.Equal("CONNECTED", f.lblConnectedState.Text)
-        Assert.True(WaitFor(Function() mPopups.Count > 0))
+        Assert.True(PumpUntil(Function() mPopups.Count > 0))
         Assert.Contains("The X-ray tube is now warm.", mPopups(0))
         Assert.Equal("XRAY_FULL_POWER", f.lblState.Text)
         Assert.Equal(80.0, f.m_XRayControl.evsKvMonitor())
         Assert.Equal(80.0, f.m_XRayControl.evsMaMonitor())
         Dim text As String = Log()
         Assert.True(text.IndexOf("on to Pre-Warm") > 0 AndAlso text.IndexOf("on to Pre-Warm") < text.IndexOf("on to Warming") AndAlso text.IndexOf("on to Warming") < text.IndexOf("on to Full Power"))
-        Assert.True(WaitFor(Function() f.lblToolTip.Text.StartsWith("Full Power for ")))
+        Assert.True(PumpUntil(Function() f.lblToolTip.Text.StartsWith("Full Power for ")))
         Assert.False(f.btnLessThanXX.Enabled)
         Assert.True(f.btnIdle.Enabled AndAlso f.btnSleep.Enabled)
     End Sub
@@ -199,7 +189,7 @@ Public Class WarmUpTests
         mScanControl = True
         Dim f As frmMain = StartProgram()
         f.btnLessThanXX.PerformClick()
-        Assert.True(WaitFor(Function() File.Exists(Path.Combine(mDir, "started"))))
+        Assert.True(PumpUntil(Function() File.Exists(Path.Combine(mDir, "started"))))
         Assert.Equal("XRAY_OFF", f.lblState.Text)
         Assert.Equal("XRAY_FULL_POWER", f.lblPreviousState.Text)
         Assert.Equal("DISCONNECTED", f.lblConnectedState.Text)
@@ -214,11 +204,11 @@ Public Class WarmUpTests
     Public Sub IdleWarmsTheTubeToIdlePower()
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
         Assert.Equal(45.0, f.m_XRayControl.evsMaMonitor())
         Assert.True(f.ntfSystemInfo.Visible)
-        Assert.True(WaitFor(Function() f.lbl_kVp.Text = "80" AndAlso f.lbl_uA.Text = "45"))
-        Assert.True(WaitFor(Function() f.lblToolTip.Text.StartsWith("Idling for ")))
+        Assert.True(PumpUntil(Function() f.lbl_kVp.Text = "80" AndAlso f.lbl_uA.Text = "45"))
+        Assert.True(PumpUntil(Function() f.lblToolTip.Text.StartsWith("Idling for ")))
         Assert.True(f.btnLessThanXX.Enabled AndAlso f.btnSleep.Enabled)
         Assert.False(f.btnIdle.Enabled)
         Assert.Contains("Sending KeepAlive", Log())
@@ -231,7 +221,7 @@ Public Class WarmUpTests
     Public Sub ShutDownTurnsTheXRaysOffAndFreesTheDevices()
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         f.btnSleep.PerformClick()
         Assert.Equal("XRAY_OFF", f.lblState.Text)
         Assert.Equal("XRAY_WARMING", f.lblPreviousState.Text)
@@ -260,7 +250,7 @@ Public Class WarmUpTests
     Public Sub TrayButtonHidesAndTheIconsDoubleClickRestores()
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         f.btnTray.PerformClick()
         Assert.False(f.Visible)
         Raise(f, "ntfSystemInfo_DoubleClick")
@@ -308,10 +298,10 @@ Public Class WarmUpTests
         SetValue("ScannerParams", "ScannerType", "RS80")
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
         Assert.Equal(80.0F, f.SRI_Xray_Control.GetStatusKV())
         Assert.Equal(200.0F, f.SRI_Xray_Control.GetStatusUA())
-        Assert.True(WaitFor(Function() f.lbl_kVp.Text = "80.0" AndAlso f.lbl_uA.Text = "200.0"))
+        Assert.True(PumpUntil(Function() f.lbl_kVp.Text = "80.0" AndAlso f.lbl_uA.Text = "200.0"))
         f.btnSleep.PerformClick()
         Assert.Equal(0.0F, f.SRI_Xray_Control.GetStatusKV())
         Assert.Equal("0.0", f.lbl_kVp.Text)
@@ -322,10 +312,10 @@ Public Class WarmUpTests
     Public Sub OpenDoorWarningScanModeLeavesTheXRaysOff()
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         mDoorAnswers.Enqueue(New KeyValuePair(Of String, Action)("Scan Mode", Nothing))
         f.m_XRayControl.GetOcx().DoorOpen = True
-        Assert.True(WaitFor(Function() mDoorWarnings = 1 AndAlso f.lblConnectedState.Text = "DISCONNECTED"))
+        Assert.True(PumpUntil(Function() mDoorWarnings = 1 AndAlso f.lblConnectedState.Text = "DISCONNECTED"))
         Assert.Equal("XRAY_OFF", f.lblState.Text)
         Assert.Equal("Scan Mode", f.lblToolTip.Text)
         Assert.True(f.btnLessThanXX.Enabled AndAlso f.btnIdle.Enabled)
@@ -341,14 +331,14 @@ Public Class WarmUpTests
     Public Sub OpenDoorWarningContinueResumesOnceTheDoorIsClosed()
         Dim f As frmMain = StartProgram()
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         Dim door As Object = f.m_XRayControl.GetOcx()
         mDoorAnswers.Enqueue(New KeyValuePair(Of String, Action)("Continue", Nothing))
         mDoorAnswers.Enqueue(New KeyValuePair(Of String, Action)("Continue", Sub() door.DoorOpen = False))
         door.DoorOpen = True
-        Assert.True(WaitFor(Function() mDoorWarnings = 2 AndAlso Log().Contains("Start warming phase")))
+        Assert.True(PumpUntil(Function() mDoorWarnings = 2 AndAlso Log().Contains("Start warming phase")))
         Assert.StartsWith("The scanner door has been opened", mDoorText)
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
         Assert.Equal(45.0, f.m_XRayControl.evsMaMonitor())
         Assert.Equal("CONNECTED", f.lblConnectedState.Text)
     End Sub
@@ -400,13 +390,13 @@ Public Class WarmUpTests
         Dim f As frmMain = StartProgram()
         Dim clicked As Date = Date.Now
         f.btnIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_PRE_WARM"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_PRE_WARM"))
         Assert.Equal(10.0, f.m_XRayControl.evsMaMonitor())
-        Assert.True(WaitFor(Function() f.lblToolTip.Text.EndsWith(" seconds remaining to Idle")))
+        Assert.True(PumpUntil(Function() f.lblToolTip.Text.EndsWith(" seconds remaining to Idle")))
         Assert.StartsWith("1 minutes and ", f.lblToolTip.Text)
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         Assert.True((Date.Now - clicked).TotalSeconds >= 2)
-        Assert.True(WaitFor(Function() f.lblToolTip.Text.StartsWith("0 minutes and ") OrElse f.lblToolTip.Text.StartsWith("1 minutes and 0 ")))
+        Assert.True(PumpUntil(Function() f.lblToolTip.Text.StartsWith("0 minutes and ") OrElse f.lblToolTip.Text.StartsWith("1 minutes and 0 ")))
     End Sub
 
     ' From full power, Idle ramps the tube down to warming power; asking for full power again soon
@@ -415,19 +405,19 @@ Public Class WarmUpTests
     Public Sub FullPowerRampsDownToIdleAndComesStraightBackAfterAShortTimeOff()
         Dim f As frmMain = StartProgram()
         f.btnLessThanXX.PerformClick()
-        Assert.True(WaitFor(Function() mPopups.Count = 1))
+        Assert.True(PumpUntil(Function() mPopups.Count = 1))
         f.mnuIdle.PerformClick()
-        Assert.True(WaitFor(Function() f.lblState.Text = "XRAY_WARMING"))
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING"))
         Assert.Equal("XRAY_FULL_POWER", f.lblPreviousState.Text)
         Assert.Equal(45.0, f.m_XRayControl.evsMaMonitor())
 
         f.btnLessThanXX.PerformClick()
-        Assert.True(WaitFor(Function() mPopups.Count = 2))
+        Assert.True(PumpUntil(Function() mPopups.Count = 2))
         f.btnSleep.PerformClick()
         Assert.NotNull(GetGems("Acquisition", "LastXRayTurnOffTime"))
         Dim before As Integer = Log().Length
         f.btnLessThanXX.PerformClick()
-        Assert.True(WaitFor(Function() mPopups.Count = 3))
+        Assert.True(PumpUntil(Function() mPopups.Count = 3))
         Dim after As String = Log().Substring(before)
         Assert.Contains("on to Full Power", after)
         Assert.DoesNotContain("on to Pre-Warm", after)

@@ -77,17 +77,6 @@ Friend Class AcquisitionFixture
         Return f
     End Function
 
-    ' Pumps the message loop until done() holds or the time is up.
-    Public Shared Function PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until done()
-            If Date.Now > until Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return True
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In New Form() {frmAcquisition.DefInstance, frmSubjectID.DefInstance, frmScanDescription.DefInstance}
             f.Dispose()

@@ -58,7 +58,7 @@ Public Class AcquisitionTests
             Assert.Contains("Place the specimen", answers.Texts(0))
             Assert.True(f.cmdStopScan.Enabled)
             Assert.False(f.cmdQuit.Enabled)
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+            Assert.True(PumpUntil(Function() answers.Count = 2))
             Assert.Equal("The scan has completed successfully.", answers.Texts(1))
         End Using
         Dim scan As String = fx.ScanFolder
@@ -109,10 +109,10 @@ Public Class AcquisitionTests
         Dim f As frmAcquisition = fx.Choose(fx.ShowAcquisition(), "Long")
         Using answers As New MessageBoxAnswerer("OK", "OK")
             Raise(f, "cmdStartScan_Click")
-            Assert.True(AcquisitionFixture.PumpUntil(Function() f.ProgressBar.Value >= 5))
+            Assert.True(PumpUntil(Function() f.ProgressBar.Value >= 5))
             Raise(f, "cmdStopScan_Click")
             Assert.False(f.cmdStopScan.Enabled)
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+            Assert.True(PumpUntil(Function() answers.Count = 2))
             Assert.Equal("Scan aborted by user.", answers.Texts(1))
         End Using
         Assert.True(f.gbStopScan)
@@ -132,9 +132,9 @@ Public Class AcquisitionTests
         Assert.False(f.gbStopScan)
         Using answers As New MessageBoxAnswerer("OK", "OK")
             Raise(f, "cmdStartScan_Click")
-            Assert.True(AcquisitionFixture.PumpUntil(Function() f.ProgressBar.Value >= 5))
+            Assert.True(PumpUntil(Function() f.ProgressBar.Value >= 5))
             Raise(f, "EVS_FGT_Camera_DoorOpened")
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+            Assert.True(PumpUntil(Function() answers.Count = 2))
             Assert.Equal("Scan aborted by user.", answers.Texts(1))
         End Using
         Assert.True(f.gbStopScan)

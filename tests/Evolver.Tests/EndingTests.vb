@@ -49,7 +49,7 @@ Public Class EndingTests
             Using answers As New MessageBoxAnswerer("OK", "OK")
                 Raise(f, "cmdStartScan_Click")
                 Console.WriteLine("child: scanning")
-                AcquisitionFixture.PumpUntil(Function() False, 60)
+                PumpUntil(Function() False, 60)
             End Using
             Return
         End If

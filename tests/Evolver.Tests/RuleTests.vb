@@ -116,7 +116,7 @@ Public Class RuleTests
         f.chkHomeAllStages.Checked = False
         Using answers As New MessageBoxAnswerer("OK", "OK")
             Raise(f, "cmdStartScan_Click")
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+            Assert.True(PumpUntil(Function() answers.Count = 2))
             Assert.Equal("The scan has completed successfully.", answers.Texts(1))
         End Using
         For Each bed As String In New String() {"1", "2"}
@@ -170,7 +170,7 @@ Public Class RuleTests
             Assert.Equal(75.0, f.EVS_FGT_Camera.protocolObjectPosition)
             Using answers As New MessageBoxAnswerer("OK", "OK")
                 Raise(f, "cmdStartScan_Click")
-                Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+                Assert.True(PumpUntil(Function() answers.Count = 2))
             End Using
             Assert.True(shutter.Called("getMinExposureTime(2)"))
             Assert.True(shutter.Called("SetTriggerMode(EXTERNAL_WITH_CAMERA_AND_TUBE)"))
@@ -211,7 +211,7 @@ Public Class RuleTests
             Raise(f, "cmdStartScan_Click")
             Assert.Contains("Please remove the specimen", answers.Texts(1))
             Assert.True(f.EVS_FGT_Camera.bScanBrightDarkFirst)
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 3))
+            Assert.True(PumpUntil(Function() answers.Count = 3))
         End Using
         Dim scan As String = fx.ScanFolder
         Assert.True(File.GetLastWriteTime(Path.Combine(scan, "bright.vff")) <= File.GetLastWriteTime(Path.Combine(scan, "acq0000.vff")))
@@ -226,7 +226,7 @@ Public Class RuleTests
         f.chkTwoClickScan.Checked = True
         Using answers As New MessageBoxAnswerer("OK", "OK")
             Raise(f, "cmdStartScan_Click")
-            Assert.True(AcquisitionFixture.PumpUntil(Function() answers.Count = 2))
+            Assert.True(PumpUntil(Function() answers.Count = 2))
             Assert.Contains("Could not find Reconstruction Utility here:", answers.Texts(1))
         End Using
         Assert.False(f.IsDisposed)

@@ -131,7 +131,7 @@ Public Class StartTests
         psi.UseShellExecute = False
         Using p As Process = Process.Start(psi)
             Try
-                Assert.True(AcquisitionFixture.PumpUntil(Function() modListNT.IsProgramRunning("Evolver.exe") = before + 1, 20))
+                Assert.True(PumpUntil(Function() modListNT.IsProgramRunning("Evolver.exe") = before + 1, 20))
                 Assert.Equal(CShort(0), modListNT.IsProgramRunning("NoSuchProgram.exe"))
             Finally
                 p.Kill()

@@ -206,10 +206,7 @@ Public Class JobTests
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
         End Try
-        Dim until As Date = Date.Now.AddSeconds(10)
-        Do While Not File.Exists(record) And Date.Now < until
-            Threading.Thread.Sleep(50)
-        Loop
+        PumpUntil(Function() File.Exists(record), 10)
         Assert.Equal(ProtocolDir & "\Standard.protocol", File.ReadAllText(record))
     End Sub
 End Class

@@ -284,10 +284,7 @@ Public Class JobTests
                 Assert.True(f.cmdViewMiniVol.Enabled)
                 f.cmdViewMiniVol.PerformClick()
                 File.WriteAllText(d & "/Mouse12/010/1/Volumes/SubVolumeCoordinates", "1 1 1" & vbLf & "2 2 2" & vbLf)
-                Dim until As Date = Date.Now.AddSeconds(10)
-                Do Until File.Exists(d & "/Mouse12/010/2/Volumes/SubVolumeCoordinates") OrElse Date.Now > until
-                    Pump(100)
-                Loop
+                PumpUntil(Function() File.Exists(d & "/Mouse12/010/2/Volumes/SubVolumeCoordinates"), 10)
                 Assert.Equal("1 1 1" & vbLf & "2 2 2" & vbLf, File.ReadAllText(d & "/Mouse12/010/2/Volumes/SubVolumeCoordinates"))
             Finally
                 CloseForm(f)
@@ -507,10 +504,7 @@ Public Class JobTests
             Dim f As MainForm = StartForm(WriteScan(d & "/Mouse12/017"))
             Try
                 f.btnJobManager.PerformClick()
-                Dim until As Date = Date.Now.AddSeconds(10)
-                Do Until File.Exists(d & "/started") OrElse Date.Now > until
-                    Pump(100)
-                Loop
+                PumpUntil(Function() File.Exists(d & "/started"), 10)
                 Assert.True(File.Exists(d & "/started"))
                 f.cmdQuit.PerformClick()
                 Pump(200)

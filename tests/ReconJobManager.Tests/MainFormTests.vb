@@ -297,10 +297,7 @@ Public Class MainFormTests
         WriteQueue(ServerJob("a"))
         Dim f As MainForm = StartProgram()
         Raise(f, "lblProcessing_DoubleClick")
-        Dim until As Date = Date.Now.AddSeconds(10)
-        Do Until File.Exists(opened) OrElse Date.Now > until
-            Threading.Thread.Sleep(50)
-        Loop
+        PumpUntil(Function() File.Exists(opened), 10)
         Assert.Equal(mQueue, File.ReadAllText(opened).TrimEnd())
     End Sub
 

@@ -150,11 +150,7 @@ Public Class RuleTests
             f.cmdAppendFiles.PerformClick()
             Assert.Equal(Title & " - Error", f.Text)
             ' The status shows for 2 s, then the plain title comes back.
-            Dim until As Date = Date.Now.AddSeconds(2.5)
-            Do While Date.Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
+            Pump(2500)
             Assert.Equal(Title, f.Text)
         Finally
             f.Close()

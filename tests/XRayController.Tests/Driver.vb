@@ -35,10 +35,7 @@ Public MustInherit Class Driver
     End Sub
 
     Friend Sub WaitForMotor(ByVal f As XRayController)
-        Dim until As Date = Date.Now.AddSeconds(20)
-        Do While f.XRayMotor.evsMtrDone() <> 0 AndAlso Date.Now < until
-            Pump(20)
-        Loop
+        PumpUntil(Function() f.XRayMotor.evsMtrDone() = 0, 20)
     End Sub
 
     ' Another program's shutter broadcast (PostMessage to HWND_BROADCAST), delivered to every form.

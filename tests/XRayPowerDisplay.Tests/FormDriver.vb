@@ -37,6 +37,17 @@ Public Module FormDriver
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
     End Function
 
+    ' Runs the message loop until done() holds (True) or the seconds are up (False).
+    Public Function PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until done()
+            If Date.Now > until Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
+
     ' Sets a value under HKLM\SOFTWARE\GEMS\<key> and gives back the old one (Nothing when absent).
     Public Function SetGems(ByVal key As String, ByVal name As String, ByVal value As Object) As Object
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\GEMS\" & key)

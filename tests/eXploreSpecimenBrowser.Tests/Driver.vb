@@ -86,17 +86,6 @@ Public MustInherit Class BrowserTest
         Browser.lvVolumes.FindItem(name).Selected = True
     End Sub
 
-    ' Runs the message loop until the condition holds (or the time is up).
-    Protected Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000) As Boolean
-        Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
-        Do
-            Application.DoEvents()
-            If condition() Then Return True
-            Threading.Thread.Sleep(20)
-        Loop While Date.Now < until
-        Return condition()
-    End Function
-
     ' A program at file that, when started, writes its arguments (one line) into file & ".args".
     Protected Shared Function Recorder(ByVal file As String) As String
         Directory.CreateDirectory(Path.GetDirectoryName(file))
@@ -107,7 +96,7 @@ Public MustInherit Class BrowserTest
 
     ' What the recorder at file was started with; Nothing when it was not started.
     Protected Shared Function Recorded(ByVal file As String) As String
-        WaitFor(Function() IO.File.Exists(file & ".args"), 5000)
+        PumpUntil(Function() IO.File.Exists(file & ".args"), 5)
         Threading.Thread.Sleep(100)
         If Not IO.File.Exists(file & ".args") Then Return Nothing
         Return IO.File.ReadAllText(file & ".args").TrimEnd()

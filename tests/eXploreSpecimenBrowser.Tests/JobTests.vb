@@ -90,9 +90,9 @@ Public Class JobTests
         SelectNode(Data, "Mouse12", "Mouse 12 whole body")
         Dim folder As String = Path.Combine(Data, "Mouse12", "1", "Volumes")
         File.Copy(Path.Combine(folder, "vol_full.vff"), Path.Combine(folder, "recon2.vff"))
-        Assert.True(WaitFor(Function() Volumes().Contains("recon2.vff")))
+        Assert.True(PumpUntil(Function() Volumes().Contains("recon2.vff"), 5))
         File.Delete(Path.Combine(folder, "vol_full.vff"))
-        Assert.True(WaitFor(Function() Not Volumes().Contains("vol_full.vff")))
+        Assert.True(PumpUntil(Function() Not Volumes().Contains("vol_full.vff"), 5))
         Assert.Equal({"mini_vol.vff", "recon2.vff"}, Volumes())
     End Sub
 
@@ -158,12 +158,12 @@ Public Class JobTests
         Start()
         Dim running As Process = RunAs(Path.Combine(Work, "Evolver"))
         Try
-            Assert.True(WaitFor(Function() Not Browser.btnNewScan.Enabled, 3000))
+            Assert.True(PumpUntil(Function() Not Browser.btnNewScan.Enabled, 3))
         Finally
             running.Kill()
             running.WaitForExit()
         End Try
-        Assert.True(WaitFor(Function() Browser.btnNewScan.Enabled, 3000))
+        Assert.True(PumpUntil(Function() Browser.btnNewScan.Enabled, 3))
     End Sub
 
     ' Job: the Folders dialog adds and removes search paths, saved in the registry, and the tree follows.
@@ -226,7 +226,7 @@ Public Class JobTests
         Process.Start("chmod", "+x """ & file & """").WaitForExit()
         RunAs = Process.Start(file, "60")
         Dim pid As Integer = RunAs.Id
-        WaitFor(Function() IO.File.ReadAllText("/proc/" & pid & "/cmdline").StartsWith(file))
+        PumpUntil(Function() IO.File.ReadAllText("/proc/" & pid & "/cmdline").StartsWith(file), 5)
     End Function
 End Class
 
