@@ -22,7 +22,7 @@ namespace IWshRuntimeLibrary
             if (HasDriveLetters || string.IsNullOrEmpty(path))
                 return path;
             if (path.Length >= 2 && path[1] == ':' && char.IsLetter(path[0]))
-                path = "/" + path.Substring(2);
+                path = "/" + path.Substring(2).TrimStart(Separators);
             return path.Replace('\\', '/');
         }
 
