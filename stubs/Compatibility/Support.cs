@@ -64,7 +64,11 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         {
             if (Modal == (int)FormShowConstants.Modal)
             {
+                bool ownerEnabled = OwnerForm == null || OwnerForm.Enabled;
                 Form.ShowDialog(OwnerForm);
+                // A dialog that ends by hiding itself leaves its owner disabled under Mono; Windows enables it again.
+                if (OwnerForm != null)
+                    OwnerForm.Enabled = ownerEnabled;
             }
             else
             {
