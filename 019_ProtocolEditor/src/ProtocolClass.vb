@@ -615,12 +615,10 @@ Public Class ProtocolClass
             Return m_dAngleOfIncrement
         End Get
         Set(ByVal Value As Double)
-            ' Limits here are fixed at 0.1 to 360 degrees, independent of the Min_ and
-            ' Max_Angle_Of_Increment properties.
-            If Value > 360 Then
-                Throw New System.Exception("The maximum acceptable angle of increment is " + CStr(360) + " degrees")
-            ElseIf Value < 0.1 Then
-                Throw New System.Exception("The minimum acceptable angle of increment is " + CStr(0.1) + " degrees")
+            If Value > Max_Angle_Of_Increment Then
+                Throw New System.Exception("The maximum acceptable angle of increment is " + CStr(Max_Angle_Of_Increment) + " degrees")
+            ElseIf Value < Min_Angle_Of_Increment Then
+                Throw New System.Exception("The minimum acceptable angle of increment is " + CStr(Min_Angle_Of_Increment) + " degrees")
             Else
                 m_dAngleOfIncrement = Value
             End If
@@ -676,14 +674,20 @@ Public Class ProtocolClass
     End Property
 
     ''' <summary>
-    ''' The minimum and maximum are checked by the editor, not here.
+    ''' Checked against the minimum and maximum of the current bin mode.
     ''' </summary>
     Public Property IntegrationTime() As Integer
         Get
             Return m_iIntegrationTime
         End Get
         Set(ByVal Value As Integer)
-            m_iIntegrationTime = Value
+            If Value < Min_IntegrationTime(-1) Then
+                Throw New System.Exception("Exposure time must be at least " + CStr(Min_IntegrationTime(-1)) + " ms")
+            ElseIf Value > Max_IntegrationTime(-1) Then
+                Throw New System.Exception("Exposure time must be no more than " + CStr(Max_IntegrationTime(-1)) + " ms")
+            Else
+                m_iIntegrationTime = Value
+            End If
         End Set
     End Property
 
@@ -735,7 +739,11 @@ Public Class ProtocolClass
             Return m_iFramesToAverage
         End Get
         Set(ByVal Value As Integer)
-            m_iFramesToAverage = Value
+            If Value < 1 Then
+                Throw New System.Exception("At least 1 frame must be averaged")
+            Else
+                m_iFramesToAverage = Value
+            End If
         End Set
     End Property
 

@@ -13,7 +13,9 @@ Public Class RuleTests
     <InlineData("MS90", "txtKVP", "30", "The minimum acceptable voltage is 40 kVp", "KVP", "80")>
     <InlineData("MS90", "txtMA", "200", "The maximum acceptable current is 180 uA", "MA", "80")>
     <InlineData("MS90", "txtHighUA", "181", "The maximum acceptable current is 180 uA", "HIGH_UA", "80")>
-    <InlineData("MS90", "txtAngleOfIncrement", "400", "The maximum acceptable angle of increment is 360 degrees", "ANG_INC", "0.5")>
+    <InlineData("MS90", "txtAngleOfIncrement", "20", "The maximum acceptable angle of increment is 10 degrees", "ANG_INC", "0.5")>
+    <InlineData("MS90", "txtIntegrationTime", "500", "Exposure time must be at least 1600 ms", "INTEGRATION_TIME", "1700")>
+    <InlineData("MS90", "txtFramesToAverage", "0", "At least 1 frame must be averaged", "FRAMES", "2")>
     <InlineData("MS90", "txtObjectPosition", "10", "Object position must be greater than or equal to 50", "OBJECT_POS", "60")>
     <InlineData("RS80", "txtFOVRequired", "200", "The number of scans required must be between 1 and 6.", "BED_NUM_POS", "1")>
     <InlineData("RS80", "txtScansRequired", "7", "The number of scans required must be between 1 and 6.", "BED_NUM_POS", "1")>
