@@ -326,6 +326,11 @@ Public Class CSD_Form
             res = ShellExecute(res, "Open", sFilePath, "", "C:\", 1)
         End If
     End Sub
+    ' Mono stacks a ListView's rows over its column header when it lays the list out hidden (as
+    ' Load and a column click do), so a list is laid out again whenever it is shown (or hidden).
+    Private Sub lv_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvErrorLogs.VisibleChanged, lvErrorLogBackUps.VisibleChanged, lvPersistentLogs.VisibleChanged
+        sender.EndUpdate()
+    End Sub
     ''' <summary>
     ''' One click sets the same comparer on all three lists and sorts them all, so switching lists
     ''' keeps the chosen order. Column 0 is name, 1 size, 2 date; sorting is always ascending.

@@ -60,6 +60,28 @@ Public Class CSD_FormTests
         Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
     End Function
 
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XTranslateCoordinates(ByVal display As IntPtr, ByVal src As IntPtr, ByVal dest As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef destX As Integer, ByRef destY As Integer, ByRef child As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XCloseDisplay(ByVal display As IntPtr) As Integer
+    End Function
+
+    ' Whether X hands a click on the list's top line (its column header) to another window than a
+    ' click low in the list (its rows): so it does when the header is shown above the rows.
+    Private Shared Function HeaderTakesClicks(ByVal lv As ListView) As Boolean
+        Application.DoEvents()
+        Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim x, y As Integer, top, rows As IntPtr
+        XTranslateCoordinates(display, lv.Handle, lv.Handle, 20, 5, x, y, top)
+        XTranslateCoordinates(display, lv.Handle, lv.Handle, 20, lv.ClientSize.Height - 5, x, y, rows)
+        XCloseDisplay(display)
+        Return top <> rows
+    End Function
+
     ' An "xdg-open" of the test's own on the PATH, which keeps the file it is asked to open.
     Private Function FakeOpener() As String
         Dim bin As String = Path.Combine(mDir, "bin")
@@ -201,7 +223,8 @@ Public Class CSD_FormTests
         Assert.Equal(0, f.lvErrorLogs.Items.Count + f.lvErrorLogBackUps.Items.Count + f.lvPersistentLogs.Items.Count)
     End Sub
 
-    ' Job: a column click sorts all three lists by name, size or date; sizes as numbers, dates as dates.
+    ' Job: a click on a list's column header, shown above its rows, sorts all three lists by name, size
+    ' or date; sizes as numbers, dates as dates.
     <Fact>
     Public Sub ColumnClickSortsByNameSizeOrDate()
         WriteLog("big.log", 1100 * 1024, #2/1/2020#)
@@ -211,6 +234,7 @@ Public Class CSD_FormTests
         WriteLog("w.log~", 9 * 1024, #1/1/2019#)
         Dim f As CSD_Form = StartProgram()
         Fire(f.panelErrorLogsOff, "OnClick", EventArgs.Empty)
+        Assert.True(HeaderTakesClicks(f.lvErrorLogs))
         Assert.Equal("1,100 KB", f.lvErrorLogs.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "big.log").SubItems(1).Text)
 
         Fire(f.lvErrorLogs, "OnColumnClick", New ColumnClickEventArgs(1))
@@ -219,6 +243,8 @@ Public Class CSD_FormTests
         Fire(f.lvErrorLogs, "OnColumnClick", New ColumnClickEventArgs(2))
         Assert.Equal(New String() {"small.log", "big.log", "Zed.log"}, Names(f.lvErrorLogs))
         Assert.Equal(New String() {"w.log~", "x.log~"}, Names(f.lvErrorLogBackUps))
+        f.btnErrorLogBackUps.PerformClick()
+        Assert.True(HeaderTakesClicks(f.lvErrorLogBackUps))
         Fire(f.lvErrorLogBackUps, "OnColumnClick", New ColumnClickEventArgs(0))
         Assert.Equal(New String() {"big.log", "small.log", "Zed.log"}, Names(f.lvErrorLogs))
         Assert.Equal(New String() {"w.log~", "x.log~"}, Names(f.lvErrorLogBackUps))
