@@ -105,8 +105,9 @@ Public Class RuleTests
     End Sub
 
     ' Branch: several bed positions get a folder each, with their own Parameters.txt, evolver.log,
-    ' full.rfan and the scan's Description.txt, and the camera scans each bed; a dirty motor flag
-    ' has the stages homed and is cleared.
+    ' full.rfan and the scan's Description.txt, and the camera scans each bed, leaving there the uAs
+    ' and MultiBedMatrix.txt that ReconInterface reads from a bed's folder (the z shift the 20 mm bed
+    ' step in pixels of 0.0142857 mm); a dirty motor flag has the stages homed and is cleared.
     <Fact>
     Public Sub MultiBedScanFillsAFolderPerBed()
         fx.SetValue("Acquisition", "MultiBedDistance_2", "20")
@@ -126,6 +127,8 @@ Public Class RuleTests
             Assert.True(File.Exists(Path.Combine(folder, "Parameters.txt")))
             Assert.Equal("4200", File.ReadAllLines(Path.Combine(folder, "full.rfan"))(0))
             Assert.Equal(5, Directory.GetFiles(folder, "acq*.vff").Length)
+            Assert.Equal(New String() {"90", "0", "0"}, File.ReadAllLines(Path.Combine(folder, "uAs")))
+            Assert.Equal("1 0 0 0 0 1 0 0 0 0 1 1400 0 0 0 1", File.ReadAllLines(Path.Combine(folder, "MultiBedMatrix.txt"))(0))
         Next
         Assert.Null(GetKey("Acquisition", "MotorDirtyFlag"))
     End Sub

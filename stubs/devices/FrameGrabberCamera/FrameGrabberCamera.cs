@@ -5,8 +5,10 @@
 // rod) through the detector's own gain and dark pattern, as 16-bit big-endian VFF files (a text header of
 // "name=value;" lines ending in a form-feed line, then the data) named as the scan's evolver.log gives them:
 // <scan>\acq0000.vff .. acq<views-1>.vff (with several bed positions <scan>\<bed>\acq....vff), <scan>\bright.vff and
-// <scan>\dark.vff when captured (first or last as bScanBrightDarkFirst says), plus full.center and full.slice, and
-// with the bright <scan>\uAs (the tube current, then the first and last index of the bright's frames: 0 0). It
+// <scan>\dark.vff when captured (first or last as bScanBrightDarkFirst says), plus full.center, full.slice and with
+// the bright uAs (the tube current, then the first and last index of the bright's frames: 0 0) in the scan folder
+// and each bed's; a bed's folder also gets MultiBedMatrix.txt, the 4 x 4 row-by-row matrix from one bed to the
+// next with the bed step (protocolBedInc mm) as z translation (element 11) in the projections' pixels. It
 // raises UpdateCaptureProgress in hundredths of a percent, up to 10000, and ScanFinished with the seconds taken
 // (also after StopScanning). In automatic mode it asks for the vial to be taken out (AL_RemoveVialFromScanner)
 // before the bright after the scan. The door stays closed and nothing fails, so CheckErrors gives 0 and DoorOpened
@@ -175,6 +177,8 @@ namespace Devices
                 string directory = beds > 1 ? Path.Combine(scanDirectory, bed.ToString()) : scanDirectory;
                 Directory.CreateDirectory(directory);
                 WriteScanInfo(directory);
+                if (beds > 1)
+                    File.WriteAllText(Path.Combine(directory, "MultiBedMatrix.txt"), "1 0 0 0 0 1 0 0 0 0 1 " + Math.Round(protocolBedInc / PixelSize, 3).ToString(CultureInfo.InvariantCulture) + " 0 0 0 1\r\n");
                 for (int view = 0; view < protocolViews; view++)
                     frames.Enqueue(new Frame { Kind = FrameKind.Projection, Path = Path.Combine(directory, "acq" + view.ToString("0000") + ".vff"), Angle = view * increment, Bed = bed });
             }
@@ -308,10 +312,7 @@ namespace Devices
         private void QueueBrightAndDark()
         {
             if (bCaptureBright)
-            {
                 frames.Enqueue(new Frame { Kind = FrameKind.Bright, Path = Path.Combine(scanDirectory, "bright.vff") });
-                File.WriteAllText(Path.Combine(scanDirectory, "uAs"), protocolMA.ToString(CultureInfo.InvariantCulture) + "\r\n0\r\n0\r\n");
-            }
             if (bCaptureDark)
                 frames.Enqueue(new Frame { Kind = FrameKind.Dark, Path = Path.Combine(scanDirectory, "dark.vff") });
         }
@@ -346,6 +347,8 @@ namespace Devices
             int bin = Bin();
             File.WriteAllText(Path.Combine(directory, "full.center"), (detectorWidth / bin / 2.0).ToString(CultureInfo.InvariantCulture) + "\r\n");
             File.WriteAllText(Path.Combine(directory, "full.slice"), (detectorHeight / bin / 2).ToString(CultureInfo.InvariantCulture) + "\r\n");
+            if (bCaptureBright)
+                File.WriteAllText(Path.Combine(directory, "uAs"), protocolMA.ToString(CultureInfo.InvariantCulture) + "\r\n0\r\n0\r\n");
         }
 
         private int Bin()
