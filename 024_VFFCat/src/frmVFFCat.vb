@@ -254,9 +254,9 @@ Partial Friend Class frmVFFCat
         fName = CType(e.Data.GetData(DataFormats.FileDrop), Object)(0).ToString()
         txtFileSpec.Text = fName
         ' Dropping "C:\d\scan.0003.vff" makes the two GetBaseName calls strip ".vff" and then
-        ' ".0003". That gives spec "C:\d\scan%04d.vff", start "0003", end 4 and output
-        ' "C:\d\scan.vff".
-        txtFileSpec.Text = oGFS.GetParentFolderName(fName) & "\" & oGFS.GetBaseName(oGFS.GetBaseName(fName)) & "%04d.vff"
+        ' ".0003"; the dot goes back before the number. That gives spec "C:\d\scan.%04d.vff",
+        ' start "0003", end 4 and output "C:\d\scan.vff".
+        txtFileSpec.Text = oGFS.GetParentFolderName(fName) & "\" & oGFS.GetBaseName(oGFS.GetBaseName(fName)) & ".%04d.vff"
         txtStartNumber.Text = oGFS.GetExtensionName(oGFS.GetBaseName(fName))
         ' "0003" + 1 is a numeric addition under late binding, so the leading zeros are dropped.
         txtEndNumber.Text = CStr(oGFS.GetExtensionName(oGFS.GetBaseName(fName)) + 1)
