@@ -186,11 +186,10 @@ Public Class JobTests
         Try
             f.btnCatTab.PerformClick()
             Raise(f, "txtFileSpec_DragDrop", Drop(d & "/scan.0003.vff"))
-            Assert.Equal(d & "\scan%04d.vff", f.txtFileSpec.Text)
+            Assert.Equal(d & "\scan.%04d.vff", f.txtFileSpec.Text)
             Assert.Equal("0003", f.txtStartNumber.Text)
             Assert.Equal("4", f.txtEndNumber.Text)
             Assert.Equal(d & "\scan.vff", f.txtOutputFile.Text)
-            f.txtFileSpec.Text = d & "\scan.%04d.vff"
             Raise(f, "txtOutputFile_DragDrop", Drop(d & "/out.vff"))
             Assert.Equal(d & "/out.vff", f.txtOutputFile.Text)
             f.cmdStart.PerformClick()
