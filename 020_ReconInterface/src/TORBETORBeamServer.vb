@@ -10,8 +10,7 @@ Module TORBETORBeamServer
     ''' </summary>
     Public gTORBETORBeamServerRegistry As New TORBETOR_Registry()
     ''' <summary>
-    ''' Set only when GetPreviousServer connects to a stored server. They stay unchanged when it
-    ''' falls back to the local server.
+    ''' Set by GetPreviousServer: the stored server it connects to, else the local server.
     ''' </summary>
     Private strCurrentIPAddress As String, strCurrentPortNumber As String
 
@@ -81,6 +80,8 @@ Module TORBETORBeamServer
         Dim previousServerInfo As New TORBETORBeamServerInfo()
 
         LocalServer = GetLocalServer()
+        strCurrentIPAddress = New Uri(LocalServer.Url).Host
+        strCurrentPortNumber = CStr(New Uri(LocalServer.Url).Port)
         If (IsServerAlive(LocalServer) = False) Then
 
             MsgBox("Unable to communicate with local reconstruction daemon. Using fallback reconstruction methods.")
@@ -111,8 +112,8 @@ Module TORBETORBeamServer
             End If
 
 
-            ' No stored name means no previous choice. The local server is used and the current
-            ' address and port are left unchanged.
+            ' No stored name means no previous choice. The local server is used, with its address
+            ' and port as the current ones.
             If (strPreviousServerName Is Nothing) Then
                 GetPreviousServer = LocalServer
                 Exit Function

@@ -148,6 +148,8 @@ Public Class JobTests
         File.WriteAllText(queue, "1 1 localhost 8000 /other/job.vff" & vbLf & "evsbeam.exe -i x" & vbLf)
         Dim before As Integer = 2
         Dim old As Object = SetGems("Recon", "QueueFileName", queue)
+        ' A user who never chose a server: the job names the local server that ReconJobManager runs it on.
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\GEMS\TORBETORBeam").DeleteValue("PreviousServerName", False)
         Using a As New MessageBoxAnswerer()
             Dim f As MainForm = StartForm(log)
             Try
@@ -155,7 +157,7 @@ Public Class JobTests
                 f.cmdStart.PerformClick()
                 Dim lines() As String = File.ReadAllLines(queue).Skip(before).ToArray()
                 Assert.Equal(2, lines.Length)
-                Assert.StartsWith("1 1 ", lines(0))
+                Assert.StartsWith("1 1 127.0.0.1 8000 ", lines(0))
                 Assert.EndsWith("\Volumes\mini_vol.vff", lines(0))
                 Assert.Contains("-i """ & d & "/Mouse12/005\Corrected\uwarp%04d.vff""", lines(1))
                 Assert.Equal({"The Job has been added to the recon queue."}, a.Texts)
