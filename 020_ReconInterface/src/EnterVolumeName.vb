@@ -54,18 +54,19 @@ Partial Friend Class EnterVolumeName
     End Property
 
     ''' <summary>
-    ''' Hides rather than closes so the caller can still read m_bCancel; the stored base name never
-    ''' includes the extension shown beside the box.
+    ''' Ends the dialog through its result, which hides it without closing, so the caller can still
+    ''' read m_bCancel and gets its form back enabled; the stored base name never includes the
+    ''' extension shown beside the box.
     ''' </summary>
     Private Sub cmdAccept_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAccept.Click
         m_bCancel = False
         gstrVolumeNameBase = txtSubjectFileName.Text
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdQuit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdQuit.Click
         m_bCancel = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub EnterVolumeName_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -180,6 +180,7 @@ Public Class JobTests
                 f.chkMiniVol.Checked = False
                 f.cmdStart.PerformClick()
                 Assert.True(File.Exists(d & "/Mouse12/006/Volumes/Mouse_12_-_Head_scan.vff"))
+                Assert.True(f.Enabled)
             Finally
                 CloseForm(f)
             End Try
