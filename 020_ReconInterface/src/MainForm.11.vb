@@ -88,12 +88,11 @@ Partial Public Class MainForm
                     iScanCount += 1
                     If gEvolverLog.iNumberOfScans > 1 Then
                         Dim di As New FileInfo(gstrScanDirectory & "\..\" & i)
-                        ' InStr is 1-based and Substring is 0-based, so this drops everything up
-                        ' to and including the first backslash. For example, "D:\scans\1" becomes
-                        ' "scans\1". Only that tail is swapped in the command, so the drive prefix
-                        ' the command already has is left alone.
-                        Dim strOldValue As String = sCorrectedFilePath.Substring(InStr(sCorrectedFilePath, "\"))
-                        Dim strNewValue As String = di.FullName.Substring(InStr(di.FullName, "\"))
+                        ' This drops the path's root. For example, "D:\scans\1" becomes "scans\1"
+                        ' and "/scans/1" "scans/1". Only that tail is swapped in the command, so the
+                        ' drive prefix the command already has is left alone.
+                        Dim strOldValue As String = sCorrectedFilePath.Substring(Path.GetPathRoot(sCorrectedFilePath).Length)
+                        Dim strNewValue As String = di.FullName.Substring(Path.GetPathRoot(di.FullName).Length)
                         ' sBeamCommand carries over between beds, so each pass replaces the
                         ' previous bed's path. sCorrectedFilePath must be updated in step on the
                         ' next line, or later replacements find nothing.
@@ -217,8 +216,6 @@ Partial Public Class MainForm
                         End If
                     End If
                 End If
-                ' In correct-and-reconstruct mode, only scan index 1 is considered.
-                If m_bCorrectAndReconstruct Then Exit For
             Next i
             lblStatusLabel.Text = "Reconstruction Status"
         Else

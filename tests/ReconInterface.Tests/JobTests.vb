@@ -410,15 +410,20 @@ Public Class JobTests
     <Fact>
     Public Sub CorrectsAndReconstructsInBatchMode()
         Dim d As String = NewFolder()
-        Dim log As String = WriteScan(d & "/Mouse12/015")
+        For b As Integer = 1 To 2
+            WriteScan(d & "/Mouse12/015/" & b, beds:=2)
+            File.WriteAllText(d & "/Mouse12/015/" & b & "/MultiBedMatrix.txt", "1 0 0 12 0 1 0 8 0 0 1 -30 0 0 0 1" & vbLf)
+        Next
         SetGems("Recon", "CorrectAndReconstruct", "True")
         Using a As New MessageBoxAnswerer()
-            Dim f As MainForm = StartForm(log)
+            Dim f As MainForm = StartForm(d & "/Mouse12/015/1/evolver.log")
             Try
                 Raise(f, "MainForm_Activated")
                 Assert.Equal("False", GetGems("Recon", "CorrectAndReconstruct"))
-                Assert.True(File.Exists(d & "/Mouse12/015/Corrected/uwarp0003.vff"))
-                Assert.True(New FileInfo(d & "/Mouse12/015/Volumes/mini_vol.vff").Length > 0)
+                For b As Integer = 1 To 2
+                    Assert.True(File.Exists(d & "/Mouse12/015/" & b & "/Corrected/uwarp0003.vff"))
+                    Assert.True(New FileInfo(d & "/Mouse12/015/" & b & "/Volumes/mini_vol.vff").Length > 0)
+                Next
                 Assert.Equal({"5", "5", "5"}, {f.UpDownXBinSize.Text, f.UpDownYBinSize.Text, f.UpDownViewIncrement.Text})
                 Assert.True(f.cmdViewMiniVol.Enabled)
                 Assert.Empty(a.Texts)
