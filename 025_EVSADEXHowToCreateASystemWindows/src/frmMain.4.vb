@@ -408,14 +408,13 @@ Partial Public Class frmMain
 
         Timer.Enabled = True
 
-        ' Nothing in this method changes m_State. The loop exits only after code run during
-        ' DoEvents sets it to XRAY_OFF, and until then the UI thread stays inside this handler.
-        ' Called with no sender from the warm notice's Scan Control button, it runs inside
-        ' Timer_Tick, whose timer does not tick again until that returns: there it runs the tick.
+        ' Nothing in this method changes m_State; the loop exits once a tick sets it to XRAY_OFF.
+        ' Taken inside Timer_Tick (from the warm notice, or a menu click in the tick's DoEvents),
+        ' the timer does not tick again until that returns, so the loop runs the tick itself.
         While m_State <> STATES.XRAY_OFF
             System.Threading.Thread.Sleep(250)
             Application.DoEvents()
-            If sender Is Nothing Then Timer_Tick(Timer, EventArgs.Empty)
+            Timer_Tick(Timer, EventArgs.Empty)
         End While
         FreeDevices()
 
@@ -464,11 +463,12 @@ Partial Public Class frmMain
 
         SetCommand(COMMANDS.TURN_OFF)
 
-        ' This is the same blocking wait as in mnuShutdownXrays_Click. If the state is already
-        ' XRAY_OFF, the loop is skipped and the timer stays off.
+        ' This is the same blocking wait as in mnuShutdownXrays_Click, running the tick itself. If
+        ' the state is already XRAY_OFF, the loop is skipped and the timer stays off.
         While (m_State <> STATES.XRAY_OFF)
             Threading.Thread.Sleep(250)
             Application.DoEvents()
+            Timer_Tick(Timer, EventArgs.Empty)
         End While
 
         Call Shutdown()

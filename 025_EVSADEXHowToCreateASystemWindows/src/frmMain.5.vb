@@ -60,6 +60,9 @@ Partial Public Class frmMain
 
       ' This allows the menu to work when the timer's processing sequence is running
       Application.DoEvents()
+      ' A Shut down X-rays taken there has turned the X-rays off, freed the devices and turned the
+      ' timer back on.
+      If m_ConnectedState = CONNECTED_STATE.DISCONNECTED Then Return
 
       'once every 30 seconds as long as the tube is not off, send a keep alive command
       If m_State <> STATES.XRAY_OFF Then
@@ -637,6 +640,8 @@ Partial Public Class frmMain
                      Return
 
                   Case Else
+                     ' X-rays Off, taken while the notice was up, has left the choices of scan mode.
+                     If m_State = STATES.XRAY_OFF Then Exit Select
                      mnuXXMinutesToScan.Enabled = False
                      mnuIdle.Enabled = True
                      mnuShutdownXrays.Enabled = True
