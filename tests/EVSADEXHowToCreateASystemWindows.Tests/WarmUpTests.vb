@@ -16,7 +16,7 @@ Public Class WarmUpTests
     Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "warmup-" & Guid.NewGuid().ToString("N"))
     Private WithEvents mAnswerer As New Timer
     Private ReadOnly mPopups As New List(Of String)
-    Private mScanControl As Boolean
+    Private mScanControl, mXRaysOff As Boolean
     Private ReadOnly mDoorAnswers As New Queue(Of KeyValuePair(Of String, Action))
     Private mDoorWarnings As Integer
     Private mDoorText As String
@@ -90,7 +90,8 @@ Public Class WarmUpTests
     End Function
 
     ' Runs frmMain.Main in a process of its own (WarmUpRunner: clicks the notices away, answers Yes
-    ' to quitting, "exit" idles the tube and then chooses Exit) and gives its exit code.
+    ' to quitting, "exit" warms the tube up and chooses Exit with the warm notice up) and gives its
+    ' exit code.
     Private Function RunProgram(ByVal ParamArray args() As String) As Integer
         Dim runner As String = Path.Combine(Path.GetDirectoryName(GetType(WarmUpTests).Assembly.Location), "..", "WarmUpRunner", "WarmUpRunner.exe")
         Dim psi As New ProcessStartInfo("mono", """" & runner & """ " & String.Join(" ", args))
@@ -110,6 +111,7 @@ Public Class WarmUpTests
             Dim popup As MSNPopup = TryCast(f, MSNPopup)
             If popup IsNot Nothing AndAlso popup.Visible AndAlso Not popup.Timer1.Enabled Then
                 mPopups.Add(popup.lblMessage.Text)
+                If mXRaysOff Then mForms(0).btnSleep.PerformClick()
                 If mScanControl AndAlso popup.btnButton.Visible Then
                     popup.btnButton.PerformClick()
                 Else
@@ -198,6 +200,21 @@ Public Class WarmUpTests
         Assert.NotNull(GetGems("Acquisition", "LastXRayTurnOffTime2"))
     End Sub
 
+    ' Job: X-rays Off (button) with the warm notice up, inside the tick that waits on it: the X-rays
+    ' go off, the turn-off is recorded, and scan mode's choices stay once the notice is gone.
+    <Fact>
+    Public Sub XRaysOffWithTheWarmNoticeUpTurnsTheXRaysOff()
+        mXRaysOff = True
+        Dim f As frmMain = StartProgram()
+        f.btnLessThanXX.PerformClick()
+        Assert.True(PumpUntil(Function() mPopups.Count = 1))
+        Assert.Equal("XRAY_OFF", f.lblState.Text)
+        Assert.Equal("DISCONNECTED", f.lblConnectedState.Text)
+        Assert.NotNull(GetGems("Acquisition", "LastXRayTurnOffTime"))
+        Assert.True(f.btnLessThanXX.Enabled)
+        Assert.False(f.btnSleep.Enabled)
+    End Sub
+
     ' Job: Idle (button): pre-warm, then the tube idles at warming power; kV and uA are polled,
     ' and the shutter is kept alive.
     <Fact>
@@ -233,13 +250,15 @@ Public Class WarmUpTests
         Assert.Null(GetGems("Acquisition", "LastXRayTurnOffTime"))
     End Sub
 
-    ' Job: Exit (tray menu) with the tube on: the X-rays are turned off and the program ends.
+    ' Job: Exit (tray menu) with the warm notice up, inside the tick that waits on it: the X-rays
+    ' are turned off from full power and the program ends.
     <Fact>
     Public Sub ExitTurnsTheXRaysOffAndEndsTheProgram()
         Assert.Equal(0, RunProgram("exit"))
         Dim text As String = Log()
         Assert.Contains("----- mnuExitApp_Click -----", text)
         Assert.True(text.IndexOf("--- TURN OFF ---") > text.IndexOf("----- mnuExitApp_Click -----"))
+        Assert.Contains("State changed to XRAY_OFF from XRAY_FULL_POWER", text)
         Assert.True(text.IndexOf("----- Shutdown -----") > text.IndexOf("--- TURN OFF ---"))
         Assert.Contains("Shutting down the X-ray tube", text)
     End Sub
