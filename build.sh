@@ -3,9 +3,9 @@
 set -e
 cd "$(dirname "$0")"
 source ./env.sh
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v gcc >/dev/null || ! command -v socat >/dev/null || [ ! -e /usr/include/X11/Xlib.h ] || ! command -v trayer >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v gcc >/dev/null || ! command -v socat >/dev/null || [ ! -e /usr/include/X11/Xlib.h ] || ! command -v trayer >/dev/null || ! command -v openbox >/dev/null; then
   export DEBIAN_FRONTEND=noninteractive
-  apt-get update -qq && apt-get install -y -qq mono-complete xvfb xauth gcc socat libx11-dev trayer >/dev/null
+  apt-get update -qq && apt-get install -y -qq mono-complete xvfb xauth gcc socat libx11-dev trayer openbox >/dev/null
 fi
 # Native stand-ins: stubs/native/NAME.c -> build/native/libNAME.so
 mkdir -p build/native

@@ -72,3 +72,13 @@ start_tray() {
   trayer --edge bottom --align right --widthtype request --height 24 --transparent false >/dev/null 2>&1 &
   sleep 0.5
 }
+
+# start_wm: starts a window manager (Debian's openbox) in the background on $DISPLAY: without one Mono
+# raises no form's Activated (020's batch and autoloader modes start there) and, after a message form,
+# drops clicks on a list's choices (026) and keys to the form (025). run.sh starts it on the display it
+# makes for a program, and it ends with that display.
+start_wm() {
+  if ! command -v openbox >/dev/null; then echo "openbox is missing (./build.sh installs it)" >&2; return 0; fi
+  openbox >/dev/null 2>&1 &
+  sleep 0.5
+}
