@@ -33,6 +33,7 @@ Friend Class MSNPopup
     Private m_DisplayTime As Long
     Private m_ButtonResult As BUTTON_RESULT
     Private m_ShowButton As Boolean
+    Private m_LastTop As Integer
 
     Public Enum BUTTON_RESULT
         Clicked
@@ -131,10 +132,14 @@ Friend Class MSNPopup
             End If
         Else
             Me.TopMost = False
+            ' A window manager that keeps part of every window on the screen (openbox) holds it
+            ' above the edge: a tick that finds it where the last one did ends the slide too.
+            Dim held As Boolean = (Me.Top = m_LastTop)
+            m_LastTop = Me.Top
             Me.Top = Me.Top + (m_increment)
-            ' Fully below the working area. Clearing m_FormIsVisible is what releases
+            ' Fully below the working area (or held). Clearing m_FormIsVisible is what releases
             ' WaitForClick.
-            If Me.Top >= Screen.PrimaryScreen.WorkingArea.Bottom Then
+            If Me.Top >= Screen.PrimaryScreen.WorkingArea.Bottom Or held Then
                 'form is gone so disable timer1 and hide it
                 Me.TopMost = False
                 Me.Timer1.Enabled = False

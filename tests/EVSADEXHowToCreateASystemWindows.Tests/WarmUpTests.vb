@@ -180,6 +180,17 @@ Public Class WarmUpTests
         Assert.True(f.btnIdle.Enabled AndAlso f.btnSleep.Enabled)
     End Sub
 
+    ' Job: a notice clicked away slides off and closes, also where the window manager keeps a tenth
+    ' of a window that moves itself off the screen on it (as openbox does).
+    <Fact>
+    Public Sub DismissedNoticeClosesWhenHeldAtTheScreensEdge()
+        Using popup As New MSNPopup
+            AddHandler popup.LocationChanged, Sub() popup.Top = Math.Min(popup.Top, Screen.PrimaryScreen.WorkingArea.Bottom - popup.Height \ 10)
+            popup.ShowModeless("The X-ray tube is now warm.")
+            Assert.True(PumpUntil(Function() mPopups.Count = 1 AndAlso Not popup.Visible, 5))
+        End Using
+    End Sub
+
     ' Job: the warm notice's Scan Control button turns the X-rays off, records when, and starts
     ' the scan program from Evolver\AppPath.
     <Fact>
