@@ -188,9 +188,9 @@ Public Class JobTests
     End Sub
 
     ' A multi-bed scan in dir: beds 1..beds, each a corrected scan with its MultiBedMatrix.txt.
-    Friend Shared Function MultiBedScan(ByVal dir As String, ByVal beds As Integer) As String
+    Friend Shared Function MultiBedScan(ByVal dir As String, ByVal beds As Integer, Optional ByVal corrected As Boolean = True) As String
         For b As Integer = 1 To beds
-            CorrectedScan(dir & "/" & b, beds:=beds)
+            If corrected Then CorrectedScan(dir & "/" & b, beds:=beds) Else WriteScan(dir & "/" & b, beds:=beds)
             File.WriteAllText(dir & "/" & b & "/MultiBedMatrix.txt", "1 0 0 12 0 1 0 8 0 0 1 -30 0 0 0 1" & vbLf)
             Directory.CreateDirectory(dir & "/" & b & "/Volumes")
         Next
@@ -410,13 +410,10 @@ Public Class JobTests
     <Fact>
     Public Sub CorrectsAndReconstructsInBatchMode()
         Dim d As String = NewFolder()
-        For b As Integer = 1 To 2
-            WriteScan(d & "/Mouse12/015/" & b, beds:=2)
-            File.WriteAllText(d & "/Mouse12/015/" & b & "/MultiBedMatrix.txt", "1 0 0 12 0 1 0 8 0 0 1 -30 0 0 0 1" & vbLf)
-        Next
+        Dim log As String = MultiBedScan(d & "/Mouse12/015", 2, corrected:=False)
         SetGems("Recon", "CorrectAndReconstruct", "True")
         Using a As New MessageBoxAnswerer()
-            Dim f As MainForm = StartForm(d & "/Mouse12/015/1/evolver.log")
+            Dim f As MainForm = StartForm(log)
             Try
                 Raise(f, "MainForm_Activated")
                 Assert.Equal("False", GetGems("Recon", "CorrectAndReconstruct"))
