@@ -115,9 +115,9 @@ namespace QuameNix
             System.Threading.Monitor.Enter(this);
 
             try {
-                // A remove before any add, or after the last sink was removed, reads Count from a
-                // null list and throws NullReferenceException.
-                int count = this.m_aEventSinkHelpers.Count;
+                // A remove before any add, or after the last sink was removed, finds no list and
+                // does nothing.
+                int count = (this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count;
                 for (int i = 0; (i < count); i = (i + 1)) {
                     _DEVSImageCorrectionEvents_SinkHelper sinkHelper = ((_DEVSImageCorrectionEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                     // Only the first helper whose delegate equals the handler is removed, so a
@@ -168,7 +168,7 @@ namespace QuameNix
             try {
                 // Snapshot of the sink count taken before any removal; after RemoveAt the loop
                 // breaks at once, so the stale bound is never used to index past the end.
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = (this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count;
                 for (int i = 0; (i < count); i = (i + 1)) {
                     _DEVSImageCorrectionEvents_SinkHelper sinkHelper = ((_DEVSImageCorrectionEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                     if (((sinkHelper.m_UpdateCaptureProgressDelegate != null) 
@@ -224,7 +224,7 @@ namespace QuameNix
             try {
                 // Same teardown rule as the other remove methods: the shared connection point is
                 // released only when the removed sink was the last one of any event kind.
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = (this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count;
                 for (int i = 0; (i < count); i = (i + 1)) {
                     _DEVSImageCorrectionEvents_SinkHelper sinkHelper = ((_DEVSImageCorrectionEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                     if (((sinkHelper.m_ReadyStateChangeDelegate != null) 
