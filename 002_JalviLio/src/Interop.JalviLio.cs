@@ -125,7 +125,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
@@ -171,7 +171,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
@@ -212,7 +212,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
@@ -253,7 +253,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
@@ -294,7 +294,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
@@ -335,7 +335,7 @@ namespace JalviLio
 		{
 			lock(this)
 			{
-				int nCount = m_aEventSinkHelpers.Count;
+				int nCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; (i < nCount); i++) 
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
