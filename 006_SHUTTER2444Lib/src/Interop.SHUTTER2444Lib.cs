@@ -211,7 +211,7 @@ namespace SHUTTER2444Lib
 				Monitor.Enter(this);
 				try
 				{
-					int count = this.m_aEventSinkHelpers.Count;
+					int count = (this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
 						_DShutter2444Events_SinkHelper helper = (_DShutter2444Events_SinkHelper) this.m_aEventSinkHelpers[i];
