@@ -73,16 +73,16 @@ namespace QuameNix
         /// </summary>
         private void Init()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint tempConnectionPoint = null;
-            System.Guid tempGuid = new System.Guid(new byte[] { 12, 47, 58, 59, 190, 255, 212, 17, 151, 65, 0, 6, 41, 67, 16, 56 });
+            System.Runtime.InteropServices.UCOMIConnectionPoint connectionPoint = null;
+            System.Guid eventsIid = new System.Guid(new byte[] { 12, 47, 58, 59, 190, 255, 212, 17, 151, 65, 0, 6, 41, 67, 16, 56 });
             // If the container has no such connection point this call fails and the add does not
             // complete.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref tempGuid, out tempConnectionPoint);
-            this.m_ConnectionPoint = tempConnectionPoint;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
-        public void add_UpdateStatusMessage(_DEVSImageCorrectionEvents_UpdateStatusMessageEventHandler A_1)
+        public void add_UpdateStatusMessage(_DEVSImageCorrectionEvents_UpdateStatusMessageEventHandler handler)
         {
             // Locks on the provider itself so adds, removes and the lazy Init never interleave on
             // the shared list and connection point.
@@ -102,7 +102,7 @@ namespace QuameNix
                 sinkHelper.m_dwCookie = cookie;
                 // Only the matching delegate field is set; the helper still receives all three
                 // event calls but forwards only this one and ignores the rest.
-                sinkHelper.m_UpdateStatusMessageDelegate = A_1;
+                sinkHelper.m_UpdateStatusMessageDelegate = handler;
                 this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally {
@@ -110,7 +110,7 @@ namespace QuameNix
             }
         }
         
-        public void remove_UpdateStatusMessage(_DEVSImageCorrectionEvents_UpdateStatusMessageEventHandler A_1)
+        public void remove_UpdateStatusMessage(_DEVSImageCorrectionEvents_UpdateStatusMessageEventHandler handler)
         {
             System.Threading.Monitor.Enter(this);
 
@@ -123,7 +123,7 @@ namespace QuameNix
                     // Only the first helper whose delegate equals the handler is removed, so a
                     // handler added twice needs two removes.
                     if (((sinkHelper.m_UpdateStatusMessageDelegate != null) 
-                                && (sinkHelper.m_UpdateStatusMessageDelegate.Equals(A_1) != false))) {
+                                && (sinkHelper.m_UpdateStatusMessageDelegate.Equals(handler) != false))) {
                         this.m_aEventSinkHelpers.RemoveAt(i);
                         this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                         if ((count > 1)) {
@@ -141,7 +141,7 @@ namespace QuameNix
             }
         }
         
-        public void add_UpdateCaptureProgress(_DEVSImageCorrectionEvents_UpdateCaptureProgressEventHandler A_1)
+        public void add_UpdateCaptureProgress(_DEVSImageCorrectionEvents_UpdateCaptureProgressEventHandler handler)
         {
             System.Threading.Monitor.Enter(this);
 
@@ -153,7 +153,7 @@ namespace QuameNix
                 int cookie = 0;
                 this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
                 sinkHelper.m_dwCookie = cookie;
-                sinkHelper.m_UpdateCaptureProgressDelegate = A_1;
+                sinkHelper.m_UpdateCaptureProgressDelegate = handler;
                 this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally {
@@ -161,7 +161,7 @@ namespace QuameNix
             }
         }
         
-        public void remove_UpdateCaptureProgress(_DEVSImageCorrectionEvents_UpdateCaptureProgressEventHandler A_1)
+        public void remove_UpdateCaptureProgress(_DEVSImageCorrectionEvents_UpdateCaptureProgressEventHandler handler)
         {
             System.Threading.Monitor.Enter(this);
 
@@ -172,7 +172,7 @@ namespace QuameNix
                 for (int i = 0; (i < count); i = (i + 1)) {
                     _DEVSImageCorrectionEvents_SinkHelper sinkHelper = ((_DEVSImageCorrectionEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                     if (((sinkHelper.m_UpdateCaptureProgressDelegate != null) 
-                                && (sinkHelper.m_UpdateCaptureProgressDelegate.Equals(A_1) != false))) {
+                                && (sinkHelper.m_UpdateCaptureProgressDelegate.Equals(handler) != false))) {
                         // Removed from the list before Unadvise, so the helper is gone from the
                         // list even if Unadvise throws.
                         this.m_aEventSinkHelpers.RemoveAt(i);
@@ -197,7 +197,7 @@ namespace QuameNix
             }
         }
         
-        public void add_ReadyStateChange(_DEVSImageCorrectionEvents_ReadyStateChangeEventHandler A_1)
+        public void add_ReadyStateChange(_DEVSImageCorrectionEvents_ReadyStateChangeEventHandler handler)
         {
             System.Threading.Monitor.Enter(this);
 
@@ -209,7 +209,7 @@ namespace QuameNix
                 int cookie = 0;
                 this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
                 sinkHelper.m_dwCookie = cookie;
-                sinkHelper.m_ReadyStateChangeDelegate = A_1;
+                sinkHelper.m_ReadyStateChangeDelegate = handler;
                 this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally {
@@ -217,7 +217,7 @@ namespace QuameNix
             }
         }
         
-        public void remove_ReadyStateChange(_DEVSImageCorrectionEvents_ReadyStateChangeEventHandler A_1)
+        public void remove_ReadyStateChange(_DEVSImageCorrectionEvents_ReadyStateChangeEventHandler handler)
         {
             System.Threading.Monitor.Enter(this);
 
@@ -228,7 +228,7 @@ namespace QuameNix
                 for (int i = 0; (i < count); i = (i + 1)) {
                     _DEVSImageCorrectionEvents_SinkHelper sinkHelper = ((_DEVSImageCorrectionEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                     if (((sinkHelper.m_ReadyStateChangeDelegate != null) 
-                                && (sinkHelper.m_ReadyStateChangeDelegate.Equals(A_1) != false))) {
+                                && (sinkHelper.m_ReadyStateChangeDelegate.Equals(handler) != false))) {
                         this.m_aEventSinkHelpers.RemoveAt(i);
                         this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                         if ((count > 1)) {
@@ -250,9 +250,9 @@ namespace QuameNix
         /// The argument must be a COM object that supports connection points; the cast throws
         /// InvalidCastException otherwise.
         /// </summary>
-        public _DEVSImageCorrectionEvents_EventProvider(object object1)
+        public _DEVSImageCorrectionEvents_EventProvider(object container)
         {
-            this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(object1));
+            this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(container));
         }
         
         public void Dispose()
