@@ -98,7 +98,7 @@ namespace JalviLio
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_AL_RemoveVialFromScanner(_DEVS_FGT_CameraEvents_AL_RemoveVialFromScannerEventHandler
-		 D)
+		 handler)
 		{
 			// All add_ and remove_ methods lock the provider, so Init, Advise, Unadvise and list
 			// changes from different threads do not interleave.
@@ -116,12 +116,12 @@ namespace JalviLio
 				// The cookie is kept on the sink because Unadvise needs it to end exactly this
 				// connection.
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_AL_RemoveVialFromScannerDelegate = D;
+				oSink.m_AL_RemoveVialFromScannerDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
 		public void remove_AL_RemoveVialFromScanner(_DEVS_FGT_CameraEvents_AL_RemoveVialFromScannerEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -130,10 +130,10 @@ namespace JalviLio
 				{
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
-					// Only the first sink whose delegate equals D is removed; a handler added
+					// Only the first sink whose delegate equals the handler is removed; a handler added
 					// twice needs two removals, one per advised sink.
 					if (oSink.m_AL_RemoveVialFromScannerDelegate != null && 
-					 oSink.m_AL_RemoveVialFromScannerDelegate.Equals(D))
+					 oSink.m_AL_RemoveVialFromScannerDelegate.Equals(handler))
 					{
 						// The loop breaks right after this, so removing inside the index loop
 						// never skips or overruns an entry.
@@ -153,7 +153,7 @@ namespace JalviLio
 				}
 			}
 		}
-		public void add_EventsDo(_DEVS_FGT_CameraEvents_EventsDoEventHandler D)
+		public void add_EventsDo(_DEVS_FGT_CameraEvents_EventsDoEventHandler handler)
 		{
 			lock(this)
 			{
@@ -163,11 +163,11 @@ namespace JalviLio
 				int dwCookie;
 				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_EventsDoDelegate = D;
+				oSink.m_EventsDoDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
-		public void remove_EventsDo(_DEVS_FGT_CameraEvents_EventsDoEventHandler D)
+		public void remove_EventsDo(_DEVS_FGT_CameraEvents_EventsDoEventHandler handler)
 		{
 			lock(this)
 			{
@@ -177,7 +177,7 @@ namespace JalviLio
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
 					if (oSink.m_EventsDoDelegate != null && 
-					 oSink.m_EventsDoDelegate.Equals(D))
+					 oSink.m_EventsDoDelegate.Equals(handler))
 					{
 						m_aEventSinkHelpers.RemoveAt(i);
 						m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
@@ -193,7 +193,7 @@ namespace JalviLio
 			}
 		}
 		public void add_DoorOpened(_DEVS_FGT_CameraEvents_DoorOpenedEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -203,12 +203,12 @@ namespace JalviLio
 				int dwCookie;
 				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_DoorOpenedDelegate = D;
+				oSink.m_DoorOpenedDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
 		public void remove_DoorOpened(_DEVS_FGT_CameraEvents_DoorOpenedEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -218,7 +218,7 @@ namespace JalviLio
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
 					if (oSink.m_DoorOpenedDelegate != null && 
-					 oSink.m_DoorOpenedDelegate.Equals(D))
+					 oSink.m_DoorOpenedDelegate.Equals(handler))
 					{
 						m_aEventSinkHelpers.RemoveAt(i);
 						m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
@@ -234,7 +234,7 @@ namespace JalviLio
 			}
 		}
 		public void add_ScanFinished(_DEVS_FGT_CameraEvents_ScanFinishedEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -244,12 +244,12 @@ namespace JalviLio
 				int dwCookie;
 				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_ScanFinishedDelegate = D;
+				oSink.m_ScanFinishedDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
 		public void remove_ScanFinished(_DEVS_FGT_CameraEvents_ScanFinishedEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -259,7 +259,7 @@ namespace JalviLio
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
 					if (oSink.m_ScanFinishedDelegate != null && 
-					 oSink.m_ScanFinishedDelegate.Equals(D))
+					 oSink.m_ScanFinishedDelegate.Equals(handler))
 					{
 						m_aEventSinkHelpers.RemoveAt(i);
 						m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
@@ -275,7 +275,7 @@ namespace JalviLio
 			}
 		}
 		public void add_UpdateCaptureProgress(_DEVS_FGT_CameraEvents_UpdateCaptureProgressEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -285,12 +285,12 @@ namespace JalviLio
 				int dwCookie;
 				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_UpdateCaptureProgressDelegate = D;
+				oSink.m_UpdateCaptureProgressDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
 		public void remove_UpdateCaptureProgress(_DEVS_FGT_CameraEvents_UpdateCaptureProgressEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -300,7 +300,7 @@ namespace JalviLio
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
 					if (oSink.m_UpdateCaptureProgressDelegate != null && 
-					 oSink.m_UpdateCaptureProgressDelegate.Equals(D))
+					 oSink.m_UpdateCaptureProgressDelegate.Equals(handler))
 					{
 						m_aEventSinkHelpers.RemoveAt(i);
 						m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
@@ -316,7 +316,7 @@ namespace JalviLio
 			}
 		}
 		public void add_ReadyStateChange(_DEVS_FGT_CameraEvents_ReadyStateChangeEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -326,12 +326,12 @@ namespace JalviLio
 				int dwCookie;
 				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
-				oSink.m_ReadyStateChangeDelegate = D;
+				oSink.m_ReadyStateChangeDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
 			}
 		}
 		public void remove_ReadyStateChange(_DEVS_FGT_CameraEvents_ReadyStateChangeEventHandler
-		 D)
+		 handler)
 		{
 			lock(this)
 			{
@@ -341,7 +341,7 @@ namespace JalviLio
 					_DEVS_FGT_CameraEvents_SinkHelper oSink = (_DEVS_FGT_CameraEvents_SinkHelper)
 					m_aEventSinkHelpers[i];
 					if (oSink.m_ReadyStateChangeDelegate != null && 
-					 oSink.m_ReadyStateChangeDelegate.Equals(D))
+					 oSink.m_ReadyStateChangeDelegate.Equals(handler))
 					{
 						m_aEventSinkHelpers.RemoveAt(i);
 						m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
