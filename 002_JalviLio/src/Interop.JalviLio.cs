@@ -93,7 +93,7 @@ namespace JalviLio
 			Guid IID_ICameraEvents = new Guid(0xE150649F, 0xd546, 0x11d4, 0x97, 0x2b, 0x00, 0x06, 0x29, 0x43, 0x10, 0x38);
 			m_ConnectionPointContainer.FindConnectionPoint(ref IID_ICameraEvents, out
 			oConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint)oConnectionPoint;
+			m_ConnectionPoint = oConnectionPoint;
 			// A fresh list, so sinks from a released connection point are never reused.
 			m_aEventSinkHelpers = new ArrayList();
 		}
@@ -112,7 +112,7 @@ namespace JalviLio
 				int dwCookie;
 				// Advise must succeed before the sink is stored; if it throws, nothing is added to
 				// the list.
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				// The cookie is kept on the sink because Unadvise needs it to end exactly this
 				// connection.
 				oSink.m_dwCookie = dwCookie;
@@ -161,7 +161,7 @@ namespace JalviLio
 					Init();
 				_DEVS_FGT_CameraEvents_SinkHelper oSink = new _DEVS_FGT_CameraEvents_SinkHelper();
 				int dwCookie;
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
 				oSink.m_EventsDoDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
@@ -201,7 +201,7 @@ namespace JalviLio
 					Init();
 				_DEVS_FGT_CameraEvents_SinkHelper oSink = new _DEVS_FGT_CameraEvents_SinkHelper();
 				int dwCookie;
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
 				oSink.m_DoorOpenedDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
@@ -242,7 +242,7 @@ namespace JalviLio
 					Init();
 				_DEVS_FGT_CameraEvents_SinkHelper oSink = new _DEVS_FGT_CameraEvents_SinkHelper();
 				int dwCookie;
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
 				oSink.m_ScanFinishedDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
@@ -283,7 +283,7 @@ namespace JalviLio
 					Init();
 				_DEVS_FGT_CameraEvents_SinkHelper oSink = new _DEVS_FGT_CameraEvents_SinkHelper();
 				int dwCookie;
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
 				oSink.m_UpdateCaptureProgressDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
@@ -324,7 +324,7 @@ namespace JalviLio
 					Init();
 				_DEVS_FGT_CameraEvents_SinkHelper oSink = new _DEVS_FGT_CameraEvents_SinkHelper();
 				int dwCookie;
-				m_ConnectionPoint.Advise((object)oSink, out dwCookie);
+				m_ConnectionPoint.Advise(oSink, out dwCookie);
 				oSink.m_dwCookie = dwCookie;
 				oSink.m_ReadyStateChangeDelegate = handler;
 				m_aEventSinkHelpers.Add (oSink);
