@@ -191,11 +191,11 @@ namespace SHUTTER2444Lib
 						this.Init();
 					}
 					helper = new _DShutter2444Events_SinkHelper();
-					int pdwCookie = 0;
+					int cookie = 0;
 					// Advise runs before the helper is stored, so if it throws, no helper is added
 					// and the finally block still releases the lock.
-					this.m_ConnectionPoint.Advise(helper, out pdwCookie);
-					helper.m_dwCookie = pdwCookie;
+					this.m_ConnectionPoint.Advise(helper, out cookie);
+					helper.m_dwCookie = cookie;
 					// Each helper carries exactly one handler. Combining with null yields the
 					// handler itself, which lets remove match it with Equals.
 					helper.m_ReadyStateChangeDelegate = (_DShutter2444Events_ReadyStateChangeEventHandler) Delegate.Combine(helper.m_ReadyStateChangeDelegate, value);
@@ -255,12 +255,12 @@ namespace SHUTTER2444Lib
 
 		private void Init()
 		{
-			UCOMIConnectionPoint ppCP = null;
-			Guid iID = new Guid(new byte[] { 252, 0x4a, 0xaf, 0xca, 0xea, 0xfe, 0xd4, 0x11, 0x97, 0x41, 0, 6, 0x29, 0x43, 0x10, 0x38 });
+			UCOMIConnectionPoint connectionPoint = null;
+			Guid eventsIid = new Guid(new byte[] { 252, 0x4a, 0xaf, 0xca, 0xea, 0xfe, 0xd4, 0x11, 0x97, 0x41, 0, 6, 0x29, 0x43, 0x10, 0x38 });
 			// Looks up the connection point for the event interface that the sink helper
 			// implements.
-			this.m_ConnectionPointContainer.FindConnectionPoint(ref iID, out ppCP);
-			this.m_ConnectionPoint = (UCOMIConnectionPoint) ppCP;
+			this.m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
+			this.m_ConnectionPoint = (UCOMIConnectionPoint) connectionPoint;
 			this.m_aEventSinkHelpers = new ArrayList();
 		}
 	}
