@@ -260,7 +260,7 @@ namespace SHUTTER2444Lib
 			// Looks up the connection point for the event interface that the sink helper
 			// implements.
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
-			this.m_ConnectionPoint = (UCOMIConnectionPoint) connectionPoint;
+			this.m_ConnectionPoint = connectionPoint;
 			this.m_aEventSinkHelpers = new ArrayList();
 		}
 	}
