@@ -34,7 +34,7 @@ namespace XRAYACTIVEXCONTROLLib {
 
     void Init() {
 
-      System.Runtime.InteropServices.UCOMIConnectionPoint  pConnPt0 = null;
+      System.Runtime.InteropServices.UCOMIConnectionPoint  connectionPoint = null;
 	      
       // This GUID must equal the IID of _DXRayActiveXControlEvents, because FindConnectionPoint
       // looks the outgoing interface up by IID. It differs from the coclass GUID only in the first
@@ -44,9 +44,9 @@ namespace XRAYACTIVEXCONTROLLib {
       // This throws a COMException if the control exposes no connection point for this IID. In
       // that case m_ConnectionPoint stays null and the sink list is never created.
       m_ConnectionPointContainer.FindConnectionPoint(
-                          ref guid, out pConnPt0);
+                          ref guid, out connectionPoint);
 
-      m_ConnectionPoint = pConnPt0;
+      m_ConnectionPoint = connectionPoint;
 
       // The list is created only after the connection point lookup succeeds, so a non-null list
       // means a connection point was found.
@@ -56,12 +56,12 @@ namespace XRAYACTIVEXCONTROLLib {
   
     
 
-    public _DXRayActiveXControlEvents_EventProvider(object obj) 
+    public _DXRayActiveXControlEvents_EventProvider(object container) 
     {
       // The cast throws InvalidCastException if the runtime callable wrapper does not support
       // IConnectionPointContainer. No connection point is looked up here.
       m_ConnectionPointContainer =
-	      (System.Runtime.InteropServices.UCOMIConnectionPointContainer)obj;
+	      (System.Runtime.InteropServices.UCOMIConnectionPointContainer)container;
     }
   
     public void Dispose() {
