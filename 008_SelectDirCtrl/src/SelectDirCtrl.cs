@@ -40,12 +40,12 @@ namespace SelectDirCtrl
     private System.Runtime.InteropServices.UCOMIConnectionPoint m_ConnectionPoint;
     private void Init()
     {
-      System.Runtime.InteropServices.UCOMIConnectionPoint tmp = null;
-      System.Guid g_IID = new System.Guid(new byte[] { 62, 28, 70, 76, 244, 252, 226, 76, 187, 123, 192, 118, 109, 149, 56, 111 });
+      System.Runtime.InteropServices.UCOMIConnectionPoint connectionPoint = null;
+      System.Guid eventsIid = new System.Guid(new byte[] { 62, 28, 70, 76, 244, 252, 226, 76, 187, 123, 192, 118, 109, 149, 56, 111 });
       // Init must run before any sink is attached, since it fills the connection point and creates
       // the helper list.
-      m_ConnectionPointContainer.FindConnectionPoint(ref g_IID, out tmp);
-      m_ConnectionPoint = tmp;
+      m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
+      m_ConnectionPoint = connectionPoint;
       m_aEventSinkHelpers = new System.Collections.ArrayList();
     }
     public __SelectDir_EventProvider(object container)
