@@ -553,8 +553,7 @@ namespace AxQuameNix
 		/// </summary>
 		public virtual void ReadyStateChange()
 		{
-			EventArgs e = new System.EventArgs();
-			parent.RaiseOnReadyStateChange(parent, e);
+			parent.RaiseOnReadyStateChange(parent, new System.EventArgs());
 		}
 	}
 	#endregion Event Multi~caster Class
