@@ -70,14 +70,12 @@ namespace AxJalviLio
         /// </summary>
         public virtual void EventsDo()
         {
-            System.EventArgs e = new System.EventArgs();
-            parent.RaiseOnEventsDo(parent, e);
+            parent.RaiseOnEventsDo(parent, new System.EventArgs());
         }
 
         public virtual void DoorOpened()
         {
-            System.EventArgs e = new System.EventArgs();
-            parent.RaiseOnDoorOpened(parent, e);
+            parent.RaiseOnDoorOpened(parent, new System.EventArgs());
         }
 
         public virtual void ScanFinished(int lngSeconds)
@@ -98,8 +96,7 @@ namespace AxJalviLio
 
         public virtual void ReadyStateChange()
         {
-            System.EventArgs e = new System.EventArgs();
-            parent.RaiseOnReadyStateChange(parent, e);
+            parent.RaiseOnReadyStateChange(parent, new System.EventArgs());
         }
 
     }
