@@ -216,10 +216,9 @@ namespace AxSHUTTER2444Lib
 
         public virtual void ReadyStateChange()
 		{
-			System.EventArgs e = new System.EventArgs();
 			// The host is passed as the sender, so subscribers see the AxShutter2444 and not this
 			// multicaster.
-			parent.RaiseOnReadyStateChange(parent, e);
+			parent.RaiseOnReadyStateChange(parent, new System.EventArgs());
         }
 
 
