@@ -26,7 +26,7 @@ namespace Devices
 
         private class Motor
         {
-            public int Position, Left, Speed;
+            public int Position, StepsToGo, Speed;
             public bool LeftLimitEnabled = true, RightLimitEnabled = true;
         }
 
@@ -250,18 +250,18 @@ namespace Devices
 
         public short evsMtrDone()
         {
-            return (short)(motors[selected].Left == 0 ? 0 : 1);
+            return (short)(motors[selected].StepsToGo == 0 ? 0 : 1);
         }
 
         public void evsMtrStop()
         {
-            motors[selected].Left = 0;
+            motors[selected].StepsToGo = 0;
         }
 
         public void evsMtrShutDn()
         {
             foreach (Motor motor in motors)
-                motor.Left = 0;
+                motor.StepsToGo = 0;
         }
 
         public int evsLinearStageMotion(int lDirection, int lStageMotorNumber, double dDistance_mm, short sStepSize)
@@ -370,7 +370,7 @@ namespace Devices
             if (!linkOpen || motor < 0 || motor >= motors.Length)
                 return failure;
             selected = motor;
-            motors[motor].Left = steps;
+            motors[motor].StepsToGo = steps;
             motors[motor].Speed = Math.Max(speed, 1);
             motion.Start();
             return passed;
@@ -381,7 +381,7 @@ namespace Devices
             if (!linkOpen || motor < 0 || motor >= motors.Length)
                 return failure;
             selected = motor;
-            motors[motor].Left = 0;
+            motors[motor].StepsToGo = 0;
             motors[motor].Position = switchPosition;
             return passed;
         }
@@ -392,7 +392,7 @@ namespace Devices
             if (!linkOpen)
                 return failure;
             selected = motor;
-            motors[motor].Left = 0;
+            motors[motor].StepsToGo = 0;
             motors[motor].Position = Math.Min(limit, -limit + (int)Math.Round(mm * stepsPerMm));
             return passed;
         }
@@ -402,17 +402,17 @@ namespace Devices
             bool moving = false;
             foreach (Motor motor in motors)
             {
-                if (motor.Left == 0)
+                if (motor.StepsToGo == 0)
                     continue;
-                int step = Math.Sign(motor.Left) * Math.Min(Math.Abs(motor.Left), Math.Max(1, motor.Speed * motion.Interval / 1000));
+                int step = Math.Sign(motor.StepsToGo) * Math.Min(Math.Abs(motor.StepsToGo), Math.Max(1, motor.Speed * motion.Interval / 1000));
                 motor.Position += step;
-                motor.Left -= step;
+                motor.StepsToGo -= step;
                 if ((motor.LeftLimitEnabled && step > 0 && motor.Position >= limit) || (motor.RightLimitEnabled && step < 0 && motor.Position <= -limit))
                 {
                     motor.Position = step > 0 ? limit : -limit;
-                    motor.Left = 0;
+                    motor.StepsToGo = 0;
                 }
-                moving |= motor.Left != 0;
+                moving |= motor.StepsToGo != 0;
             }
             if (!moving)
                 motion.Stop();
