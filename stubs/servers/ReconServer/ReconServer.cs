@@ -30,7 +30,7 @@ class ReconServer : XmlRpcService
         public bool Stop;
     }
 
-    readonly object state = new object();
+    readonly object sync = new object();
     readonly List<Job> jobs = new List<Job>();
     int nextId = 1;
     string lastError = "";
@@ -71,7 +71,7 @@ class ReconServer : XmlRpcService
         while (true)
         {
             Job job = null;
-            lock (state)
+            lock (sync)
             {
                 job = jobs.Find(j => j.State == "queued");
                 if (job != null) { job.State = "running"; job.Started = DateTime.Now; }
@@ -84,7 +84,7 @@ class ReconServer : XmlRpcService
                 try { WriteOutputs(job.CommandLine); }
                 catch (Exception e) { error = e.Message; }
             }
-            lock (state)
+            lock (sync)
             {
                 job.State = error == null ? "done" : "error";
                 if (error != null) lastError = "Job " + job.Id + ": " + error;
@@ -121,7 +121,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("startReconstruction")]
     public int startReconstruction(string commandLine)
     {
-        lock (state)
+        lock (sync)
         {
             Dictionary<string, string> args = EvsbeamOutputs.Parse(commandLine);
             if (!args.ContainsKey("-o") && !args.ContainsKey("-O"))
@@ -138,7 +138,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("stopReconstruction")]
     public int stopReconstruction(int jobID)
     {
-        lock (state)
+        lock (sync)
         {
             Job job = jobs.Find(j => j.Id == jobID);
             if (job == null) { lastError = "No job " + jobID + "."; return -1; }
@@ -151,7 +151,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("getJobStatus")]
     public object[] getJobStatus(int jobID)
     {
-        lock (state)
+        lock (sync)
         {
             Job job = jobs.Find(j => j.Id == jobID);
             if (job == null) { lastError = "No job " + jobID + "."; return new object[] { -1, 0.0 }; }
@@ -162,7 +162,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("getJobETA")]
     public string getJobETA(int jobID)
     {
-        lock (state)
+        lock (sync)
         {
             Job job = jobs.Find(j => j.Id == jobID);
             if (job == null) return "unknown";
@@ -173,7 +173,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("getErrorMessage")]
     public string getErrorMessage()
     {
-        lock (state) return lastError;
+        lock (sync) return lastError;
     }
 
     // The mean of the data of the VFF files pattern % first .. pattern % last, all elements
@@ -194,7 +194,7 @@ class ReconServer : XmlRpcService
             }
             catch (Exception e)
             {
-                lock (state) lastError = "Can't read " + file + ": " + e.Message;
+                lock (sync) lastError = "Can't read " + file + ": " + e.Message;
                 return -1;
             }
         }
@@ -211,7 +211,7 @@ class ReconServer : XmlRpcService
     [XmlRpcMethod("getNetworkServerInfo")]
     public object[] getNetworkServerInfo(int index)
     {
-        if (index != 0) { lock (state) lastError = "No server " + index + "."; return new object[] { -1 }; }
+        if (index != 0) { lock (sync) lastError = "No server " + index + "."; return new object[] { -1 }; }
         return new object[] { url, name, ConfigurationManager.AppSettings["Description"], getServerVersion() };
     }
 
