@@ -12,7 +12,7 @@ using Microsoft.Win32;
 
 class ShutterServer : XmlRpcService
 {
-    readonly object state = new object();
+    readonly object sync = new object();
     bool initialized;
     bool running;
     DateTime started;
@@ -68,7 +68,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("InitialShutter")]
     public int InitialShutter()
     {
-        lock (state)
+        lock (sync)
         {
             running = false;
             numExpo = 0;
@@ -81,7 +81,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("StartShutter")]
     public int StartShutter(int binMode, double exposureTime, int numExpo)
     {
-        lock (state)
+        lock (sync)
         {
             int min = MinExposure(binMode);
             if (min < 0 || exposureTime < min) return -1;
@@ -97,7 +97,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("StopShutter")]
     public int StopShutter()
     {
-        lock (state)
+        lock (sync)
         {
             int taken = Taken();
             running = false;
@@ -115,7 +115,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("KeepAlive")]
     public int KeepAlive()
     {
-        lock (state)
+        lock (sync)
         {
             lastKeepAlive = DateTime.Now;
             return initialized ? 1 : 0;
@@ -125,7 +125,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("getStatus")]
     public int getStatus()
     {
-        lock (state)
+        lock (sync)
         {
             int taken = Taken();
             return (taken > 0 ? 1 : 0) | (running ? 2 : 0);
@@ -135,7 +135,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("SetTriggerMode")]
     public int SetTriggerMode(string triggerMode)
     {
-        lock (state)
+        lock (sync)
         {
             if (Array.IndexOf(TriggerModes, triggerMode) < 0) return -1;
             this.triggerMode = triggerMode;
@@ -146,7 +146,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("SetDivider")]
     public int SetDivider(int divider)
     {
-        lock (state)
+        lock (sync)
         {
             if (divider < 1) return -1;
             this.divider = divider;
@@ -157,7 +157,7 @@ class ShutterServer : XmlRpcService
     [XmlRpcMethod("SetMotorRate")]
     public int SetMotorRate(int rate)
     {
-        lock (state)
+        lock (sync)
         {
             motorRate = rate;
             return 1;
