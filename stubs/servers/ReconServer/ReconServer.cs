@@ -245,29 +245,29 @@ class ReconServer : XmlRpcService
                 if (c < 0) throw new InvalidDataException("no end of header");
                 if (c != '\n') { line.Append((char)c); continue; }
                 if (line.Length > 0 && line[0] == '\f') break;
-                string l = line.ToString().Trim();
+                string text = line.ToString().Trim();
                 line.Length = 0;
-                int eq = l.IndexOf('=');
+                int eq = text.IndexOf('=');
                 if (eq < 1) continue;
-                string key = l.Substring(0, eq).Trim().ToLowerInvariant();
-                string val = l.Substring(eq + 1).TrimEnd(';').Trim();
+                string key = text.Substring(0, eq).Trim().ToLowerInvariant();
+                string val = text.Substring(eq + 1).TrimEnd(';').Trim();
                 if (key == "bits") bits = int.Parse(val, CultureInfo.InvariantCulture);
                 else if (key == "size")
                 {
-                    string[] p = val.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
-                    nx = long.Parse(p[0], CultureInfo.InvariantCulture);
-                    ny = p.Length > 1 ? long.Parse(p[1], CultureInfo.InvariantCulture) : 1;
-                    nz = p.Length > 2 ? long.Parse(p[2], CultureInfo.InvariantCulture) : 1;
+                    string[] sizes = val.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
+                    nx = long.Parse(sizes[0], CultureInfo.InvariantCulture);
+                    ny = sizes.Length > 1 ? long.Parse(sizes[1], CultureInfo.InvariantCulture) : 1;
+                    nz = sizes.Length > 2 ? long.Parse(sizes[2], CultureInfo.InvariantCulture) : 1;
                 }
             }
             int size = bits / 8;
             if (size != 1 && size != 2 && size != 4) throw new InvalidDataException("bits=" + bits);
-            var b = new byte[size];
+            var element = new byte[size];
             for (long i = 0; i < nx * ny * nz; i++)
             {
-                if (f.Read(b, 0, size) < size) throw new InvalidDataException("data ends early");
-                if (BitConverter.IsLittleEndian) Array.Reverse(b);
-                sum += size == 1 ? b[0] : size == 2 ? BitConverter.ToInt16(b, 0) : BitConverter.ToSingle(b, 0);
+                if (f.Read(element, 0, size) < size) throw new InvalidDataException("data ends early");
+                if (BitConverter.IsLittleEndian) Array.Reverse(element);
+                sum += size == 1 ? element[0] : size == 2 ? BitConverter.ToInt16(element, 0) : BitConverter.ToSingle(element, 0);
                 count++;
             }
         }
