@@ -1190,22 +1190,22 @@ Partial Public Class AutoLoaderClass
     Private Function CalculatePositionFromVialNumber(ByVal iVial As Integer) As Integer()
         ' Four vials per row, and the row counts down from 8. Vials 1 to 4 map to row 8 and vials
         ' 29 to 32 to row 1. Numbers outside 1 to 32 are not rejected: 33 gives row 0.
-        Dim iVar1 As Integer    ' Y location
-        Dim iVar2 As Integer    ' X location
+        Dim iRow As Integer    ' Y location
+        Dim iColumn As Integer    ' X location
         ' Declares indices 0 to 2. Only 0 and 1 are filled and read by callers.
-        Dim iVar(2) As Integer
+        Dim aiPosition(2) As Integer
 
         ' Fix truncates toward zero, so vial 0 gives Fix(-0.25) = 0 and row 8.
-        iVar1 = CInt(8 - Fix((iVial - 1) / 4))
-        iVar2 = iVial Mod 4
+        iRow = CInt(8 - Fix((iVial - 1) / 4))
+        iColumn = iVial Mod 4
         ' Mod gives 0 for multiples of four, and those belong in column 4. Example: vial 8 gives
         ' 7, 4.
-        If iVar2 = 0 Then iVar2 = 4
+        If iColumn = 0 Then iColumn = 4
 
-        m_log.Write("57000: Vial " & CStr(iVial) & "'s position is " & CStr(iVar1) & ", " & CStr(iVar2), 0)
-        iVar(0) = iVar1
-        iVar(1) = iVar2
-        Return iVar
+        m_log.Write("57000: Vial " & CStr(iVial) & "'s position is " & CStr(iRow) & ", " & CStr(iColumn), 0)
+        aiPosition(0) = iRow
+        aiPosition(1) = iColumn
+        Return aiPosition
     End Function
     ' *********************************************************************
     Private Sub comm_CommEvent(ByVal source As Rs232, ByVal Mask As Rs232.EventMasks) Handles m_comm.CommEvent

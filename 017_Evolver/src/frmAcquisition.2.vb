@@ -95,7 +95,7 @@ Partial Friend Class frmAcquisition
         Dim bCannotFindProtocolEditor As Boolean
         Dim strProtocolEditorPath As String
         Dim astrFiles() As String
-        Dim astrFile As String
+        Dim strFile As String
         Dim oInfo As Object
         Dim oInfo2 As Object
         Dim strProtocolName As String
@@ -214,12 +214,12 @@ Partial Friend Class frmAcquisition
                 Me.cmbProtocol.Items.Clear()
 
                 For lCounter As Integer = 0 To astrFiles.Length - 1
-                    astrFile = astrFiles(lCounter)
+                    strFile = astrFiles(lCounter)
 
                     ' Get base name of protocol file
-                    oInfo = New FileInfo(astrFile)
-                    astrFile = oInfo.Name      ' Ex, 'test.protocol'
-                    cmbProtocol.Items.Add(Microsoft.VisualBasic.Left(astrFile, Len(astrFile) - Len(".protocol")))
+                    oInfo = New FileInfo(strFile)
+                    strFile = oInfo.Name      ' Ex, 'test.protocol'
+                    cmbProtocol.Items.Add(Microsoft.VisualBasic.Left(strFile, Len(strFile) - Len(".protocol")))
                 Next lCounter
             End If
         Else

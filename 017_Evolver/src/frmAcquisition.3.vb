@@ -98,14 +98,14 @@ Partial Friend Class frmAcquisition
 
 #Region "Disable controls"
     ' Disables controls while we are doing brights and darks
-    Private Sub EnableUserOptions(ByRef bTrueFalse As Boolean)
-        gLogging.Write("120000: --- EnableUserOptions(" & bTrueFalse & ") -----", 0)
+    Private Sub EnableUserOptions(ByRef bEnable As Boolean)
+        gLogging.Write("120000: --- EnableUserOptions(" & bEnable & ") -----", 0)
 
         ' Only the protocol list and the fluoro button are toggled. The caller must pass True
         ' again to give them back.
-        cmbProtocol.Enabled = bTrueFalse
-        cmdFluoro.Enabled = bTrueFalse
-        gLogging.Write("120999: ___ EnableUserOptions(" & bTrueFalse & ") _____", 0)
+        cmbProtocol.Enabled = bEnable
+        cmdFluoro.Enabled = bEnable
+        gLogging.Write("120999: ___ EnableUserOptions(" & bEnable & ") _____", 0)
     End Sub
 #End Region
 
@@ -135,7 +135,7 @@ Partial Friend Class frmAcquisition
         Dim aDetectorPosition() As String
 
         ' Used when reading the registry.
-        Dim iDivider As String
+        Dim strRegValue As String
 
         gLogging.Write("121000: --- ReadProtocolFile(" & sFileName & ") -----", 0)
 
@@ -559,19 +559,19 @@ Partial Friend Class frmAcquisition
         If Not key Is Nothing Then
 
             ' Pixel Size must come from the registry.
-            iDivider = key.GetValue("DetectorSpacing", "")
-            If iDivider <> "" Then
-                EVS_FGT_Camera.protocolDetectorSpacing = iDivider
+            strRegValue = key.GetValue("DetectorSpacing", "")
+            If strRegValue <> "" Then
+                EVS_FGT_Camera.protocolDetectorSpacing = strRegValue
                 gLogging.Write("121090: EVS_FGT_Camera.protocolDetectorSpacing = " & EVS_FGT_Camera.protocolDetectorSpacing, 0)
             End If
 
-            iDivider = key.GetValue("DetectorPosition", "")
-            If iDivider <> "" Then
+            strRegValue = key.GetValue("DetectorPosition", "")
+            If strRegValue <> "" Then
                 ' There are three different detector positions,
                 ' one for each of three binning modes: 1 pix, 2 pix and 4 pix. This
                 ' function is used upon entry into this screen, upon selecting a
                 ' resolution, and upon reading a protocol file.
-                aDetectorPosition = Split(iDivider, " ")
+                aDetectorPosition = Split(strRegValue, " ")
                 Select Case EVS_FGT_Camera.protocolBinMode
                     Case 1
                         EVS_FGT_Camera.protocolDetectorPosition = aDetectorPosition(0)

@@ -307,13 +307,13 @@ Partial Friend Class frmAcquisition
         Dim zwparam As Integer
         Dim zlparam As Integer
         gLogging.Write("141000: --- btnComboReplacement_Click() -----", 0)
-        ' Focus goes first so the posted click lands on the combo. The zero lParam puts the click
+        ' Focus goes first so the sent click lands on the combo. The zero lParam puts the click
         ' at client point (0,0).
         cmbProtocol.Focus()
-        ' PostMessage queues the messages, so they are handled after this handler returns. The
+        ' SendMessage has the messages handled at once, before this handler goes on. The
         ' down/up pair opens the dropdown like a real click.
-        PostMessage(cmbProtocol.Handle, &H201, zwparam, zlparam) ' WM_LBUTTONDOWN
-        PostMessage(cmbProtocol.Handle, &H202, zwparam, zlparam) ' WM_LBUTTONUP
+        SendMessage(cmbProtocol.Handle, &H201, zwparam, zlparam) ' WM_LBUTTONDOWN
+        SendMessage(cmbProtocol.Handle, &H202, zwparam, zlparam) ' WM_LBUTTONUP
         gLogging.Write("141999: ___ btnComboReplacement_Click() _____", 0)
     End Sub
 

@@ -21,9 +21,9 @@ Module modListNT
 	Function IsProgramRunning(ByRef sProcessName As String) As Short
 		Dim sBuf As String
 		Dim iSize As Integer
-		Dim ProcessesArrayList(200) As Integer
+		Dim alhModules(200) As Integer
 		Dim dwRet As Integer
-		Dim lcbNeeded2 As Integer
+		Dim lcbModulesNeeded As Integer
 		Dim lhProcess As Integer
 		Dim NumOfProcesses As Integer
 		Dim X As Integer
@@ -33,7 +33,7 @@ Module modListNT
 		Dim ProcessName As String
         Dim iTotalBufferSize As Integer
         Dim nSize As Integer
-        Dim ProcessObject2() As Integer
+        Dim alProcessIds() As Integer
 
 
         iSize = 8
@@ -46,9 +46,9 @@ Module modListNT
 		Do While iSize <= iTotalBufferSize
 			iSize = iSize * 2
 			' Ids are written from index 1, so iSize/4 + 1 elements hold exactly iSize bytes.
-			ReDim ProcessObject2(iSize / 4)
+			ReDim alProcessIds(iSize / 4)
 			
-			dwRet = EnumProcesses(ProcessObject2(1), iSize, iTotalBufferSize)
+			dwRet = EnumProcesses(alProcessIds(1), iSize, iTotalBufferSize)
 		Loop 
 		
 		NumOfProcesses = iTotalBufferSize / 4
@@ -56,17 +56,17 @@ Module modListNT
 		StartCounter = 1
 		For X = StartCounter To NumOfProcesses
 			' Processes that cannot be opened return 0 and are not counted.
-			lhProcess = OpenProcess(PROCESS_QUERY_INFORMATION + PROCESS_VM_READ, 0, ProcessObject2(X))
+			lhProcess = OpenProcess(PROCESS_QUERY_INFORMATION + PROCESS_VM_READ, 0, alProcessIds(X))
 			
 			If lhProcess Then
 				
 				' Only the first module handle, the main executable, is looked up.
-				dwRet = EnumProcessModules(lhProcess, ProcessesArrayList(1), 200, lcbNeeded2)
+				dwRet = EnumProcessModules(lhProcess, alhModules(1), 200, lcbModulesNeeded)
 				
 				If dwRet Then
 					sBuf = Space(MAX_PATH)
 					nSize = 500
-					dwRet = GetModuleFileNameExA(lhProcess, ProcessesArrayList(1), sBuf, nSize)
+					dwRet = GetModuleFileNameExA(lhProcess, alhModules(1), sBuf, nSize)
 					ProcessName = Left(sBuf, dwRet)
 					' Case-insensitive substring match on the full path, so folder names and
 					' longer file names also match.
