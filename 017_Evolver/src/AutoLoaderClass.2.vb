@@ -1599,7 +1599,7 @@ Partial Public Class AutoLoaderClass
 
                     ' m_iCommandResult may still hold a result not yet read by
                     ' GetResponseFromAutoLoader, so this can log an older value.
-                    If m_iCommandResult <> 0 Then
+                    If m_iCommandResult <> WAIT_FOR_RESULT Then
                         m_log.Write("55991:  m_iCommandResult: " & CStr(m_iCommandResult), 0)
                     End If
 
@@ -1725,7 +1725,7 @@ Partial Public Class AutoLoaderClass
                 ' this point. m_sLastCommand stays set, so a late reply is still matched.
                 m_iCommandResult = TIME_OUT
             End If
-        Loop Until m_iCommandResult <> 0
+        Loop Until m_iCommandResult <> WAIT_FOR_RESULT
 
 
         m_log.Write("56050: Command time:  " & CStr(DateDiff(DateInterval.Second, dtStart, Now)) & " seconds", 0)
@@ -1734,7 +1734,7 @@ Partial Public Class AutoLoaderClass
         Dim iResult As Integer
         iResult = m_iCommandResult
         ' Reset to WAIT_FOR_RESULT so the next command waits for its own reply.
-        m_iCommandResult = 0
+        m_iCommandResult = WAIT_FOR_RESULT
 
         Return iResult
     End Function

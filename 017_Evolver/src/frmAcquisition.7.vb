@@ -312,8 +312,8 @@ Partial Friend Class frmAcquisition
         cmbProtocol.Focus()
         ' SendMessage has the messages handled at once, before this handler goes on. The
         ' down/up pair opens the dropdown like a real click.
-        SendMessage(cmbProtocol.Handle, &H201, zwparam, zlparam) ' WM_LBUTTONDOWN
-        SendMessage(cmbProtocol.Handle, &H202, zwparam, zlparam) ' WM_LBUTTONUP
+        SendMessage(cmbProtocol.Handle, WM_LBUTTONDOWN, zwparam, zlparam)
+        SendMessage(cmbProtocol.Handle, WM_LBUTTONUP, zwparam, zlparam)
         gLogging.Write("141999: ___ btnComboReplacement_Click() _____", 0)
     End Sub
 
