@@ -40,15 +40,15 @@ Public Class GEMSLogging
         m_strBeginTime = sTime.Hour
 
         If sTime.Minute < 10 Then
-            m_strBeginTime = CStr(m_strBeginTime) & ":0" & CStr(sTime.Minute)
+            m_strBeginTime = m_strBeginTime & ":0" & CStr(sTime.Minute)
         Else
-            m_strBeginTime = CStr(m_strBeginTime) & ":" & CStr(sTime.Minute)
+            m_strBeginTime = m_strBeginTime & ":" & CStr(sTime.Minute)
         End If
 
         If sTime.Second < 10 Then
-            m_strBeginTime = CStr(m_strBeginTime) & ":0" & CStr(sTime.Second)
+            m_strBeginTime = m_strBeginTime & ":0" & CStr(sTime.Second)
         Else
-            m_strBeginTime = CStr(m_strBeginTime) & ":" & CStr(sTime.Second)
+            m_strBeginTime = m_strBeginTime & ":" & CStr(sTime.Second)
         End If
 
         ' If the key is missing, objReg is Nothing and GetValue throws; the Catch leaves port
@@ -144,29 +144,29 @@ Public Class GEMSLogging
         sTime = Now()
         outString = sTime.Year
         If sTime.Month < 10 Then
-            outString = CStr(outString) & "-0" & CStr(sTime.Month)
+            outString = outString & "-0" & CStr(sTime.Month)
         Else
-            outString = CStr(outString) & "-" & CStr(sTime.Month)
+            outString = outString & "-" & CStr(sTime.Month)
         End If
         If sTime.Day < 10 Then
-            outString = CStr(outString) & "-0" & CStr(sTime.Day) & " " & CStr(sTime.Hour)
+            outString = outString & "-0" & CStr(sTime.Day) & " " & CStr(sTime.Hour)
         Else
-            outString = CStr(outString) & "-" & CStr(sTime.Day) & " " & CStr(sTime.Hour)
+            outString = outString & "-" & CStr(sTime.Day) & " " & CStr(sTime.Hour)
         End If
 
         If sTime.Minute < 10 Then
-            outString = CStr(outString) & ":0" & CStr(sTime.Minute)
+            outString = outString & ":0" & CStr(sTime.Minute)
         Else
-            outString = CStr(outString) & ":" & CStr(sTime.Minute)
+            outString = outString & ":" & CStr(sTime.Minute)
         End If
 
         If sTime.Second < 10 Then
-            outString = CStr(outString) & ":0" & CStr(sTime.Second)
+            outString = outString & ":0" & CStr(sTime.Second)
         Else
-            outString = CStr(outString) & ":" & CStr(sTime.Second)
+            outString = outString & ":" & CStr(sTime.Second)
         End If
 
-        outString = CStr(outString) & " (" & CStr(m_strBeginTime) & ")" & vbTab
+        outString = outString & " (" & m_strBeginTime & ")" & vbTab
 
         If IsNothing(m_LogFile) = False Then
 

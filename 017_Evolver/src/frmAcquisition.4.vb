@@ -240,7 +240,7 @@ Partial Friend Class frmAcquisition
             EnableUserOptions(False)
 
             ' Save down integration time since that can change dynamically based on binning, etc.
-            gLogging.Write("123240: EVS_FGT_Camera.IntegrationTime = " & CStr(txtExposureTimePerView.Text), 0)
+            gLogging.Write("123240: EVS_FGT_Camera.IntegrationTime = " & txtExposureTimePerView.Text, 0)
             'UPGRADE_WARNING: Couldn't resolve default property of object txtExposureTimePerView.Text. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             EVS_FGT_Camera.protocolIntegrationTime = CInt(txtExposureTimePerView.Text)
 
@@ -525,8 +525,8 @@ Partial Friend Class frmAcquisition
         gbStopScan = True
 
         ' Set the expected time remaining to 0 so it cannot go negative.
-        lblExpectedTime.Text = CStr(0)
-        lblPercentDone.Text = CStr(0) & " %"
+        lblExpectedTime.Text = "0"
+        lblPercentDone.Text = "0" & " %"
 
         ' Reset the progress bar to 0.
         ProgressBar.Value = 0
