@@ -115,10 +115,7 @@ Partial Public Class AutoLoaderClass
     Public Function Close() As Integer
         Finalize()
 
-        Dim iResult As Integer
-
-        iResult = SUCCESS
-        Return iResult
+        Return SUCCESS
     End Function
     ' *********************************************************************
     Public ReadOnly Property Connected() As Boolean
