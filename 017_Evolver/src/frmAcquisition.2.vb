@@ -164,7 +164,7 @@ Partial Friend Class frmAcquisition
         If bCannotFindProtocolEditor = True Then
             ' Can't find protocol editor
             '   Hide the create protocol button
-            ' The Protocol Editor is separate from Evolver.  Bug 205.
+            ' The Protocol Editor is separate from Evolver.
             gLogging.Write("112030: Hide protocol editor button", 0)
             ' The combo is widened to 315 and the replacement button is moved to x = 307 to fill
             ' the space left by the hidden button.
@@ -678,7 +678,7 @@ Partial Friend Class frmAcquisition
             ' What is the effect of choosing the Fluoro Region of Interest based
             '       on what the camera actually sees??  This solves the problem of
             '       having the scanning image jut out to the left even though you
-            '       saw the full image during live Fluoro.  Bug 289.
+            '       saw the full image during live Fluoro.
 
             If m_lBinningMultiple = 1 Then
                 txtBinMode.Text = "1 x 1"
