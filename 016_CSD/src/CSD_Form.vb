@@ -418,14 +418,14 @@ Public Class CSD_Form
      btnShutterControllerDiag_LocusSP.Click, btnShutterController_Locus.Click, btnShutterControllerDiag_Locus.Click
         ' Serves the Shutter Controller buttons on both model panels in Calibration and
         ' Diagnostics; sender.Text names the tool in the error message.
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\ShutterController.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         ' The same message is shown for every return value of 32 or less. MsgBox style 16 is the
         ' critical icon.
         If (res < 33) Then
@@ -436,14 +436,14 @@ Public Class CSD_Form
 
     End Sub
     Private Sub btnServoRotationApp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnServoRotationApp.Click, btnServoRotationAppDiag.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\ServoRotationApp.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -451,14 +451,14 @@ Public Class CSD_Form
         End If
     End Sub
     Private Sub btnStitchCalibTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStitchCalibTool.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\Stitching Calibration Tool.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -467,14 +467,14 @@ Public Class CSD_Form
 
     End Sub
     Private Sub btnSRIXRayApp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSRIXRayApp.Click, btnSRIXRayAppDiag.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\SRI_XRay_App.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -482,14 +482,14 @@ Public Class CSD_Form
         End If
     End Sub
     Private Sub btnXRayCameraShutterInterface_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXRayCameraShutterInterface.Click, btnXRayCameraShutterInterfaceDiag.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\XRay_Shutter_CameraInterface_App.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -499,14 +499,14 @@ Public Class CSD_Form
     End Sub
     Private Sub btnMotorController_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMotorControllerDiag_LocusSP.Click, _
       btnMotorController_Locus.Click, btnMotorControllerDiag_Locus.Click, btnMotorController_LocusSP.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\X_Ray_Controller.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1) 'open file returns greater than 32 if succeed
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -514,14 +514,14 @@ Public Class CSD_Form
         End If
     End Sub
     Private Sub btnTransGen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransGen.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\transgen.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1)
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1)
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
 
@@ -531,14 +531,14 @@ Public Class CSD_Form
 
     End Sub
     Private Sub btnLaunchCalibrationTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLaunchCalibrationTool.Click
-        Dim i As Integer
+        Dim hDesktop As Integer
         Dim AppName As String
         Dim res As Integer
 
-        i = GetDesktopWindow()
+        hDesktop = GetDesktopWindow()
 
         AppName = mstrAppPath & "\CalibrationTool.exe"
-        res = ShellExecute(i, "Open", AppName, "", "C:\", 1)
+        res = ShellExecute(hDesktop, "Open", AppName, "", "C:\", 1)
         If (res < 33) Then
             MsgBox(sender.Text() & " could not be found.", 16, "Error")
             Exit Sub
