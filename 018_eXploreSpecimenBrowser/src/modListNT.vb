@@ -54,8 +54,7 @@ Module modListNT
 		Dim counter As Short
 		IsProgramRunning = 0
 		For idx = 1 To nReturned
-			' &H410 is PROCESS_QUERY_INFORMATION Or PROCESS_VM_READ (1024 + 16).
-			hProcess = OpenProcess(&H410, 0, aryPIDs(idx))
+			hProcess = OpenProcess(PROCESS_QUERY_INFORMATION Or PROCESS_VM_READ, 0, aryPIDs(idx))
 			If hProcess Then
 				retval = EnumProcessModules(hProcess, lpidProcess(1), 200, ByteCount)
 				If retval Then
