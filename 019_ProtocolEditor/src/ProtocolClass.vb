@@ -1065,8 +1065,8 @@ Public Class ProtocolClass
                 ' Minimum on Locus_SP is 160 * speed / (180 - 160), that is 8 * speed. Binning
                 ' 1 gives 2960, binning 2 gives 1600 and binning 4 gives 880. The 180 is the
                 ' Kevex 925 current limit whichever tube is fitted.
-                Dim bDuty As Integer = 160
-                Return CInt(bDuty * bin_speeds(iBinMode) / (KEVEX_925_MAX_MA - bDuty))
+                Dim iDuty As Integer = 160
+                Return CInt(iDuty * bin_speeds(iBinMode) / (KEVEX_925_MAX_MA - iDuty))
 
             End If
         End Get

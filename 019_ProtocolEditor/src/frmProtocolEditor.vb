@@ -19,7 +19,7 @@ Public Class frmProtocolEditor
     ''' The alias binds this to SendMessageA, so calls return only after the combo box has processed
     ''' the message.
     ''' </summary>
-    Private Declare Function PostMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
+    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Private Const WM_LBUTTONDOWN As Long = &H201
     Private Const WM_LBUTTONUP As Long = &H202
@@ -321,8 +321,8 @@ Public Class frmProtocolEditor
         cmbProtocol.Focus()
 
         ' Toggles the state of the combobox
-        PostMessage(cmbProtocol.Handle, WM_LBUTTONDOWN, 0, 0)
-        PostMessage(cmbProtocol.Handle, WM_LBUTTONUP, 0, 0)
+        SendMessage(cmbProtocol.Handle, WM_LBUTTONDOWN, 0, 0)
+        SendMessage(cmbProtocol.Handle, WM_LBUTTONUP, 0, 0)
     End Sub
     ''' <summary>
     ''' Runs whenever the selection changes, including from code during Load, New and Save As. A
@@ -1206,17 +1206,17 @@ Start:
     ''' <summary>
     ''' Yellow marks a field in error. An empty tooltip clears the previous message.
     ''' </summary>
-    Private Sub TextFieldError(ByVal obj As Object, Optional ByVal sToolTip As String = "")
-        obj.BackColor = Color.FromArgb(255, 229, 6)
-        ToolTip1.SetToolTip(obj, sToolTip)
+    Private Sub TextFieldError(ByVal ctl As Object, Optional ByVal sToolTip As String = "")
+        ctl.BackColor = Color.FromArgb(255, 229, 6)
+        ToolTip1.SetToolTip(ctl, sToolTip)
     End Sub
-    Private Sub TextFieldOkay(ByVal obj As Object, Optional ByVal sToolTip As String = "")
-        obj.BackColor = Color.FromArgb(200, 206, 226)
-        ToolTip1.SetToolTip(obj, sToolTip)
+    Private Sub TextFieldOkay(ByVal ctl As Object, Optional ByVal sToolTip As String = "")
+        ctl.BackColor = Color.FromArgb(200, 206, 226)
+        ToolTip1.SetToolTip(ctl, sToolTip)
     End Sub
-    Private Sub LabelOkay(ByVal obj As Object, Optional ByVal sToolTip As String = "")
-        obj.BackColor = Color.FromArgb(141, 152, 190)
-        ToolTip1.SetToolTip(obj, sToolTip)
+    Private Sub LabelOkay(ByVal ctl As Object, Optional ByVal sToolTip As String = "")
+        ctl.BackColor = Color.FromArgb(141, 152, 190)
+        ToolTip1.SetToolTip(ctl, sToolTip)
     End Sub
 #End Region
 
