@@ -1260,7 +1260,7 @@ Start:
             ' protocol for the other.
             m_dObjectPosition = CDbl(regKey.GetValue("MagDiff", "0"))
         ElseIf m_TypeOfScanner = Scanner_Type.Locus_SP Then
-            m_dObjectPosition = CDbl(m_protocolFile.ObjectPosition)
+            m_dObjectPosition = m_protocolFile.ObjectPosition
         End If
 
 
