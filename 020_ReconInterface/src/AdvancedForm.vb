@@ -285,15 +285,15 @@ Partial Friend Class AdvancedForm
         txtPortNumber.Text = gAdvancedOptions.strPortNumber
 
         ' Enable airh20bone calibration if air/water/bone crop coordinates exist
-        Dim bAirCropExits As Boolean, bWaterCropExits As Boolean, bBoneCropExits As Boolean
+        Dim bAirCropExists As Boolean, bWaterCropExists As Boolean, bBoneCropExists As Boolean
 
         ' Each test includes the previous one, so calibration is enabled only when all three crop
         ' files exist.
-        bAirCropExits = DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.air")
-        bWaterCropExits = bAirCropExits And DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.water")
-        bBoneCropExits = bWaterCropExits And DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.bone")
+        bAirCropExists = DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.air")
+        bWaterCropExists = bAirCropExists And DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.water")
+        bBoneCropExists = bWaterCropExists And DoesFileExist(gstrScanDirectory & "\Volumes\CropCoordinates.bone")
 
-        If bBoneCropExits Then
+        If bBoneCropExists Then
             cmdCalibrate.Enabled = True
         Else
             cmdCalibrate.Enabled = False
@@ -1053,12 +1053,12 @@ EventExitSub:
     End Sub
 
     Public Function UniversalPath(ByRef sInput As String) As String
-        Dim oObj As New UniversalPath
+        Dim oUniversalPath As New UniversalPath
         Dim sUniversalPathName As String
         Dim sUniversalDriveName As String = ""
         Dim sDriveLetter As String = ""
 
-        oObj.GetUniversalName(sInput, sUniversalPathName, sDriveLetter, sUniversalDriveName)
+        oUniversalPath.GetUniversalName(sInput, sUniversalPathName, sDriveLetter, sUniversalDriveName)
 
         ' When no UNC form is produced, the input path is returned unchanged.
         If sUniversalPathName = "" Then

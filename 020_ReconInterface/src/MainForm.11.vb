@@ -250,25 +250,25 @@ Partial Public Class MainForm
                         oFile.Close()
                         If gEvolverLog.iNumberOfScans > 1 Then
                             'Adjust values in MultiBedMatrix.txt for binning.
-                            Dim dio As New FileInfo(gstrScanDirectory & "\..\" & i)
+                            Dim diScan As New FileInfo(gstrScanDirectory & "\..\" & i)
 
                             Dim hstrOldValue As String = sCorrectedFilePath.Substring(InStr(sCorrectedFilePath, "\"))
-                            Dim hstrNewValue As String = dio.FullName.Substring(InStr(dio.FullName, "\"))
+                            Dim hstrNewValue As String = diScan.FullName.Substring(InStr(diScan.FullName, "\"))
                             sBeamCommand = sBeamCommand.Replace(hstrOldValue, hstrNewValue)
 
-                            sCorrectedFilePath = dio.FullName
-                            Dim dioa As New FileInfo(gstrScanDirectory & "\..\" & i & "\MultiBedMatrix.txt")
-                            Dim sra As StreamReader = New StreamReader(dioa.FullName)
-                            Dim aValues() As String = Split(sra.ReadLine, " ")
-                            sra.Close()
+                            sCorrectedFilePath = diScan.FullName
+                            Dim fiMatrix As New FileInfo(gstrScanDirectory & "\..\" & i & "\MultiBedMatrix.txt")
+                            Dim srMatrix As StreamReader = New StreamReader(fiMatrix.FullName)
+                            Dim aValues() As String = Split(srMatrix.ReadLine, " ")
+                            srMatrix.Close()
                             aValues(3) = aValues(3) / UpDownXBinSize.Text
                             aValues(7) = aValues(7) / UpDownXBinSize.Text
                             aValues(11) = aValues(11) / UpDownYBinSize.Text
-                            Dim swa As StreamWriter = New StreamWriter(gstrScanDirectory + _
+                            Dim swMatrix As StreamWriter = New StreamWriter(gstrScanDirectory + _
                                 "\..\" & i & "\Volumes\" & strVolumeFileName & _
                                 ".MultiBedMatrix.txt", False)
-                            swa.WriteLine(Join(aValues, " "))
-                            swa.Close()
+                            swMatrix.WriteLine(Join(aValues, " "))
+                            swMatrix.Close()
 
                         End If
                         ExecCmd(VB6.GetPath & "\evsbeam.exe -F """ & hstrLaunchVolumeFilename & """")

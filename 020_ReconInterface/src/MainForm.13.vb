@@ -301,9 +301,9 @@ Partial Public Class MainForm
                         If FileOperations.DoesFileExist((strFileName)) And FileOperations.DoesFileExist(gstrScanDirectory & "\Volumes\" & CStr(endslice) & ".done") Then
                             bFinished = True
                         Else
-                            Dim bCancelled As Short = MsgBox("Click Ok when the reconstruction has finished." & vbCrLf & "Click Cancel if you have cancelled reconstruction.", MsgBoxStyle.OkCancel, "eXplore Reconstruction Utility")
+                            Dim iAnswer As Short = MsgBox("Click Ok when the reconstruction has finished." & vbCrLf & "Click Cancel if you have cancelled reconstruction.", MsgBoxStyle.OkCancel, "eXplore Reconstruction Utility")
 
-                            If bCancelled = MsgBoxResult.Ok Then
+                            If iAnswer = MsgBoxResult.Ok Then
                                 bFinished = False
                             Else
                                 Exit Sub

@@ -378,7 +378,7 @@ Partial Public Class MainForm
         ' Blank or outside 1..axis length (inclusive) cancels and shows the allowed range.
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim SoFarSoGood As Boolean
-        Dim AxisLenght As Integer
+        Dim AxisLength As Integer
         SoFarSoGood = True
 
         If Len(Trim(eventSender.Text)) = 0 Then
@@ -387,18 +387,18 @@ Partial Public Class MainForm
 
         'get the appropriate axis lenght to check against
         If (eventSender.Name.EndsWith("X")) Or (eventSender.Name.EndsWith("Y")) Then
-            AxisLenght = gUnwarpedVFFHeader.lSizeX
+            AxisLength = gUnwarpedVFFHeader.lSizeX
         Else
-            AxisLenght = gUnwarpedVFFHeader.lSizeY
+            AxisLength = gUnwarpedVFFHeader.lSizeY
         End If
 
 
         If Len(Trim(eventSender.Text)) > 0 Then
-            If ((CDbl(eventSender.Text) < 1) Or (CDbl(eventSender.Text) > AxisLenght)) Then SoFarSoGood = False
+            If ((CDbl(eventSender.Text) < 1) Or (CDbl(eventSender.Text) > AxisLength)) Then SoFarSoGood = False
         End If
 
         If Not SoFarSoGood Then
-            MsgBox("The Origin must be a value between " & 1 & " and " & AxisLenght & ".", MsgBoxStyle.Critical)
+            MsgBox("The Origin must be a value between " & 1 & " and " & AxisLength & ".", MsgBoxStyle.Critical)
             Cancel = True
         End If
         eventArgs.Cancel = Cancel

@@ -13,7 +13,7 @@ Partial Public Class MainForm
 	''' and whole size.
 	''' </summary>
 	Sub LoadCrop(ByRef strFileName As String)
-		Dim line As Object
+		Dim tsCropFile As Object
 		Dim strNumbers As String
 		Dim iSpacePosition As Integer
 		Dim iNewPosition As Integer
@@ -24,10 +24,10 @@ Partial Public Class MainForm
 		On Error GoTo ErrorFileNotOpen
 		
 		' Mode 1 opens for reading; format 0 reads ASCII text.
-		line = gFileSystem.OpenTextFile(strFileName, CShort(1), 0)
+		tsCropFile = gFileSystem.OpenTextFile(strFileName, CShort(1), 0)
 
 		'Find first number and use to initialize a group of Origin/Size Values
-		strNumbers = Trim(line.ReadLine)
+		strNumbers = Trim(tsCropFile.ReadLine)
 		iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
 		' The value is floored after adding 1, then scaled by the bin. For example, "10.7" with
 		' bin 2 gives Int(11.7) * 2 = 22.
@@ -45,7 +45,7 @@ Partial Public Class MainForm
 		txtOrigin_Z.Text = CStr(iValue)
 
 		'Read second number and initialize Size Textbox
-		strNumbers = Trim(line.ReadLine)
+		strNumbers = Trim(tsCropFile.ReadLine)
 		iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
 		txtSize_X.Text = CStr(Int(CDbl(Trim(VB.Left(strNumbers, iSpacePosition))) + 1) * glLastXBin)
 		iNewPosition = InStr(iSpacePosition + 1, strNumbers, " ", CompareMethod.Text)
@@ -54,8 +54,8 @@ Partial Public Class MainForm
 
 
 		'Read next line for subvolume data
-		If Not line.AtEndOfStream Then
-			strNumbers = Trim(line.ReadLine)
+		If Not tsCropFile.AtEndOfStream Then
+			strNumbers = Trim(tsCropFile.ReadLine)
 			' An empty line or "?" leaves the values from the first two lines in place.
 			If (Len(strNumbers) > 0) And (strNumbers <> "?") Then
 				iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
@@ -77,8 +77,8 @@ Partial Public Class MainForm
 			End If
 		End If
 
-		If Not line.AtEndOfStream Then
-			strNumbers = Trim(line.ReadLine)
+		If Not tsCropFile.AtEndOfStream Then
+			strNumbers = Trim(tsCropFile.ReadLine)
 			If (Len(strNumbers) > 0) And (strNumbers <> "?") Then
 				iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
 				' Sizes here are used as given, with no +1 and no binning. CShort fails above
@@ -91,8 +91,8 @@ Partial Public Class MainForm
 		End If
 
 		'Read next line for subvolume data
-		If Not line.AtEndOfStream Then
-			strNumbers = Trim(line.ReadLine)
+		If Not tsCropFile.AtEndOfStream Then
+			strNumbers = Trim(tsCropFile.ReadLine)
 			If (Len(strNumbers) > 0) And (strNumbers <> "?") Then
 				iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
 				' This offset is added to the current origin as is, without +1.
@@ -109,8 +109,8 @@ Partial Public Class MainForm
 			End If
 		End If
 
-		If Not line.AtEndOfStream Then
-			strNumbers = Trim(line.ReadLine)
+		If Not tsCropFile.AtEndOfStream Then
+			strNumbers = Trim(tsCropFile.ReadLine)
 			If (Len(strNumbers) > 0) And (strNumbers <> "?") Then
 				iSpacePosition = InStr(1, strNumbers, " ", CompareMethod.Text)
 				iValue = Int(CDbl(Trim(VB.Left(strNumbers, iSpacePosition))))
@@ -130,7 +130,7 @@ Partial Public Class MainForm
 
 
 		'Close the Crop File
-		line.Close()
+		tsCropFile.Close()
 
 		' Y is checked against lSizeX, like X. If any origin is out of range, the crop resets to
 		' the full volume.

@@ -222,34 +222,34 @@ Partial Public Class MainForm
         '///////////////////////////////////////////////
 
         On Error GoTo L0
-        Dim iIndex As Object
+        Dim tsParamFile As Object
         Dim sStr As String = ""
         ReadParameterDirectory = True
 
         ' Each parameter file holds its value on its first line.
-        iIndex = gFileSystem.OpenTextFile(sPath & sStr & "\full.center", 1, 0)
-        gReconParameters.Center = CDbl(Trim(iIndex.ReadLine))
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.center", 1, 0)
+        gReconParameters.Center = CDbl(Trim(tsParamFile.ReadLine))
         gAdvancedOptions.dCentreOfRotation = gReconParameters.Center
-        iIndex.Close()
+        tsParamFile.Close()
         ' Resetting sStr gives each parameter file its own try in sPath before the parent folder.
         sStr = ""
-        iIndex = gFileSystem.OpenTextFile(sPath & sStr & "\full.slice", 1, 0)
-        gReconParameters.Slice = CDbl(Trim(iIndex.ReadLine))
-        iIndex.Close()
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.slice", 1, 0)
+        gReconParameters.Slice = CDbl(Trim(tsParamFile.ReadLine))
+        tsParamFile.Close()
         sStr = ""
-        iIndex = gFileSystem.OpenTextFile(sPath & sStr & "\full.rfan", 1, 0)
-        gReconParameters.RFan = CDbl(Trim(iIndex.ReadLine))
-        iIndex.Close()
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.rfan", 1, 0)
+        gReconParameters.RFan = CDbl(Trim(tsParamFile.ReadLine))
+        tsParamFile.Close()
         ' Get the angle from the tilt file.
         Dim strTiltName As String
         ' sStr is "\.." here only when full.rfan came from the parent folder, and then Recon.Tilt
         ' is looked for there too. A missing tilt file leaves fAngle unchanged.
         strTiltName = sPath & sStr & "\Recon.Tilt"
         If DoesFileExist(strTiltName) Then
-            iIndex = gFileSystem.OpenTextFile(sPath & sStr & "\Recon.Tilt", 1, 0)
+            tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\Recon.Tilt", 1, 0)
 
-            gAdvancedOptions.fAngle = CDbl(Trim(iIndex.ReadLine))
-            iIndex.Close()
+            gAdvancedOptions.fAngle = CDbl(Trim(tsParamFile.ReadLine))
+            tsParamFile.Close()
         End If
         ReadParameterDirectory = True
         Exit Function

@@ -10,7 +10,7 @@ Partial Public Class MainForm
 		Dim sMask As String
 		Dim evolverBrightfieldLog As Object
 		Dim iCorrectionStatus As Integer
-		Dim dtest1 As Double
+		Dim dDiscardedFirstLine As Double
 		
 		Dim sTrueDarkPath As String
 		Dim sDarkPath As String
@@ -201,7 +201,7 @@ Partial Public Class MainForm
 				Exit Sub
 			End If
 			On Error GoTo 0
-			dtest1 = evolverBrightfieldLog.ReadLine
+			dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
 			iStart = evolverBrightfieldLog.ReadLine
 			iEnd = evolverBrightfieldLog.ReadLine
 			evolverBrightfieldLog.Close()
@@ -279,7 +279,7 @@ Partial Public Class MainForm
 						End If
 						On Error GoTo 0
 						
-						dtest1 = evolverBrightfieldLog.ReadLine
+						dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
 						iStart = evolverBrightfieldLog.ReadLine
 						iEnd = evolverBrightfieldLog.ReadLine
 						evolverBrightfieldLog.Close()
@@ -329,7 +329,7 @@ Partial Public Class MainForm
 					Exit Sub
 				End If
 				On Error GoTo 0
-				dtest1 = evolverBrightfieldLog.ReadLine
+				dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
 				iStart = evolverBrightfieldLog.ReadLine
 				iEnd = evolverBrightfieldLog.ReadLine
 				evolverBrightfieldLog.Close()
