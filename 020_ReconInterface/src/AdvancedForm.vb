@@ -137,9 +137,9 @@ Partial Friend Class AdvancedForm
         chkUseLocalDOSEVSBeam.Enabled = False
         chkUseLocalDOSEVSBeam.Visible = False
 
-        btnCorrection.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
-        btnRecon.BackColor = System.Drawing.Color.FromArgb(CType(CType(104, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(163, Byte), Integer))
-        btnNetwork.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
+        btnCorrection.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
+        btnRecon.BackColor = System.Drawing.Color.FromArgb(104, 117, 163)
+        btnNetwork.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
 
         mServices = New ServiceClass
         ToolTip1.SetToolTip(txtWater, "water calibration value (set to -1 to autocalibrate)")
@@ -779,14 +779,14 @@ EventExitSub:
             End If
             ' The "(Local)" tag is added after matching, so matching uses plain names.
             ' GetSelectedServerName maps a tagged row back through the registry.
-            If Not CStr(strReconServer) = "" Then
+            If Not strReconServer = "" Then
                 ' Mark the machine that is running on the local machine as well, for quick access
                 Dim itm As ListViewItem
                 For Each itm In ServerList.Items
                     ' This comparison is case-sensitive, unlike the match against the previous
                     ' server above.
-                    If itm.Text = CStr(strReconServer) Then
-                        itm.Text = CStr(strReconServer) & " (Local)"
+                    If itm.Text = strReconServer Then
+                        itm.Text = strReconServer & " (Local)"
                     End If
                 Next
             End If
@@ -1076,9 +1076,9 @@ EventExitSub:
 
         ' Colour 104,117,163 marks the active tab button and 186,190,204 the inactive ones. The
         ' same scheme is set on load.
-        btnCorrection.BackColor = System.Drawing.Color.FromArgb(CType(CType(104, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(163, Byte), Integer))
-        btnRecon.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
-        btnNetwork.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
+        btnCorrection.BackColor = System.Drawing.Color.FromArgb(104, 117, 163)
+        btnRecon.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
+        btnNetwork.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
 
     End Sub
 
@@ -1087,9 +1087,9 @@ EventExitSub:
         panelRecon.Visible = True
         panelNetwork.Visible = False
 
-        btnCorrection.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
-        btnRecon.BackColor = System.Drawing.Color.FromArgb(CType(CType(104, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(163, Byte), Integer))
-        btnNetwork.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
+        btnCorrection.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
+        btnRecon.BackColor = System.Drawing.Color.FromArgb(104, 117, 163)
+        btnNetwork.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
 
     End Sub
 
@@ -1098,9 +1098,9 @@ EventExitSub:
         panelRecon.Visible = False
         panelNetwork.Visible = True
 
-        btnCorrection.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
-        btnRecon.BackColor = System.Drawing.Color.FromArgb(CType(CType(186, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(204, Byte), Integer))
-        btnNetwork.BackColor = System.Drawing.Color.FromArgb(CType(CType(104, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(163, Byte), Integer))
+        btnCorrection.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
+        btnRecon.BackColor = System.Drawing.Color.FromArgb(186, 190, 204)
+        btnNetwork.BackColor = System.Drawing.Color.FromArgb(104, 117, 163)
 
         ' The label is painted before the blocking search. The list is rescanned every time this
         ' tab is shown.

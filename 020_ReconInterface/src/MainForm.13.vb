@@ -108,9 +108,9 @@ Partial Public Class MainForm
         Err.Clear()
         ' Mode 2 with create set creates or truncates the log of command lines; it is closed at
         ' once and reopened for appending once per chunk.
-        ts = gFileSystem.OpenTextFile(CStr(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt"), 2, True)
+        ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", 2, True)
         If (Err.Number <> 0) Then
-            MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & CStr(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt"), MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
+            MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
             Exit Sub
         End If
         On Error GoTo 0
@@ -254,7 +254,7 @@ Partial Public Class MainForm
                 ' and it receives both halves' command lines for every chunk.
                 ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", 8)
 				If (Err.Number <> 0) Then
-					MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & CStr(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt"), MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
+					MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
 					Exit Sub
 				End If
 				On Error GoTo 0
@@ -355,7 +355,7 @@ Partial Public Class MainForm
         End If
 
 		'Determine if the first volume has been successfully created.
-        If gFileSystem.FileExists(CStr(strVolumeSubdir & "\" & strVolumeFileName & ".vff")) Then
+        If gFileSystem.FileExists(strVolumeSubdir & "\" & strVolumeFileName & ".vff") Then
             ts2 = gFileSystem.GetFile(strVolumeSubdir & "\" & strVolumeFileName & ".vff")
             MsgBox("1.28")
 

@@ -137,19 +137,19 @@ Partial Public Class MainForm
 		If (CShort(txtOrigin_X.Text) >= 1 And CShort(txtOrigin_X.Text) <= gUnwarpedVFFHeader.lSizeX) And (CShort(txtOrigin_Y.Text) >= 1 And CShort(txtOrigin_Y.Text) <= gUnwarpedVFFHeader.lSizeX) And (CShort(txtOrigin_Z.Text) >= 1 And CShort(txtOrigin_Z.Text) <= gUnwarpedVFFHeader.lSizeY) Then
 			' Shrinks the size so that origin + size - 1 fits. For example, with lSizeX 512,
 			' origin 500 and size 40, the size becomes 13.
-			If CShort(CShort(txtSize_X.Text) + CShort(txtOrigin_X.Text)) - 1 > gUnwarpedVFFHeader.lSizeX Then
+			If CShort(txtSize_X.Text) + CShort(txtOrigin_X.Text) - 1 > gUnwarpedVFFHeader.lSizeX Then
 				txtSize_X.Text = CStr(gUnwarpedVFFHeader.lSizeX - CShort(txtOrigin_X.Text) + 1)
 			End If
-			If CShort(CShort(txtSize_Y.Text) + CShort(txtOrigin_Y.Text)) - 1 > gUnwarpedVFFHeader.lSizeX Then
+			If CShort(txtSize_Y.Text) + CShort(txtOrigin_Y.Text) - 1 > gUnwarpedVFFHeader.lSizeX Then
 				txtSize_Y.Text = CStr(gUnwarpedVFFHeader.lSizeX - CShort(txtOrigin_Y.Text) + 1)
 			End If
-			If CShort(CShort(txtSize_Z.Text) + CShort(txtOrigin_Z.Text)) - 1 > gUnwarpedVFFHeader.lSizeY Then
+			If CShort(txtSize_Z.Text) + CShort(txtOrigin_Z.Text) - 1 > gUnwarpedVFFHeader.lSizeY Then
 				txtSize_Z.Text = CStr(gUnwarpedVFFHeader.lSizeY - CShort(txtOrigin_Z.Text) + 1)
 			End If
 		Else
-			txtOrigin_X.Text = CStr(1)
-			txtOrigin_Y.Text = CStr(1)
-			txtOrigin_Z.Text = CStr(1)
+			txtOrigin_X.Text = "1"
+			txtOrigin_Y.Text = "1"
+			txtOrigin_Z.Text = "1"
 			txtSize_X.Text = CStr(gUnwarpedVFFHeader.lSizeX)
 			txtSize_Y.Text = CStr(gUnwarpedVFFHeader.lSizeX)
 			txtSize_Z.Text = CStr(gUnwarpedVFFHeader.lSizeY)

@@ -465,9 +465,9 @@ Partial Public Class MainForm
 			' get size
 			ReadTheVFFHeader(gUnwarpedVFFHeader, gstrScanDirectory & "\Corrected\uwarp")
 			
-			txtOrigin_X.Text = CStr(1)
-			txtOrigin_Y.Text = CStr(1)
-			txtOrigin_Z.Text = CStr(1)
+			txtOrigin_X.Text = "1"
+			txtOrigin_Y.Text = "1"
+			txtOrigin_Z.Text = "1"
 			txtSize_X.Text = CStr(gUnwarpedVFFHeader.lSizeX)
 			txtSize_Y.Text = CStr(gUnwarpedVFFHeader.lSizeX)
 			txtSize_Z.Text = CStr(gUnwarpedVFFHeader.lSizeY)
@@ -497,7 +497,7 @@ Partial Public Class MainForm
 		cmdCorrect.Enabled = True
 		cmdAdvanced.Enabled = True
 		ProgressBar.Value = 0
-		lblPercentDone.Text = CStr(0) & " %"
+		lblPercentDone.Text = "0" & " %"
 		
 	End Sub
 End Class

@@ -39,7 +39,7 @@ Module TORBETORBeamServer
         Else
             gLogging.Write("3030", 0)
             For iIndex = 0 To iNumServers - 1
-                arrServerInfo = Client.getNetworkServerInfo(CShort(iIndex))
+                arrServerInfo = Client.getNetworkServerInfo(iIndex)
                 If (lError = "-1") Then
                     GetListOfTORBETORBeamServersFromLocalServer = Nothing
                     Exit Function
