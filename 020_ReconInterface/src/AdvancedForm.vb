@@ -495,7 +495,7 @@ Partial Friend Class AdvancedForm
                 ' FileSystemObject mode 2 is ForWriting and True creates the file if missing. The
                 ' whole file is replaced by the single value line. Errors from here to the On
                 ' Error GoTo 0 are ignored.
-                objFile = gFileSystem.OpenTextFile(strCentreOfRotationFile, CShort(2), True)
+                objFile = gFileSystem.OpenTextFile(strCentreOfRotationFile, ForWriting, True)
                 objFile.WriteLine(CStr(gAdvancedOptions.dCentreOfRotation))
                 objFile.Close()
                 On Error GoTo 0

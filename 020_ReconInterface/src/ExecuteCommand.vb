@@ -72,7 +72,7 @@ Module ExecuteCommand
 		ret = CreateProcessA(0, cmdline, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, start, proc)
 
 		' Wait for the shelled application to finish:
-		ret = WaitForSingleObject(proc.hProcess, -1)
+		ret = WaitForSingleObject(proc.hProcess, INFINITE)
 
 		ret = CloseHandle(proc.hProcess)
 

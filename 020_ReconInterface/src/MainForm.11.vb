@@ -50,7 +50,7 @@ Partial Public Class MainForm
         If (chkQueue.CheckState = CheckState.Checked) Then
             ' Mode 8 appends to the file and True creates it if needed. Each queued job is two
             ' lines: this "1 1 host port volume" header, then the command line written below.
-            oFile = gFileSystem.OpenTextFile(strQueueFileName, 8, True)
+            oFile = gFileSystem.OpenTextFile(strQueueFileName, ForAppending, True)
             If gbUseEVSBeamServer Then
                 oFile.WriteLine("1 1 " & TORBETORBeamServer.GetCurrentIPAddress() & " " & TORBETORBeamServer.GetCurrentPortNumber() & " " & UniversalPath(strVolumeSubdir & "\" & strVolumeFileName))
             Else
@@ -311,13 +311,13 @@ Partial Public Class MainForm
                     ' skips opening it but still starts the coordinate watch.
                     If m_bCorrectAndReconstruct Then
                         If Not m_bAutoLoaderMode Then
-                            Call ShellExecute(GetDesktopWindow(), "Open", gstrLastVolumeCreated, "", "C:\", 1)
+                            Call ShellExecute(GetDesktopWindow(), "Open", gstrLastVolumeCreated, "", "C:\", SW_SHOWNORMAL)
                         End If
                         Call WatchForChangeInSubVolumeCoordinates()
                         Call EnableControlsIfVolExists()
                     Else
                         If MsgBox(sgDispMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Success") = MsgBoxResult.Yes Then
-                            Call ShellExecute(GetDesktopWindow(), "Open", gstrLastVolumeCreated, "", "C:\", 1)
+                            Call ShellExecute(GetDesktopWindow(), "Open", gstrLastVolumeCreated, "", "C:\", SW_SHOWNORMAL)
                             Call WatchForChangeInSubVolumeCoordinates()
                             Call EnableControlsIfVolExists()
                         End If
@@ -335,7 +335,7 @@ Partial Public Class MainForm
                         If MsgBox("Would you like to view the volume as well?" & vbCrLf & vbCrLf _
                                 & "The volume was saved to:" _
                                 & vbCrLf & gstrSecondVolumeToLaunch & vbCrLf & vbCrLf, MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Success") = MsgBoxResult.Yes Then
-                            Call ShellExecute(GetDesktopWindow(), "Open", gstrSecondVolumeToLaunch, "", "C:\", 1)
+                            Call ShellExecute(GetDesktopWindow(), "Open", gstrSecondVolumeToLaunch, "", "C:\", SW_SHOWNORMAL)
                             Call WatchForChangeInSubVolumeCoordinates()
                             Call EnableControlsIfVolExists()
                         End If

@@ -65,7 +65,7 @@ Partial Public Class MainForm
 		If FileOperations.DoesFileExist(gInstallPath & "\AvailPhys.txt") Then
 			On Error Resume Next
 			Err.Clear()
-			ts2 = gFileSystem.OpenTextFile(gInstallPath & "\AvailPhys.txt", 1, 0)
+			ts2 = gFileSystem.OpenTextFile(gInstallPath & "\AvailPhys.txt", ForReading, 0)
 			If Err.Number = 0 Then
                 'UPGRADE_WARNING: Couldn't resolve default property of object ts2. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 lAvailPhys = CInt(Trim(ts2.ReadLine()))
@@ -108,7 +108,7 @@ Partial Public Class MainForm
         Err.Clear()
         ' Mode 2 with create set creates or truncates the log of command lines; it is closed at
         ' once and reopened for appending once per chunk.
-        ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", 2, True)
+        ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", ForWriting, True)
         If (Err.Number <> 0) Then
             MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
             Exit Sub
@@ -201,7 +201,7 @@ Partial Public Class MainForm
                 MsgBox("1.14")
                 If chkQueue.CheckState = CheckState.Checked Then
                     strFileName = gsQueueFileName
-                    ts = gFileSystem.OpenTextFile(strFileName, 8, True)
+                    ts = gFileSystem.OpenTextFile(strFileName, ForAppending, True)
                     ' The queue header "2 <chunk count> <volume path>" is written only once,
                     ' before the first chunk's command lines.
                     If z = 1 Then
@@ -221,7 +221,7 @@ Partial Public Class MainForm
                 MsgBox("1.15")
                 If chkQueue.CheckState = CheckState.Checked Then
                     strQueueFileName = gsQueueFileName
-                    ts = gFileSystem.OpenTextFile(strQueueFileName, 8, True)
+                    ts = gFileSystem.OpenTextFile(strQueueFileName, ForAppending, True)
                 Else
                     ' In direct mode strQueueFileName is reused to hold the second half's command
                     ' file path, which Exec2Cmds below launches, so it no longer holds the queue
@@ -252,7 +252,7 @@ Partial Public Class MainForm
                 Err.Clear()
                 ' Mode 8 appends without creating; the file exists because it was created above,
                 ' and it receives both halves' command lines for every chunk.
-                ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", 8)
+                ts = gFileSystem.OpenTextFile(strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", ForAppending)
 				If (Err.Number <> 0) Then
 					MsgBox("The following file could not be opened." & vbCrLf & vbCrLf & strVolumeSubdir & "\" & strVolumeFileName & ".cmdline.txt", MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
 					Exit Sub

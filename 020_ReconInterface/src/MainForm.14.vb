@@ -134,12 +134,12 @@ Partial Public Class MainForm
 
         ' This opens the last volume with its associated program, using C:\ as the working
         ' directory and 1 as the show-window mode. The return value is not checked.
-        ret = ShellExecute(ret, "Open", gstrLastVolumeCreated, "", "C:\", 1)
+        ret = ShellExecute(ret, "Open", gstrLastVolumeCreated, "", "C:\", SW_SHOWNORMAL)
 
         ' The second volume is opened only when a name has been set.
         If Len(gstrSecondVolumeToLaunch) > 0 Then
             ret = GetDesktopWindow()
-            ret = ShellExecute(ret, "Open", gstrSecondVolumeToLaunch, "", "C:\", 1)
+            ret = ShellExecute(ret, "Open", gstrSecondVolumeToLaunch, "", "C:\", SW_SHOWNORMAL)
         End If
 
         ' After launching, this re-arms the coordinate watch and refreshes which controls are
@@ -480,7 +480,7 @@ Partial Public Class MainForm
         Else
             ret = GetDesktopWindow()
             ' The help file is looked for in the install folder.
-            ret = ShellExecute(ret, "Open", gInstallPath & "\\" & "ReconInterface.chm", "", "C:\", 1)
+            ret = ShellExecute(ret, "Open", gInstallPath & "\\" & "ReconInterface.chm", "", "C:\", SW_SHOWNORMAL)
         End If
     End Sub
 

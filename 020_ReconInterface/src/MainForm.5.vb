@@ -202,7 +202,7 @@ Partial Public Class MainForm
             Dim fsDescriptionFile
             lblSubjectName.Text = ""
             Err.Clear()
-            fsDescriptionFile = gFileSystem.OpenTextFile(gstrScanDirectory & "\Description.txt", CShort(1), 0)
+            fsDescriptionFile = gFileSystem.OpenTextFile(gstrScanDirectory & "\Description.txt", ForReading, 0)
             If Err.Number = 0 Then
                 lblSubjectDescription.Text = Trim(fsDescriptionFile.ReadLine())
                 lblSubjectName.Text = Trim(fsDescriptionFile.ReadLine())

@@ -24,7 +24,7 @@ Partial Public Class MainForm
 		On Error GoTo ErrorFileNotOpen
 		
 		' Mode 1 opens for reading; format 0 reads ASCII text.
-		tsCropFile = gFileSystem.OpenTextFile(strFileName, CShort(1), 0)
+		tsCropFile = gFileSystem.OpenTextFile(strFileName, ForReading, 0)
 
 		'Find first number and use to initialize a group of Origin/Size Values
 		strNumbers = Trim(tsCropFile.ReadLine)

@@ -25,7 +25,7 @@ Partial Public Class MainForm
 
         ' Mode 1 opens for reading and create is 0, so a missing log is reported rather than
         ' created.
-        FileStreamR = gFileSystem.OpenTextFile(sFileName, 1, 0)
+        FileStreamR = gFileSystem.OpenTextFile(sFileName, ForReading, 0)
         If Err.Number <> 0 Then
             MsgBox("The evolver.log file could not be opened." & vbCrLf & vbCrLf & sFileName, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
             Return False
@@ -227,17 +227,17 @@ Partial Public Class MainForm
         ReadParameterDirectory = True
 
         ' Each parameter file holds its value on its first line.
-        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.center", 1, 0)
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.center", ForReading, 0)
         gReconParameters.Center = CDbl(Trim(tsParamFile.ReadLine))
         gAdvancedOptions.dCentreOfRotation = gReconParameters.Center
         tsParamFile.Close()
         ' Resetting sStr gives each parameter file its own try in sPath before the parent folder.
         sStr = ""
-        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.slice", 1, 0)
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.slice", ForReading, 0)
         gReconParameters.Slice = CDbl(Trim(tsParamFile.ReadLine))
         tsParamFile.Close()
         sStr = ""
-        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.rfan", 1, 0)
+        tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\full.rfan", ForReading, 0)
         gReconParameters.RFan = CDbl(Trim(tsParamFile.ReadLine))
         tsParamFile.Close()
         ' Get the angle from the tilt file.
@@ -246,7 +246,7 @@ Partial Public Class MainForm
         ' is looked for there too. A missing tilt file leaves fAngle unchanged.
         strTiltName = sPath & sStr & "\Recon.Tilt"
         If DoesFileExist(strTiltName) Then
-            tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\Recon.Tilt", 1, 0)
+            tsParamFile = gFileSystem.OpenTextFile(sPath & sStr & "\Recon.Tilt", ForReading, 0)
 
             gAdvancedOptions.fAngle = CDbl(Trim(tsParamFile.ReadLine))
             tsParamFile.Close()

@@ -193,7 +193,7 @@ Partial Public Class MainForm
 			Err.Clear()
 			' In uAs the first line is read and discarded, and lines two and three are the start
 			' and end indices for make_dark.exe. The reads must stay in this order.
-			evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), CShort(1), 0)
+			evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
 			If Err.Number <> 0 Then
 				
 				'inform the user a file is missing
@@ -256,7 +256,7 @@ Partial Public Class MainForm
 			If DoesFileExist(gstrScanDirectory & "\SpecialuA") Then
 				On Error Resume Next
 				Err.Clear()
-				evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\SpecialuA"), CShort(1), 0)
+				evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\SpecialuA"), ForReading, 0)
 				If Err.Number <> 0 Then
 					
 					'inform the user a file is missing
@@ -271,7 +271,7 @@ Partial Public Class MainForm
 					If ScannerType.TypeOfScanner = "RS-9" Then
 						On Error Resume Next
 						Err.Clear()
-						evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), CShort(1), 0)
+						evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
 						If Err.Number <> 0 Then
 							'inform the user a file is missing
 							MsgBox("The uAs file could not be opened." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & gstrScanDirectory & "\uAs", MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
@@ -321,7 +321,7 @@ Partial Public Class MainForm
 			ElseIf bNeedToCreateDarkVFFa Then
 				On Error Resume Next
 				Err.Clear()
-				evolverBrightfieldLog = gFileSystem.OpenTextFile(sbPath, CShort(1), 0)
+				evolverBrightfieldLog = gFileSystem.OpenTextFile(sbPath, ForReading, 0)
 				If Err.Number <> 0 Then
 					
 					'inform the user a file is missing
@@ -432,7 +432,7 @@ Partial Public Class MainForm
 				Exit Sub
 			End If
 		End If
-		evolverBrightfieldLog = gFileSystem.OpenTextFile(fiFullCenter.FullName, CShort(1), 0)
+		evolverBrightfieldLog = gFileSystem.OpenTextFile(fiFullCenter.FullName, ForReading, 0)
 		gReconParameters.Center = CDbl(Trim(evolverBrightfieldLog.ReadLine))
 		gAdvancedOptions.dCentreOfRotation = gReconParameters.Center
 		evolverBrightfieldLog.Close()
