@@ -144,32 +144,32 @@ Partial Friend Class XRayController
 	End Sub
 	
 	Private Sub cmdStartMotor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStartMotor.Click
-		Dim bool As Short
-		Dim bStep As Short
+		Dim iDirection As Short
+		Dim iStepMode As Short
 		'UPGRADE_WARNING: Couldn't resolve default property of object OptDirection(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		If OptDirection.Item(0).Checked = True Then
 			'UPGRADE_WARNING: Couldn't resolve default property of object XRayMotor.CW. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			bool = XRayMotor.CW()
+			iDirection = XRayMotor.CW()
 			'UPGRADE_WARNING: Couldn't resolve default property of object OptDirection(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		ElseIf OptDirection.Item(1).Checked = True Then 
 			'UPGRADE_WARNING: Couldn't resolve default property of object XRayMotor.CCW. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			bool = XRayMotor.CCW()
+			iDirection = XRayMotor.CCW()
 		End If
 		
 		'UPGRADE_WARNING: Couldn't resolve default property of object optStep(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		If optStep.Item(0).Checked = True Then
 			'UPGRADE_WARNING: Couldn't resolve default property of object XRayMotor.FULLSTEP. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			bStep = XRayMotor.FULLSTEP()
+			iStepMode = XRayMotor.FULLSTEP()
 			'UPGRADE_WARNING: Couldn't resolve default property of object optStep(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		ElseIf optStep.Item(1).Checked = True Then 
 			'UPGRADE_WARNING: Couldn't resolve default property of object XRayMotor.HALFSTEP. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			bStep = XRayMotor.HALFSTEP()
+			iStepMode = XRayMotor.HALFSTEP()
 		End If
 		System.Windows.Forms.Application.DoEvents()
 		' Reads the text boxes, not the validated fields, because LoadMotorProperties sets the
 		' text without raising Validating. If no option button is checked, direction or step mode
 		' is passed as 0.
-		XRayMotor.evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), CInt(txtStepTravel.Text), bool, bStep)
+		XRayMotor.evsMtrRun(CInt(txtAcceleration.Text), CInt(txtInitialSpeed.Text), CInt(txtTopSpeed.Text), CInt(txtStepTravel.Text), iDirection, iStepMode)
 		
 	End Sub
 	
@@ -215,33 +215,33 @@ Partial Friend Class XRayController
 	''' "\Motors\MotorStageAttribs03".
 	''' </summary>
 	Private Sub LoadMotorProperties(ByRef iWhichMotor As Object)
-		Dim myTSObj As Object
+		Dim tsAttribs As Object
 		Dim FSys As Object
-		Dim clsFile As String
+		Dim strAttribsFile As String
 		Dim i As Short
 		
-		clsFile = gstrInstallPath & "\Motors\MotorStageAttribs" & VB6.Format(iWhichMotor, "00")
+		strAttribsFile = gstrInstallPath & "\Motors\MotorStageAttribs" & VB6.Format(iWhichMotor, "00")
 		FSys = VB.CreateObject("Scripting.FileSystemObject") 'File System Object
 		'Try to open motor attributes file. If error then we couldn't
 		On Error Resume Next
 		Err.Clear()
-		myTSObj = FSys.OpenTextFile(clsFile, 1)
+		tsAttribs = FSys.OpenTextFile(strAttribsFile, 1)
 		If Err.Number<> 0 Then
-			MsgBox("Could not find the file: " & vbCrLf & clsFile, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Warning!")
+			MsgBox("Could not find the file: " & vbCrLf & strAttribsFile, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Warning!")
 			Exit Sub
 		End If
 		
 		' From here on, a file shorter than 13 lines raises an error instead of being skipped.
 		On Error GoTo 0
 		For i = 1 To 10
-			myTSObj.SkipLine()
+			tsAttribs.SkipLine()
 		Next 
 		
-		txtAcceleration.Text = myTSObj.ReadLine ' read in acceleration
-		txtInitialSpeed.Text = myTSObj.ReadLine ' read in initial speed
-		txtTopSpeed.Text = myTSObj.ReadLine ' read in top speed
-		'UPGRADE_NOTE: Object myTSObj may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
-		myTSObj = Nothing
+		txtAcceleration.Text = tsAttribs.ReadLine ' read in acceleration
+		txtInitialSpeed.Text = tsAttribs.ReadLine ' read in initial speed
+		txtTopSpeed.Text = tsAttribs.ReadLine ' read in top speed
+		'UPGRADE_NOTE: Object tsAttribs may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
+		tsAttribs = Nothing
 		'UPGRADE_NOTE: Object FSys may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 		FSys = Nothing
 		
