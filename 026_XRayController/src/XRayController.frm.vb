@@ -591,16 +591,16 @@ ErrHandler:
 		XRayMotor.evsMtrRgtLmtEnable()
 		
 		'SET SCREEN SETTING FOR HOW MANY STEPS YOU WANT THE MOTOR TO GO
-		txtStepTravel.Text = CStr(3000)
+		txtStepTravel.Text = "3000"
 		
 		'SET SCREEN SETTINGS FOR A GIVEN TOP SPEED OF STEP PULSE TRAIN
-		txtTopSpeed.Text = CStr(10000)
+		txtTopSpeed.Text = "10000"
 		
 		'SET SCREEN SETTING FOR AN INITIAL SPEED OF STEP PULSE TRAIN
-		txtInitialSpeed.Text = CStr(7500)
+		txtInitialSpeed.Text = "7500"
 		
 		'SET SCREEN SETTINGS FOR AN ACCELERATION RATE
-		txtAcceleration.Text = CStr(10000)
+		txtAcceleration.Text = "10000"
 		
 		' Copies the screen defaults into the motion variables.
 		lStepTravel = CInt(txtStepTravel.Text)
