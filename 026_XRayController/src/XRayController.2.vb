@@ -225,7 +225,7 @@ Partial Friend Class XRayController
 		'Try to open motor attributes file. If error then we couldn't
 		On Error Resume Next
 		Err.Clear()
-		tsAttribs = FSys.OpenTextFile(strAttribsFile, 1)
+		tsAttribs = FSys.OpenTextFile(strAttribsFile, ForReading)
 		If Err.Number<> 0 Then
 			MsgBox("Could not find the file: " & vbCrLf & strAttribsFile, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Warning!")
 			Exit Sub
