@@ -147,10 +147,10 @@ Public Class GEMSLogging
     Public Function GetFreeSpace(ByVal drive As String) As Long
         ' Returns a drive's available free space on the drive
         Dim i As Long
-        Dim dw1 As Long, dw2 As Long, dw3 As Long
-        i = GetDiskFreeSpaceEx(drive, dw3, dw1, dw2)
+        Dim qTotal As Long, qTotalFree As Long, qFree As Long
+        i = GetDiskFreeSpaceEx(drive, qFree, qTotal, qTotalFree)
         If i > 0 Then
-            Return dw2
+            Return qTotalFree
         Else
             Throw New Exception("Invalid or unreadable drive.")
         End If

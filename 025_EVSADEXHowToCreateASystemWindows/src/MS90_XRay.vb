@@ -21,7 +21,7 @@ Public Class MS90_XRay
     ''' </summary>
     Public Sub New()
         Dim m_lngInitCode As Integer
-        Dim m_msg As String
+        Dim strMessage As String
 
         'Check 80kV Port Address
         m_lngInitCode = frmMain.DefInstance.m_XRayControl.evsConnectXray
@@ -40,16 +40,16 @@ Public Class MS90_XRay
         ' Only -100 and -101 get their own messages; other codes fall through to the serial port
         ' check.
         If m_lngInitCode = -100 Then
-            m_msg = "The X-Ray tube registry entry is corrupt."
+            strMessage = "The X-Ray tube registry entry is corrupt."
         ElseIf m_lngInitCode = -101 Then
-            m_msg = "The X-Ray tube registry entry could not be found."
+            strMessage = "The X-Ray tube registry entry could not be found."
         ElseIf frmMain.DefInstance.m_XRayControl.evsCheckSerialPort <> 0 Then
             'the XRayControl sets initialized to false in several special initialization cases,
             'so we can't test m_lngInitCode for 0 to determine if initialization had no problems...
             'so to be sure, call evsCheckSerialPort to determine if the X-ray control can access
             'its serial port with no problem.  If it can't then the initialization failed.
             m_lngInitCode = -1
-            m_msg = "The X-Ray / Motor Controller could not be initialized."
+            strMessage = "The X-Ray / Motor Controller could not be initialized."
         End If
 
         If m_lngInitCode < 0 Then
@@ -58,7 +58,7 @@ Public Class MS90_XRay
             frmMain.DefInstance.m_XRayControl.evsCloseComm()
             frmMain.DefInstance.m_XRayControl = Nothing
 
-            Throw New ApplicationException(m_msg)
+            Throw New ApplicationException(strMessage)
         End If
 
         If frmMain.DefInstance.m_XRayControl.evsCheckSerialPort() <> 0 Then

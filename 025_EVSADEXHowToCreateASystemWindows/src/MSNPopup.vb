@@ -105,10 +105,10 @@ Friend Class MSNPopup
         Me.Timer1.Enabled = True
     End Sub
     Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
-        Dim m_increment As Integer
+        Dim iStep As Integer
 
         'pixels to move on each tick
-        m_increment = 3
+        iStep = 3
 
         System.Windows.Forms.Application.DoEvents()
         ' Each later tick moves 3 pixels every 15 ms, so a 112 pixel form takes 38 ticks, about
@@ -116,7 +116,7 @@ Friend Class MSNPopup
         Me.Timer1.Interval = 15
 
         If m_DirectionIsUp Then
-            Me.Top = Me.Top - (m_increment)
+            Me.Top = Me.Top - (iStep)
             ' Fully shown: with a display time the next tick comes after it. With 0 the timer
             ' stops until HidePopup restarts it.
             If Me.Top <= Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height Then
@@ -136,7 +136,7 @@ Friend Class MSNPopup
             ' above the edge: a tick that finds it where the last one did ends the slide too.
             Dim held As Boolean = (Me.Top = m_LastTop)
             m_LastTop = Me.Top
-            Me.Top = Me.Top + (m_increment)
+            Me.Top = Me.Top + (iStep)
             ' Fully below the working area (or held). Clearing m_FormIsVisible is what releases
             ' WaitForClick.
             If Me.Top >= Screen.PrimaryScreen.WorkingArea.Bottom Or held Then
