@@ -70,7 +70,7 @@ Public Class TCS_Camera
         ' 100-character buffer.
         Dim szTextInfo As String = New String(" "c, 100)
         m_connected = False
-        Dim nResult As Integer = TCS_Connect(szTextInfo, CInt(1))
+        Dim nResult As Integer = TCS_Connect(szTextInfo, 1)
 
         ' Only a result of exactly 1 counts as connected. On any other result the constructor
         ' throws, so no instance exists unconnected and the settings below are never sent.
@@ -137,7 +137,7 @@ Public Class TCS_Camera
             Dim szTextInfo As String = New String(" "c, 100)
             ' The driver is given 75 as its wait value. The reply is written into strRecv, and
             ' that text is put into the error message.
-            Dim nResult As Integer = TCS_SendData(szTextInfo, data, strRecv, CInt(75))
+            Dim nResult As Integer = TCS_SendData(szTextInfo, data, strRecv, 75)
 
             ' Unlike connect and disconnect, only a negative result is a failure here. Clearing
             ' m_connected makes every later call throw "Not connected" until a new instance
@@ -145,7 +145,7 @@ Public Class TCS_Camera
             If nResult < 0 Then
                 ' Error
                 m_connected = False
-                Throw New ApplicationException("TCS_SendData Error: " & CInt(nResult) & "" & vbCr & vbLf & "" & szTextInfo & "" & vbCr & vbLf & "" & strRecv & "" & vbCr & vbLf & "Data: " & data)
+                Throw New ApplicationException("TCS_SendData Error: " & nResult & "" & vbCr & vbLf & "" & szTextInfo & "" & vbCr & vbLf & "" & strRecv & "" & vbCr & vbLf & "Data: " & data)
             End If ' nResult
         Else
             ' Error
