@@ -559,21 +559,21 @@ Partial Friend Class frmVFFCat
         Cursor.Current = Cursors.WaitCursor
         DefInstance.Text = mstrAppTitle + " - Processing..."
 
-        Dim ras As String
+        Dim strStitchedSoFar As String
         Dim iRetVal As Short
-        ras = CStr(lbxInputFiles.Items(0))
+        strStitchedSoFar = CStr(lbxInputFiles.Items(0))
         For i = 0 To lbxInputFiles.Items.Count - 2
             Application.DoEvents()
 
             strMatrix = Join(astrMatrix, " ")
 
             Dim strTemp As String
-            ' From the second round on, the output file is also the first input (ras), so each
-            ' pair is written to a temporary file and then copied over the output.
+            ' From the second round on, the output file is also the first input (strStitchedSoFar), so
+            ' each pair is written to a temporary file and then copied over the output.
             strTemp = txtStitchOutputMulti.Text + ".tmp1"
-            Dim strMerged2 As String
-            strMerged2 = CStr(lbxInputFiles.Items(i + 1))
-            iRetVal = CShort(stitchTwoFiles(strTemp, ras, strMerged2, strMatrix))
+            Dim strNextInput As String
+            strNextInput = CStr(lbxInputFiles.Items(i + 1))
+            iRetVal = CShort(stitchTwoFiles(strTemp, strStitchedSoFar, strNextInput, strMatrix))
             fImage = New IO.FileInfo(txtStitchOutputMulti.Text)
             If (fImage.Exists()) Then
             End If
@@ -582,7 +582,7 @@ Partial Friend Class frmVFFCat
                 fImage.CopyTo(txtStitchOutputMulti.Text, True)
             End If
 
-            ras = txtStitchOutputMulti.Text
+            strStitchedSoFar = txtStitchOutputMulti.Text
 
             ' Each round moves the translation one step further. With a Z offset of 100, the
             ' second file is placed at 100, the third at 200 and the fourth at 300, all relative
