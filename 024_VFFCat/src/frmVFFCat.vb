@@ -690,7 +690,7 @@ donebadfiles:
         For i = 0 To lbxInputFiles.Items.Count - 1
             ' Every path is followed by "*", including the last one. "*" cannot occur in a Windows
             ' file name, so it can serve as the separator.
-            strFileList = CStr(strFileList & CStr(lbxInputFiles.Items(i)) & "*")
+            strFileList = strFileList & CStr(lbxInputFiles.Items(i)) & "*"
         Next i
 
         ''Repaint the form before beginning our processing
