@@ -177,26 +177,26 @@ Friend Class MainForm
 		settingsKey.SetValue("XRayShutterApp_BinMode", txtBinMode.Text)
 		settingsKey.SetValue("XRayShutterApp_XRayDecayTime", txtXRayDecayTime.Text)
 		settingsKey.SetValue("XRayShutterApp_Divider", txtDivider.Text)
-		Dim Dummy_string As String
+		Dim strModeCode As String
 		' These codes must match the Select Case values that MainForm_Load reads back.
 		If optInternal.Checked Then
-			Dummy_string = "1"
+			strModeCode = "1"
 		ElseIf optExternal.Checked Then
-			Dummy_string = "2"
+			strModeCode = "2"
 		ElseIf optGatingInternal.Checked Then
-			Dummy_string = "3"
+			strModeCode = "3"
 		Else
-			Dummy_string = "???"
+			strModeCode = "???"
 		End If
-		settingsKey.SetValue("XRayShutterApp_Mode", Dummy_string)
+		settingsKey.SetValue("XRayShutterApp_Mode", strModeCode)
 		If optCameraOnly.Checked Then
-			Dummy_string = "1"
+			strModeCode = "1"
 		ElseIf optCameraAndTube.Checked Then
-			Dummy_string = "2"
+			strModeCode = "2"
 		Else
-			Dummy_string = "???"
+			strModeCode = "???"
 		End If
-		settingsKey.SetValue("XRayShutterApp_CameraMode", Dummy_string)
+		settingsKey.SetValue("XRayShutterApp_CameraMode", strModeCode)
 		settingsKey.Close()
 
 		' The settings are saved before the shutter is stopped.
