@@ -39,15 +39,15 @@ Module Misc
     End Function
 
     ''' <summary>
-    ''' Makes the window with handle frm topmost without changing its position or size.
+    ''' Makes the window with handle hWnd topmost without changing its position or size.
     ''' </summary>
-    Public Sub StayOnTop(ByRef frm As Integer)
+    Public Sub StayOnTop(ByRef hWnd As Integer)
         Dim flags As Short
 		
 		' The flags combine to 3, so SetWindowPos ignores the zero position and size passed with
 		' them.
 		flags = SWP_NOMOVE Or SWP_NOSIZE
-		Call SetWindowPos(frm, HWND_TOPMOST, 0, 0, 0, 0, flags)
+		Call SetWindowPos(hWnd, HWND_TOPMOST, 0, 0, 0, 0, flags)
 		
 	End Sub
 End Module
