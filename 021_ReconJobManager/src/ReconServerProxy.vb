@@ -39,11 +39,8 @@ Public Class ReconServerProxy
     Function getServerVersion() As String
 
         Try
-            Dim nRetVal As String
-
             ' An empty argument array sends the call with no parameters.
-            nRetVal = CType(MyBase.Invoke("getServerVersion", New System.Object(-1) {}), String)
-            Return nRetVal
+            Return CType(MyBase.Invoke("getServerVersion", New System.Object(-1) {}), String)
 
         Catch e As System.Net.WebException
 
@@ -60,10 +57,7 @@ Public Class ReconServerProxy
     Function stopReconstruction(ByVal jobID As Integer) As Integer
 
         Try
-            Dim nRetVal As Integer
-
-            nRetVal = CType(MyBase.Invoke("stopReconstruction", New System.Object() {jobID}), Integer)
-            Return nRetVal
+            Return CType(MyBase.Invoke("stopReconstruction", New System.Object() {jobID}), Integer)
         Catch e As System.Net.WebException
             Return -1
         End Try
@@ -76,10 +70,7 @@ Public Class ReconServerProxy
     Function startReconstruction(ByVal cmdline As String) As Integer
 
         Try
-            Dim nRetVal As Integer
-
-            nRetVal = CType(MyBase.Invoke("startReconstruction", New System.Object() {cmdline}), Integer)
-            Return nRetVal
+            Return CType(MyBase.Invoke("startReconstruction", New System.Object() {cmdline}), Integer)
         Catch e As System.Net.WebException
             Return -1
         End Try
@@ -91,10 +82,7 @@ Public Class ReconServerProxy
     Function getErrorMessage() As String
 
         Try
-            Dim nRetVal As String
-
-            nRetVal = CType(MyBase.Invoke("getErrorMessage", New System.Object(-1) {}), String)
-            Return nRetVal
+            Return CType(MyBase.Invoke("getErrorMessage", New System.Object(-1) {}), String)
 
         Catch e As System.Net.WebException
 
@@ -108,10 +96,7 @@ Public Class ReconServerProxy
     Function getImageSequenceMean(ByVal inspec As String, ByVal first As Integer, ByVal last As Integer) As Double
 
         Try
-            Dim nRetVal As Double
-
-            nRetVal = CType(MyBase.Invoke("getImageSequenceMean", New System.Object() {inspec, first, last}), Double)
-            Return nRetVal
+            Return CType(MyBase.Invoke("getImageSequenceMean", New System.Object() {inspec, first, last}), Double)
         Catch e As System.Net.WebException
             Return -1
         End Try
@@ -124,10 +109,7 @@ Public Class ReconServerProxy
     Function getJobETA(ByVal jobID As Integer) As String
 
         Try
-            Dim nRetVal As String
-
-            nRetVal = CType(MyBase.Invoke("getJobETA", New System.Object() {jobID}), String)
-            Return nRetVal
+            Return CType(MyBase.Invoke("getJobETA", New System.Object() {jobID}), String)
         Catch e As System.Net.WebException
             ' Network failure gives the text "unknown", not "-1" as the other string calls do.
             Return "unknown"
@@ -158,10 +140,7 @@ Public Class ReconServerProxy
     Function getNetworkServerNum() As Integer
 
         Try
-            Dim nRetVal As Integer
-
-            nRetVal = CType(MyBase.Invoke("getNetworkServerNum", New System.Object(-1) {}), Integer)
-            Return nRetVal
+            Return CType(MyBase.Invoke("getNetworkServerNum", New System.Object(-1) {}), Integer)
         Catch e As System.Net.WebException
             Return -1
         End Try
