@@ -163,12 +163,12 @@ Partial Public Class ShutterApplication
 
         ' The minimum depends on bin mode; the entered time is compared after CInt rounding, e.g.
         ' "12.5" becomes 12.
-        dExposureTime = gShutterControl.getMinExposureTime(CInt(iBin))
+        dExposureTime = gShutterControl.getMinExposureTime(iBin)
 
         If CInt(txtExposureTime.Text) < dExposureTime Then
             MsgBox("The minimum exposure time is " & CStr(dExposureTime) & "ms", 64, "Warning")
         Else
-            iReturn = gShutterControl.StartShutter(CInt(iBin), CInt(txtExposureTime.Text), 60000)
+            iReturn = gShutterControl.StartShutter(iBin, CInt(txtExposureTime.Text), 60000)
             If (iReturn = -1) Then
                 MsgBox("Unable to communicate with shutter", 16, "Error")
             End If
