@@ -99,8 +99,8 @@ Partial Public Class MainForm
                         sBeamCommand = sBeamCommand.Replace(strOldValue, strNewValue)
                         sCorrectedFilePath = di.FullName
                         'Adjust values in MultiBedMatrix.txt for binning.
-                        Dim dio As New FileInfo(gstrScanDirectory & "\..\" & i & "\MultiBedMatrix.txt")
-                        Dim sr As StreamReader = New StreamReader(dio.FullName)
+                        Dim fiMatrix As New FileInfo(gstrScanDirectory & "\..\" & i & "\MultiBedMatrix.txt")
+                        Dim sr As StreamReader = New StreamReader(fiMatrix.FullName)
                         Dim aValues() As String = Split(sr.ReadLine, " ")
                         sr.Close()
                         ' The first line must hold at least 12 space-separated values. Entries 3

@@ -414,7 +414,7 @@ Partial Public Class MainForm
         ' Same rules as the origin boxes: blank or outside 1..axis length cancels.
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim SoFarSoGood As Boolean
-        Dim AxisLenght As Integer
+        Dim AxisLength As Integer
 
         SoFarSoGood = True
 
@@ -424,18 +424,18 @@ Partial Public Class MainForm
 
         'get the appropriate axis lenght to check against
         If (eventSender.Name.EndsWith("X")) Or (eventSender.Name.EndsWith("Y")) Then
-            AxisLenght = gUnwarpedVFFHeader.lSizeX
+            AxisLength = gUnwarpedVFFHeader.lSizeX
         Else
-            AxisLenght = gUnwarpedVFFHeader.lSizeY
+            AxisLength = gUnwarpedVFFHeader.lSizeY
         End If
 
 
         If Len(Trim(eventSender.Text)) > 0 Then
-            If ((CDbl(eventSender.Text) < 1) Or (CDbl(eventSender.Text) > AxisLenght)) Then SoFarSoGood = False
+            If ((CDbl(eventSender.Text) < 1) Or (CDbl(eventSender.Text) > AxisLength)) Then SoFarSoGood = False
         End If
 
         If Not SoFarSoGood Then
-            MsgBox("The Size must be a value between " & 1 & " and " & AxisLenght & ".", MsgBoxStyle.Critical)
+            MsgBox("The Size must be a value between " & 1 & " and " & AxisLength & ".", MsgBoxStyle.Critical)
             Cancel = True
         End If
         eventArgs.Cancel = Cancel

@@ -8,7 +8,7 @@ Partial Public Class MainForm
 		Dim IDirectory As System.IO.DirectoryInfo
 		Dim fiFullCenter As System.IO.FileInfo
 		Dim sMask As String
-		Dim evolverBrightfieldLog As Object
+		Dim tsFile As Object
 		Dim iCorrectionStatus As Integer
 		Dim dDiscardedFirstLine As Double
 		
@@ -193,7 +193,7 @@ Partial Public Class MainForm
 			Err.Clear()
 			' In uAs the first line is read and discarded, and lines two and three are the start
 			' and end indices for make_dark.exe. The reads must stay in this order.
-			evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
+			tsFile = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
 			If Err.Number <> 0 Then
 				
 				'inform the user a file is missing
@@ -201,10 +201,10 @@ Partial Public Class MainForm
 				Exit Sub
 			End If
 			On Error GoTo 0
-			dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
-			iStart = evolverBrightfieldLog.ReadLine
-			iEnd = evolverBrightfieldLog.ReadLine
-			evolverBrightfieldLog.Close()
+			dDiscardedFirstLine = tsFile.ReadLine
+			iStart = tsFile.ReadLine
+			iEnd = tsFile.ReadLine
+			tsFile.Close()
 			
 			'======================================================================================
 			If bNeedToCreateDarkVFFa Then
@@ -256,7 +256,7 @@ Partial Public Class MainForm
 			If DoesFileExist(gstrScanDirectory & "\SpecialuA") Then
 				On Error Resume Next
 				Err.Clear()
-				evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\SpecialuA"), ForReading, 0)
+				tsFile = gFileSystem.OpenTextFile((gstrScanDirectory & "\SpecialuA"), ForReading, 0)
 				If Err.Number <> 0 Then
 					
 					'inform the user a file is missing
@@ -264,14 +264,14 @@ Partial Public Class MainForm
 					Exit Sub
 				End If
 				On Error GoTo 0
-				sPath560_packet = Str(Int(evolverBrightfieldLog.ReadLine))
-				evolverBrightfieldLog.Close()
+				sPath560_packet = Str(Int(tsFile.ReadLine))
+				tsFile.Close()
 				
 				If bNeedToCreateDarkVFFa Then
 					If ScannerType.TypeOfScanner = "RS-9" Then
 						On Error Resume Next
 						Err.Clear()
-						evolverBrightfieldLog = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
+						tsFile = gFileSystem.OpenTextFile((gstrScanDirectory & "\uAs"), ForReading, 0)
 						If Err.Number <> 0 Then
 							'inform the user a file is missing
 							MsgBox("The uAs file could not be opened." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & gstrScanDirectory & "\uAs", MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
@@ -279,10 +279,10 @@ Partial Public Class MainForm
 						End If
 						On Error GoTo 0
 						
-						dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
-						iStart = evolverBrightfieldLog.ReadLine
-						iEnd = evolverBrightfieldLog.ReadLine
-						evolverBrightfieldLog.Close()
+						dDiscardedFirstLine = tsFile.ReadLine
+						iStart = tsFile.ReadLine
+						iEnd = tsFile.ReadLine
+						tsFile.Close()
 						
 						If EnoughDiskSpaceForDarkFile() Then
 							sCorrectScaCmd = VB6.GetPath() & "\make_dark.exe """ & sDarkPath & """ " & iStart & " """ & sTrueDarkPath & "a"" " & iEnd
@@ -294,10 +294,10 @@ Partial Public Class MainForm
 						
 						' Writes the make_dark command line to a batch file. The same command is
 						' then run directly below.
-						evolverBrightfieldLog = gFileSystem.CreateTextFile("C:\make_dark_cmdline.bat", True)
-						evolverBrightfieldLog.WriteLine(sCorrectScaCmd & " > make_dark_result.txt")
-						evolverBrightfieldLog.WriteLine("Command")
-						evolverBrightfieldLog.Close()
+						tsFile = gFileSystem.CreateTextFile("C:\make_dark_cmdline.bat", True)
+						tsFile.WriteLine(sCorrectScaCmd & " > make_dark_result.txt")
+						tsFile.WriteLine("Command")
+						tsFile.Close()
 						
 						If EnoughDiskSpaceForDarkFile() Then
 							ExecCmd(VB6.GetPath() & "\make_dark.exe """ & sDarkPath & """ " & iStart & " """ & sTrueDarkPath & "a"" " & iEnd)
@@ -321,7 +321,7 @@ Partial Public Class MainForm
 			ElseIf bNeedToCreateDarkVFFa Then
 				On Error Resume Next
 				Err.Clear()
-				evolverBrightfieldLog = gFileSystem.OpenTextFile(sbPath, ForReading, 0)
+				tsFile = gFileSystem.OpenTextFile(sbPath, ForReading, 0)
 				If Err.Number <> 0 Then
 					
 					'inform the user a file is missing
@@ -329,10 +329,10 @@ Partial Public Class MainForm
 					Exit Sub
 				End If
 				On Error GoTo 0
-				dDiscardedFirstLine = evolverBrightfieldLog.ReadLine
-				iStart = evolverBrightfieldLog.ReadLine
-				iEnd = evolverBrightfieldLog.ReadLine
-				evolverBrightfieldLog.Close()
+				dDiscardedFirstLine = tsFile.ReadLine
+				iStart = tsFile.ReadLine
+				iEnd = tsFile.ReadLine
+				tsFile.Close()
 				
 				If EnoughDiskSpaceForDarkFile() Then
 					ExecCmd(VB6.GetPath() & "\make_dark.exe """ & sDarkPath & """ " & iStart & " """ & sTrueDarkPath & "a"" " & iEnd)
@@ -432,10 +432,10 @@ Partial Public Class MainForm
 				Exit Sub
 			End If
 		End If
-		evolverBrightfieldLog = gFileSystem.OpenTextFile(fiFullCenter.FullName, ForReading, 0)
-		gReconParameters.Center = CDbl(Trim(evolverBrightfieldLog.ReadLine))
+		tsFile = gFileSystem.OpenTextFile(fiFullCenter.FullName, ForReading, 0)
+		gReconParameters.Center = CDbl(Trim(tsFile.ReadLine))
 		gAdvancedOptions.dCentreOfRotation = gReconParameters.Center
-		evolverBrightfieldLog.Close()
+		tsFile.Close()
 		
 		gReconParameters.Center = CSng(ImageCorrection.fCentreOfRotation)
 		gAdvancedOptions.dCentreOfRotation = gReconParameters.Center
