@@ -526,7 +526,7 @@ Partial Friend Class frmAcquisition
 
         ' Set the expected time remaining to 0 so it cannot go negative.
         lblExpectedTime.Text = "0"
-        lblPercentDone.Text = "0" & " %"
+        lblPercentDone.Text = "0 %"
 
         ' Reset the progress bar to 0.
         ProgressBar.Value = 0

@@ -497,7 +497,7 @@ Partial Public Class MainForm
 		cmdCorrect.Enabled = True
 		cmdAdvanced.Enabled = True
 		ProgressBar.Value = 0
-		lblPercentDone.Text = "0" & " %"
+		lblPercentDone.Text = "0 %"
 		
 	End Sub
 End Class
