@@ -251,14 +251,19 @@ Public Class FrmServoRotationTests
         Dim f As FrmServoRotation = Initialized()
         Dim seen As New List(Of Double)
         Dim homedAtMark, rising, falling As Boolean
-        Using answers As New MessageBoxAnswerer("OK")
-            Dim watch As New Timer()
-            watch.Interval = 20
-            AddHandler watch.Tick, Sub()
-                                       For Each m As Form In Application.OpenForms
-                                           If m.GetType().Name = "MessageBoxForm" AndAlso answers.Count = 0 Then homedAtMark = f.ServoRotationRS9.ServoRotationCCWLimitSwitch() = 1
-                                       Next
-                                   End Sub
+        Dim answers As MessageBoxAnswerer = Nothing
+        Dim watch As New Timer()
+        watch.Interval = 20
+        AddHandler watch.Tick, Sub()
+                                   For Each m As Form In Application.OpenForms
+                                       If m.GetType().Name = "MessageBoxForm" AndAlso answers.Count = 0 Then homedAtMark = f.ServoRotationRS9.ServoRotationCCWLimitSwitch() = 1
+                                   Next
+                               End Sub
+        ' Started before the answerer's timer: Mono fires timers that are due together in the order
+        ' they were started, so the message is seen before it is answered.
+        watch.Start()
+        answers = New MessageBoxAnswerer("OK")
+        Using answers
             ' The readout of each 500 ms tick, taken after the form's own handler.
             AddHandler f.Timer1.Tick, Sub()
                                           If answers.Count = 0 Then Exit Sub
@@ -268,7 +273,6 @@ Public Class FrmServoRotationTests
                                           If n > 0 AndAlso seen(n) < seen(n - 1) Then falling = True
                                           If (rising And falling) Or n = 60 Then GetType(FrmServoRotation).GetField("m_bQuit", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, True)
                                       End Sub
-            watch.Start()
             Raise(f, "cmdAccuracyTest_Click")
             watch.Dispose()
             Assert.Equal("Mark the gantry", answers.Texts.Single())
