@@ -133,6 +133,9 @@ Public Class ShutterApplicationTests
             Assert.False(Busy)
         End Using
 
+        ' The first start's broadcast reaches this form too and sets the exposure it sent; it is
+        ' taken in before the exposure is typed again.
+        Pump(500)
         f.txtExposureTime.Text = CStr(minimum)
         f.cmdStartShutter.PerformClick()
         Assert.True(Busy)
