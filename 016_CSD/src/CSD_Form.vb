@@ -352,6 +352,9 @@ Public Class CSD_Form
         lvErrorLogs.Sort()
         lvErrorLogBackUps.Sort()
         lvPersistentLogs.Sort()
+        PaintAlternateBackColour(lvErrorLogs, Color.FromArgb(200, 206, 226), Color.FromArgb(186, 193, 218))
+        PaintAlternateBackColour(lvErrorLogBackUps, Color.FromArgb(200, 206, 226), Color.FromArgb(186, 193, 218))
+        PaintAlternateBackColour(lvPersistentLogs, Color.FromArgb(200, 206, 226), Color.FromArgb(186, 193, 218))
     End Sub
 
     Private Class CompareByName
