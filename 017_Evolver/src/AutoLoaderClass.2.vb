@@ -16,7 +16,7 @@ Partial Public Class AutoLoaderClass
     ''' Holds received characters until a carriage return ends the line. It survives across receive
     ''' events, so a line split over two events is joined before matching.
     ''' </summary>
-    Private m_sBuffer As String
+    Private m_sBuffer As String = ""
     ''' <summary>
     ''' Selects which reply table comm_CommEvent matches against. The handler clears it once a
     ''' listed reply is seen.
@@ -328,9 +328,9 @@ Partial Public Class AutoLoaderClass
         Dim rk As RegistryKey
         Dim sDoorState As String
 
-        ' New calls this before Connect, so the key must already exist. Connect creates it with
-        ' CreateSubKey.
-        rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
+        ' New calls this before Connect, so the key may not exist yet. CreateSubKey creates it
+        ' when missing.
+        rk = Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\AutoLoader")
 
         m_iLoadedVialNumber = CInt(rk.GetValue("State_LoadedVialNumber", "0"))
 
@@ -1211,8 +1211,8 @@ Partial Public Class AutoLoaderClass
         ' ends the wait in GetResponseFromAutoLoader.
         Dim iI As Integer
         Dim BData() As Byte
-        ' Static, so the count survives across calls and events. It is cleared only when it
-        ' reaches 2.
+        ' Static, so the count survives across calls and events. It is cleared when it reaches 2
+        ' or when a line arrives while HOMING is not pending.
         Static iCommandInProgress As Integer = 0
 
         If (Mask And Rs232.EventMasks.evReceive) > 0 Then
@@ -1229,6 +1229,8 @@ Partial Public Class AutoLoaderClass
                     ' and fault lines still update state and raise AL_Error.
                     Call CheckForDoorEvent()
                     Call CheckForErrors()
+
+                    If m_sLastCommand <> "HOMING" Then iCommandInProgress = 0
 
                     If m_sLastCommand = "MAIN" Then
                         m_log.Write("55100: " & m_sLastCommand, 0)
@@ -1719,7 +1721,8 @@ Partial Public Class AutoLoaderClass
             If DateDiff(DateInterval.Second, dtStart, Now) > iTimeOut Then
                 m_log.Write("56020:  TIME_OUT", 0)
                 ' A reply that has already set the result is overwritten only if it arrives after
-                ' this point. m_sLastCommand stays set, so a late reply is still matched.
+                ' this point. m_sLastCommand is cleared, so a late reply is only logged.
+                m_sLastCommand = ""
                 m_iCommandResult = TIME_OUT
             End If
         Loop Until m_iCommandResult <> WAIT_FOR_RESULT
