@@ -62,6 +62,7 @@ Module ExecuteCommand
 		' Wait for the shelled application to finish:
 		ret = WaitForSingleObject(proc.hProcess, INFINITE)
 		ret = CloseHandle(proc.hProcess)
+		ret = CloseHandle(proc.hThread)
 		
 	End Sub
 End Module
