@@ -78,7 +78,7 @@ Public Class GEMSLogging
 
             ' GetFreeSpace throws on an unreadable path, and the outer Catch then leaves logging
             ' off.
-            If GetFreeSpace(m_fullPath) < m_MinDiskSpace Then
+            If GetFreeSpace(Directory.GetDirectoryRoot(m_fullPath)) < m_MinDiskSpace Then
                 'Log file disabled
                 Exit Sub
             End If
@@ -90,6 +90,7 @@ Public Class GEMSLogging
             If bPersistent Then
                 'Persistent logs have an arching story line
                 logFileName = "Persistent\" & logFileName
+                Directory.CreateDirectory(Path.Combine(m_fullPath, "Persistent"))
             End If
 
             'full path plus file
@@ -194,10 +195,11 @@ Public Class GEMSLogging
             m_LogFile.Flush()
 
         ElseIf (m_bPersistent And m_bKeepFileOpen = False) Then
-            OpenLogFileAppend(m_fullPath)
-            m_LogFile.WriteLine(outString & entry)
-            m_LogFile.Close()
-            m_LogFile = Nothing
+            If OpenLogFileAppend(m_fullPath) Then
+                m_LogFile.WriteLine(outString & entry)
+                m_LogFile.Close()
+                m_LogFile = Nothing
+            End If
         End If
 
 
@@ -219,10 +221,11 @@ Public Class GEMSLogging
             m_LogFile.Flush()
 
         ElseIf (m_bPersistent And m_bKeepFileOpen = False) Then
-            OpenLogFileAppend(m_fullPath)
-            m_LogFile.WriteLine("")
-            m_LogFile.Close()
-            m_LogFile = Nothing
+            If OpenLogFileAppend(m_fullPath) Then
+                m_LogFile.WriteLine("")
+                m_LogFile.Close()
+                m_LogFile = Nothing
+            End If
         End If
 
     End Sub
@@ -245,7 +248,7 @@ Public Class GEMSLogging
 
     End Function
 
-    Private Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias "GetDiskFreeSpaceExA" (ByVal lpDirectoryName As String, ByRef lpFreeBytesAvailableToCaller As Long, ByRef lpTotalNumberOfBytes As Long, ByRef lpTotalNumberOfFreeBytes As Long) As Long
+    Private Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias "GetDiskFreeSpaceExA" (ByVal lpDirectoryName As String, ByRef lpFreeBytesAvailableToCaller As Long, ByRef lpTotalNumberOfBytes As Long, ByRef lpTotalNumberOfFreeBytes As Long) As Integer
 
     ''' <summary>
     ''' Returns the total free bytes on the volume, not the caller's quota, and throws when the call
