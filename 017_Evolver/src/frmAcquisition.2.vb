@@ -244,6 +244,7 @@ Partial Friend Class frmAcquisition
             cmbProtocol.SelectedIndex = 0
         End If
 
+        If Not regKeyAutoLoader Is Nothing Then regKeyAutoLoader.Close()
 
         lblExpectedTime.Text = 0
         lblPercentDone.Text = 0 & " %"
@@ -468,11 +469,12 @@ Partial Friend Class frmAcquisition
         regKeyGEMSAcquisition = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
         ' Only the string "1" checks the box. Fluoro can change this value, so it is read after
         ' Fluoro returns, not before.
-        If regKeyGEMSAcquisition.GetValue("UseFluoroROI", "0") = "1" Then
+        If Not regKeyGEMSAcquisition Is Nothing AndAlso regKeyGEMSAcquisition.GetValue("UseFluoroROI", "0") = "1" Then
             Me.chkUseFluoroROI.Checked = True
         Else
             Me.chkUseFluoroROI.Checked = False
         End If
+        If Not regKeyGEMSAcquisition Is Nothing Then regKeyGEMSAcquisition.Close()
         Application.DoEvents()
 
         ' Set whatever lRetVal was, so the specimen prompt is not shown again until the next
