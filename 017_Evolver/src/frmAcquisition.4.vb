@@ -41,6 +41,7 @@ Partial Friend Class frmAcquisition
             Call MsgBox("The Integration Time specified in your protocol file is not valid." & _
             vbCrLf & "The minimum Integration Time is " & _
             gShutterControl.getMinExposureTime(m_lBinningMultiple) & "ms.", MsgBoxStyle.Critical, "WELVIVEX eXplore Scan Control")
+            cmdStartScan.Enabled = True
             Exit Sub
         End If
 
@@ -114,12 +115,16 @@ Partial Friend Class frmAcquisition
                     strSubDirectory = gstrDataPath & "\" & gstrSubjectID & "\" & gstrScanNumber & "\" & iBed
                     gLogging.Write("123110: Creating " & strSubDirectory, 0)
 
-                    ' A failure to create a folder is reported, but the loop carries on with the
-                    ' remaining beds.
+                    ' A failure to create a folder is reported (an existing folder counts as one), and
+                    ' the scan is not started while the folder is missing.
                     If Not (CreateFolder(strSubDirectory)) Then
                         gLogging.Write("123120: Error creating " & strSubDirectory, 0)
 
                         Call MsgBox("Error creating subdirectories for each bed position to be scanned.", MsgBoxStyle.Critical, "WELVIVEX eXplore Scan Control - Error")
+                        If Not IO.Directory.Exists(strSubDirectory) Then
+                            cmdStartScan.Enabled = True
+                            Exit Sub
+                        End If
                     End If
 
                     ' Copy the Description.txt file to each of the new subdirectories.
@@ -388,6 +393,9 @@ Partial Friend Class frmAcquisition
             Else
                 If objKey IsNot Nothing Then objKey.Close()
             End If
+        Else
+            cmdStartScan.Enabled = True
+            Exit Sub
         End If
         gLogging.Write("123380: Almost done", 0)
 
