@@ -30,6 +30,7 @@ Partial Friend Class frmAcquisition
         ' A stop request ends the run before the autoloader is connected, so no vial is handled.
         If gbAutomatic Then
             gLogging.Write("127040: Automatic mode", LoggingClass.eLoggingInfo.Trace)
+            objAutoloaderRegistryKey.Close()
             objAutoloaderRegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
             If CStr(objAutoloaderRegistryKey.GetValue("Stop", "No")).ToUpper = "YES" Then
                 gLogging.Write("127050: Automatic mode - Stop the scan", LoggingClass.eLoggingInfo.Trace)
@@ -60,6 +61,7 @@ Partial Friend Class frmAcquisition
         ' The stop request is checked a second time because it can be set during the unload. A
         ' stop here ends the run before the door is closed and before FGT_ResumeScan is written.
         If gbAutomatic Then
+            objAutoloaderRegistryKey.Close()
             objAutoloaderRegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
             If CStr(objAutoloaderRegistryKey.GetValue("Stop", "No")).ToUpper = "YES" Then
                 gLogging.Write("127120: Stopping", LoggingClass.eLoggingInfo.Trace)
@@ -95,9 +97,10 @@ Partial Friend Class frmAcquisition
         'Save the value to resume the scan
         ' Opened again: SaveStateToRegistry closed the autoloader's own handle of this key, and
         ' Mono's registry then refuses the handles still open on it.
+        objAutoloaderRegistryKey.Close()
         objAutoloaderRegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
         objAutoloaderRegistryKey.SetValue("FGT_ResumeScan", "True")
-        ' This closes only the key opened last; the flag above goes into that same key.
+        ' This closes the key opened last; the flag above goes into that same key.
         objAutoloaderRegistryKey.Close()
         objRegistryKey.Close()
         gLogging.Write("127999: ___ EVS_FGT_Camera_AL_RemoveVialFromScanner() _____", LoggingClass.eLoggingInfo.Trace)
@@ -129,6 +132,7 @@ Partial Friend Class frmAcquisition
                 gLogging.Write("128050: Automatic mode - Back from CmdQuit_Click", LoggingClass.eLoggingInfo.Trace)
                 Exit Sub
             End If
+            objAutoloaderRegistryKey.Close()
         End If
 
         ' Label with number of minutes left
@@ -238,10 +242,11 @@ Partial Friend Class frmAcquisition
                 gLogging.Write("130040: chkTwoClickScan.Checked = " & chkTwoClickScan.ToString, LoggingClass.eLoggingInfo.Trace)
 
                 objAcquisitionRegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Recon", False)
+                strReconUtilityPathAndName = ""
                 If Not (objAcquisitionRegistryKey Is Nothing) Then
                     strReconUtilityPathAndName = CStr(objAcquisitionRegistryKey.GetValue("ReconInterfaceExe", ""))
+                    objAcquisitionRegistryKey.Close()
                 End If
-                objAcquisitionRegistryKey.Close()
 
 
                 gLogging.Write("130050: Recon Utility is here: " & strReconUtilityPathAndName, LoggingClass.eLoggingInfo.Trace)
@@ -251,6 +256,7 @@ Partial Friend Class frmAcquisition
                     If Not objReconInterfaceFileInfo.Exists Then
                         gLogging.Write("130060: Could not find Recon Utility", LoggingClass.eLoggingInfo.Trace)
                         MsgBox("Could not find Reconstruction Utility here: " & vbCrLf & strReconUtilityPathAndName & vbCrLf & "Reconstruction can not be done at this time.", 16, "Error")
+                        cmdQuit.Enabled = True
                         Exit Sub
                     End If
 
@@ -271,6 +277,7 @@ Partial Friend Class frmAcquisition
                         If Not objReconInterfaceFileInfo.Exists Then
                             gLogging.Write("130080: Could not fine the file: " & astrCommandLine(0), LoggingClass.eLoggingInfo.Trace)
                             MsgBox("Could not find scan data." & vbCrLf & "Reconstruction can not be done at this time.", 16, "Error")
+                            cmdQuit.Enabled = True
                             Exit Sub
                         End If
                         astrCommandLine(0) = objReconInterfaceFileInfo.FullName
@@ -294,7 +301,7 @@ Partial Friend Class frmAcquisition
                     gLogging.Write("130100: Launching: " & strReconUtilityPathAndName & " " & astrCommandLine(0), LoggingClass.eLoggingInfo.Trace)
                     ' Shell with Wait set to False returns as soon as the process starts, so the
                     ' next log line does not mean the utility has finished.
-                    Shell(strReconUtilityPathAndName & " " & astrCommandLine(0), AppWinStyle.NormalFocus, False)
+                    Shell("""" & strReconUtilityPathAndName & """ " & astrCommandLine(0), AppWinStyle.NormalFocus, False)
                     gLogging.Write("130110: Back from Recon Utility", LoggingClass.eLoggingInfo.Trace)
 
                     ' Blocks the UI for two seconds after the launch before this program quits.
