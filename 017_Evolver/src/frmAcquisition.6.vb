@@ -19,7 +19,7 @@ Partial Friend Class frmAcquisition
         Dim szInstallPath As String
 
         szInstallPath = ""
-        rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+        rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
         If Not rk Is Nothing Then
             szInstallPath = CStr(rk.GetValue("InstallPath", ""))
         End If
@@ -287,9 +287,13 @@ Partial Friend Class frmAcquisition
         ' writable so SetValue can store the log path.
         If (gbAutomatic) Then
             Globals_Renamed.gLogging.Write("133020: Automatic mode", 0)
-            rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
-            rk.SetValue("EvolverLogFile", szLogFile)
-            rk.Close()
+            Try
+                rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
+                rk.SetValue("EvolverLogFile", szLogFile)
+                rk.Close()
+            Catch excpt As System.Exception
+                Globals_Renamed.gLogging.Write("133025: Error: " & excpt.Message, 0)
+            End Try
         End If
 
         ' The engine reads these KEY=VALUE lines. Flags are written as YES/NO or ON/OFF depending
