@@ -216,6 +216,7 @@ Partial Friend Class frmAcquisition
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         gLogging.Write("138500: --- Timer2_Tick() -----", 0)
+        Timer2.Enabled = False
         MsgBox("FOFF")
         g_message.Hide()
         System.Windows.Forms.Application.DoEvents()
