@@ -64,6 +64,10 @@ Friend Class frmChoice
 		If modListNT.IsProgramRunning(VB6.GetEXEName()) > 1 Then
 			MsgBox("WELVIVEX eXplore Scan Control is already running.", MsgBoxStyle.OkOnly, "WELVIVEX eXplore Scan Control")
 			Me.Close()
+			KeyCheck.Close()
+			AcqKey.Close()
+			ALKey.Close()
+			Exit Sub
 		End If
 
 		' During initialization, increment the scan count
@@ -111,6 +115,8 @@ Friend Class frmChoice
 			If Len(Trim(AskWhereToSaveData.DefInstance.m_strSelectedDrive)) = 0 Then
 				Call cmdQuit_Click(cmdQuit, New System.EventArgs())
 				KeyCheck.Close()
+				AcqKey.Close()
+				ALKey.Close()
 				Exit Sub
 			Else
 				' For example, a selected drive "d:" gives "D:\eXplore_Data".
@@ -140,6 +146,7 @@ Friend Class frmChoice
 		KeyCheck.Close()
 
 		' Delete the ROI info from the registry so that we are starting new
+		AcqKey.Close()
 		AcqKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
 		' DeleteSubKey raises an error when FluoroROI is absent; the error handling above lets
 		' loading carry on.
@@ -184,6 +191,8 @@ Friend Class frmChoice
 				End
 			End If
 		Next nArg
+
+		ALKey.Close()
 
 
 	End Sub
