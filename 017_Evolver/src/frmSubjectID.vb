@@ -200,7 +200,7 @@ Partial Friend Class frmSubjectID
 			txtSubjectID.Text = txtSubjectID.Text.Replace("%", "")
 			' Moves back one place, which assumes only one '%' was removed, as happens when one is
 			' typed.
-			txtSubjectID.SelectionStart = pos - 1
+			txtSubjectID.SelectionStart = Math.Max(0, pos - 1)
 		End If
 
 	End Sub
