@@ -65,7 +65,7 @@ Module modListNT
 				
 				If dwRet Then
 					sBuf = Space(MAX_PATH)
-					nSize = 500
+					nSize = MAX_PATH
 					dwRet = GetModuleFileNameExA(lhProcess, alhModules(1), sBuf, nSize)
 					ProcessName = Left(sBuf, dwRet)
 					' Case-insensitive substring match on the full path, so folder names and
