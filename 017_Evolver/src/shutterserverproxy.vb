@@ -15,7 +15,7 @@ Public Class ShutterServerProxy
 
         ' Opened writable because a missing or empty ClientUrl is filled in with the default and
         ' saved back.
-        regVersion = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
+        regVersion = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\ShutterServer")
         Dim sURL As String = regVersion.GetValue("ClientUrl")
 
         If sURL = "" Then
