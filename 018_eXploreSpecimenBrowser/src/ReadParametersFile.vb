@@ -124,11 +124,7 @@ Module ReadParametersFile
 					Case "low ua"
 						params.iLowMA = CShort(Trim(strValue))
 					Case "special"
-						If CShort(Trim(strValue)) = 1 Then
-							params.bSpecial = True
-						Else
-							params.bSpecial = False
-						End If
+						params.bSpecial = (CShort(Trim(strValue)) = 1)
 						
 					Case "number of views"
 						params.iNumberOfViews = CShort(Trim(strValue))
