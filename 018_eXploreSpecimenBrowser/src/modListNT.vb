@@ -62,7 +62,7 @@ Module modListNT
 					sPath = Space(MAX_PATH)
 					
 					' The return value is the length of the string
-					nLen = 500
+					nLen = MAX_PATH
 					retval = GetModuleFileNameExA(hProcess, lpidProcess(1), sPath, nLen)
 					sModuleName = Left(sPath, retval)
 					' Substring match on the full path, so "note" also matches "notepad.exe".
