@@ -102,6 +102,7 @@ Public Class ProtocolClass
             MsgBox("The type of scanner is unknown.", MsgBoxStyle.Critical, "Error")
         End If
 
+        key.Close()
         key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ScannerParams", True)
         s = key.GetValue("TubeType", "")
         If s = "SRI" Then
@@ -113,6 +114,7 @@ Public Class ProtocolClass
             MsgBox("The x-ray tube make is unknown.", MsgBoxStyle.Critical, "Error")
         End If
 
+        key.Close()
         key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
         s = key.GetValue("Tube", "")
         ' Limits are set only for a recognised Kevex model or for SRI. Otherwise every limit
@@ -209,6 +211,7 @@ Public Class ProtocolClass
         m_bHighDynamicRange = False
         m_bSpecial = False
 
+        key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
         If Not key Is Nothing Then
             Dim s As String
             s = key.GetValue("DetectorSpacing", "")
@@ -236,6 +239,7 @@ Public Class ProtocolClass
             End If
         End If
 
+        If Not key Is Nothing Then key.Close()
         key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
         ' A missing MagDiff defaults to 0; a non-numeric value makes CDbl throw.
         m_dMagDiff = CDbl(key.GetValue("MagDiff", "0"))
@@ -243,6 +247,7 @@ Public Class ProtocolClass
         ' On Locus the object starts at MagDiff, the lowest value the ObjectPosition setter
         ' allows; on Locus_SP it starts 10 beyond that.
         If m_TypeOfScanner = Scanner_Type.Locus Then
+            key.Close()
             key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
             m_dObjectPosition = m_dMagDiff
         ElseIf m_TypeOfScanner = Scanner_Type.Locus_SP Then
@@ -254,6 +259,7 @@ Public Class ProtocolClass
         ' string. For example, 2 * 0.05 * 100 / 400 = 0.025. A detector position of 0 gives
         ' Infinity or NaN in Double arithmetic rather than an exception.
         m_dResolution = CStr(m_iBinning * m_dDetectorSpacing * m_dObjectPosition / m_dDetectorPosition)
+        If Not key Is Nothing Then key.Close()
     End Sub
 
     ''' <summary>
@@ -261,12 +267,13 @@ Public Class ProtocolClass
     ''' failure keep their new values, and the defaults have already been reapplied.
     ''' </summary>
     Public Function ReadProtocolFile(ByRef sFileName As String) As Boolean
+        Dim key As RegistryKey = Nothing
+        Dim tr As IO.TextReader = Nothing
         Try
             ' Defaults are applied first so that keys absent from the file keep default values
             ' and are not carried over from a previously read file. The one exception is on
             ' Locus_SP, where the Locus-only fields are not reset.
             SetToDefaultValues()
-            Dim key As RegistryKey
             key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
             If Not key Is Nothing Then
                 ' The registry bed distance is the fallback increment; a BED_INC line in the
@@ -274,7 +281,6 @@ Public Class ProtocolClass
                 m_fBedInc = CSng(key.GetValue("MultiBedDistance", "0"))
             End If
 
-            Dim tr As IO.TextReader
             tr = IO.File.OpenText(sFileName)
             Dim iEqual, iSpace As Integer
             Dim sBuffer, sTitle, sValue As String
@@ -489,6 +495,7 @@ Public Class ProtocolClass
                 End If
             End If
 
+            If Not key Is Nothing Then key.Close()
             key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
             ' On Locus the OBJECT_POS value read from the file is overwritten here by MagDiff;
             ' on Locus_SP the file's value is kept as read.
@@ -515,6 +522,8 @@ Public Class ProtocolClass
             key.Close()
             tr.Close()
         Catch
+            If Not tr Is Nothing Then tr.Close()
+            If Not key Is Nothing Then key.Close()
             MsgBox("Protocol file is invalid", MsgBoxStyle.Critical, "Error")
             Return False
         End Try
