@@ -37,6 +37,7 @@ Public Class frmProtocolEditor
 
     Private m_sBeforeText As String
     Private m_sWorkingText As String
+    Private m_WorkingTexts As New System.Collections.Generic.Dictionary(Of Object, String)
 
     ''' <summary>
     ''' Holds the index as text; it is converted back when assigned to SelectedIndex.
@@ -149,6 +150,7 @@ Public Class frmProtocolEditor
         ' The displayed distance less 0.2 is what the FOV uses. Example: a stored value of 20
         ' gives 19.8, and 3 scans give an FOV of 59.4.
         m_dBedMovement = CDbl(txtBedMovement.Text) - 0.2
+        regKey.Close()
 
         txtFOVRequired.Text = "45"
 
@@ -209,13 +211,13 @@ Public Class frmProtocolEditor
             Dim iIndex As Integer = cmbProtocol.FindStringExact(protocolPath)
             If iIndex >= 0 Then
                 cmbProtocol.SelectedIndex = iIndex
-            Else
+            ElseIf cmbProtocol.Items.Count > 0 Then
                 cmbProtocol.SelectedIndex = 0
             End If
         Else
             ' Setting SelectedIndex to 0 requires at least one protocol in the list. The selection
             ' loads that protocol through cmbProtocol_SelectedIndexChanged.
-            cmbProtocol.SelectedIndex = 0
+            If cmbProtocol.Items.Count > 0 Then cmbProtocol.SelectedIndex = 0
         End If
         regKey.Close()
     End Sub
@@ -229,6 +231,7 @@ Public Class frmProtocolEditor
         ' CreateSubKey creates the key if it is absent, so regKey is never Nothing here.
         regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\Evolver")
         m_sProtocolPath = CStr(regKey.GetValue("ProtocolPath", ""))
+        regKey.Close()
         'First fill combo with protocols which have already been made
         If Not System.IO.Directory.Exists(m_sProtocolPath) Then
             MsgBox("Error: Protocol path '" & m_sProtocolPath & "' does not exist", MsgBoxStyle.Critical, "Error")
@@ -514,13 +517,16 @@ Public Class frmProtocolEditor
         Try
             If (sender.Text = ".") Then
                 m_sWorkingText = CStr(sender.Text)
+                m_WorkingTexts(sender) = m_sWorkingText
             ElseIf Not (IsNumeric(sender.Text)) Or (InStr(sender.Text, "-") > 0) Or (InStr(sender.Text, "$") > 0) Or (InStr(sender.Text, " ") > 0) Then
                 If (sender.Text.Length > 0) Then
                     ' Assigning Text raises this handler again with the restored value.
+                    m_WorkingTexts.TryGetValue(sender, m_sWorkingText)
                     sender.Text = m_sWorkingText
                 End If
             Else
                 m_sWorkingText = CStr(sender.Text)
+                m_WorkingTexts(sender) = m_sWorkingText
             End If
 
             If sender.Name = txtAngleOfIncrement.Name Then
@@ -807,7 +813,7 @@ Public Class frmProtocolEditor
     ''' leaves views unchanged.
     ''' </summary>
     Private Sub UpdateViews()
-        If CDbl(txtAngleOfIncrement.Text) > 0 Then
+        If IsNumeric(txtAngleOfIncrement.Text) AndAlso CDbl(txtAngleOfIncrement.Text) > 0 Then
             If (cbxMethod.Text.ToLower = "short scan") Then
                 txtViews.Text = CStr(CInt(Math.Ceiling(200 / CDbl(txtAngleOfIncrement.Text))))
                 m_protocolFile.Views = CInt(txtViews.Text)
@@ -1081,6 +1087,7 @@ Start:
             System.Threading.Thread.Sleep(750)
             Me.Text = m_strAppName
         Catch ex As Exception
+            Me.Text = m_strAppName
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
             Exit Sub
         End Try
