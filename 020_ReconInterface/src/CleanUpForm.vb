@@ -66,7 +66,7 @@ Partial Friend Class CleanUpForm
             dirScan = fsScan.GetFolder(strFolder)
             ' From here on, errors are raised instead of skipped.
             On Error GoTo 0
-            If dirScan.SubFolders.Count = 1 And dirScan.Files.Count = 0 Then
+            If dirScan.SubFolders.Count = 0 And dirScan.Files.Count = 0 Then
                 fsScan.DeleteFolder(strFolder, True)
             End If
             Me.Close()
@@ -113,7 +113,7 @@ Partial Friend Class CleanUpForm
     Private Sub cmdHelp_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdHelp.Click
         Dim rgKey As RegistryKey
         Dim strPath As String = ""
-        rgKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS", True)
+        rgKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS", False)
         If Not rgKey Is Nothing Then
             strPath = CType(rgKey.GetValue("InstallPath", ""), String)
             rgKey.Close()
