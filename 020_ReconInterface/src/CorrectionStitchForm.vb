@@ -69,11 +69,11 @@ Public Class CorrectionStitchForm
             End If
 
             ' Runs after the block above, so for an existing folder the file count here decides
-            ' the final Checked state. A folder holding iNumAcqs or more files gets the light text
+            ' the final Checked state. A folder holding iNumAcqs or more .vff files gets the light text
             ' that Label4 describes.
             If dirInfo.Exists Then
                 fontName = scanArray(i).Font
-                If dirInfo.GetFiles.Length >= iNumAcqs Then
+                If dirInfo.GetFiles("*.vff").Length >= iNumAcqs Then
                     scanArray(i).Font = New System.Drawing.Font(fontName, FontStyle.Bold)
                     scanArray(i).Forecolor = System.Drawing.Color.FromArgb(240, 242, 247)
                     scanArray(i).Checked = False
