@@ -89,7 +89,7 @@ Partial Friend Class EnterVolumeName
         If KeyAscii = 42 Or KeyAscii = 92 Or KeyAscii = 47 Or KeyAscii = 58 Or KeyAscii = 63 Or KeyAscii = 34 Or KeyAscii = 60 Or KeyAscii = 62 Or KeyAscii = 124 Then 'mask out *,\,/,:,?,",<,>,and |
             KeyAscii = 0
         End If
-        If KeyAscii = 32 Then KeyAscii = 0 : txtSubjectFileName.AppendText("_") ' replace spaces with underscores
+        If KeyAscii = 32 Then KeyAscii = 0 : txtSubjectFileName.SelectedText = "_" ' replace spaces with underscores
         ' Marking the key handled keeps masked characters and the typed space out of the box.
         If KeyAscii = 0 Then eventArgs.Handled = True
     End Sub
