@@ -75,6 +75,7 @@ Module ExecuteCommand
 		ret = WaitForSingleObject(proc.hProcess, INFINITE)
 
 		ret = CloseHandle(proc.hProcess)
+		ret = CloseHandle(proc.hThread)
 
 	End Sub
 	' Procedure to execute two cmd line commands in parallel with the shell
@@ -118,6 +119,8 @@ Module ExecuteCommand
 
 		ret1 = CloseHandle(proc1.hProcess)
 		ret2 = CloseHandle(proc2.hProcess)
+		ret1 = CloseHandle(proc1.hThread)
+		ret2 = CloseHandle(proc2.hThread)
 
 	End Sub
 End Module
