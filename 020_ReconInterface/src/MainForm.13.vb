@@ -69,6 +69,7 @@ Partial Public Class MainForm
 			If Err.Number = 0 Then
                 'UPGRADE_WARNING: Couldn't resolve default property of object ts2. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 lAvailPhys = CInt(Trim(ts2.ReadLine()))
+                If Err.Number <> 0 Then lAvailPhys = udtMemoryStatus.dwAvailPhys
                 'UPGRADE_WARNING: Couldn't resolve default property of object ts2. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 ts2.Close()
 			Else
@@ -144,7 +145,7 @@ Partial Public Class MainForm
             nLastCpuSliceDepth = nNumNonWholeSlices
         Else
             'There is a partially filled subvolume.
-            nNumNonWholeSlices = CType(txtSize_Z.Text, Short) / nNumNonWholeEngines + 1
+            nNumNonWholeSlices = CType(txtSize_Z.Text, Short) \ nNumNonWholeEngines + 1
             nLastCpuSliceDepth = CType(txtSize_Z.Text, Short) - (nNumNonWholeSlices * (nNumNonWholeEngines - 1))
         End If
 
@@ -331,6 +332,9 @@ Partial Public Class MainForm
                         gFileSystem.DeleteFile(strVolumeSubdir & "\" & "" & startslice & ".done", True)
                         gFileSystem.DeleteFile(strVolumeSubdir & "\" & "" & endslice & ".done", True)
 
+                    Else
+                        MsgBox("The following volume could not be created." & vbCrLf & vbCrLf & strVolumeSubdir & "\" & strVolumeFileName & strCurrentVolFileName & ".vff", MsgBoxStyle.Critical, "eXplore Reconstruction Utility Error")
+                        Exit Sub
                     End If
 
                     MsgBox("1.24")
