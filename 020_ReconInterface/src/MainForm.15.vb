@@ -90,11 +90,10 @@ Partial Public Class MainForm
     Public Sub Serialize(ByVal filename As String)
         Dim recon_Config = New ReconInterfaceData()
         Dim Serializer = New XmlSerializer(GetType(ReconInterfaceData))
-        Dim readStream As New System.IO.StreamWriter(filename)
 
         recon_Config.ScanDirectory = gstrScanDirectory
-        ' A blank or non-numeric field throws here, after the StreamWriter above has already
-        ' created or emptied the file.
+        ' A blank or non-numeric field throws here, before the StreamWriter below creates or
+        ' empties the file.
         recon_Config.x_origin = CInt(txtOrigin_X.Text)
         recon_Config.y_origin = CInt(txtOrigin_Y.Text)
         recon_Config.z_origin = CInt(txtOrigin_Z.Text)
@@ -140,6 +139,7 @@ Partial Public Class MainForm
         End Try
 
 
+        Dim readStream As New System.IO.StreamWriter(filename)
         Serializer.Serialize(readStream, recon_Config)
         readStream.Close()
     End Sub 'Serialize
@@ -150,8 +150,12 @@ Partial Public Class MainForm
         Dim writeStream As New System.IO.StreamReader(filename)
 
         gLogging.Write("30000: Deserialize", 0)
-        Dim recon_Config As ReconInterfaceData = Serializer.Deserialize(writeStream)
-        writeStream.Close()
+        Dim recon_Config As ReconInterfaceData
+        Try
+            recon_Config = Serializer.Deserialize(writeStream)
+        Finally
+            writeStream.Close()
+        End Try
         gstrScanDirectory = recon_Config.ScanDirectory
         gstrLaunch = gstrScanDirectory & "\evolver.log"
         ' These are set before the simulated click so the load handler sees them. For scan
@@ -203,7 +207,7 @@ Partial Public Class MainForm
         System.Windows.Forms.Application.DoEvents()
         ' If the key or value is missing, applName stays empty and the FileExists check skips the
         ' launch. Errors raised before the On Error line are not suppressed.
-        key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Recon", True)
+        key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Recon", False)
         If Not key Is Nothing Then
             applName = key.GetValue("QueueManagerExe", "")
             key.Close()
@@ -254,7 +258,11 @@ Partial Public Class MainForm
             ' A copy keeps the source's write time, so a repeated event for the same write copies
             ' nothing. A missing target never matches and is created.
             If (sourceFile.LastWriteTime <> targetFile.LastWriteTime) Then
-                FileCopy(sourceFile.FullName, targetFile.FullName)
+                ' A file still held open by its writer is skipped; the next change event copies it.
+                Try
+                    FileCopy(sourceFile.FullName, targetFile.FullName)
+                Catch ex As IOException
+                End Try
             End If
         Next
     End Sub
