@@ -34,8 +34,12 @@ Partial Public Class MainForm
 
 	Private Sub MainForm_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
 
-		' Every drag is accepted as a copy, whatever data it carries.
-		e.Effect = System.Windows.Forms.DragDropEffects.Copy
+		' Only drags that carry files are accepted, as a copy.
+		If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+			e.Effect = System.Windows.Forms.DragDropEffects.Copy
+		Else
+			e.Effect = System.Windows.Forms.DragDropEffects.None
+		End If
 
 	End Sub
 
@@ -211,7 +215,7 @@ Partial Public Class MainForm
 
                 'Now, to figure out which mode we're really running in
 
-                If rkCommonRoot.GetValue("CorrectAndReconstruct", "") = "True" Then
+                If rkCommonRoot IsNot Nothing AndAlso rkCommonRoot.GetValue("CorrectAndReconstruct", "") = "True" Then
 
                     gLogging.Write("3030: CorrectAndReconstruct mode is on", 0)
 
@@ -235,9 +239,11 @@ Partial Public Class MainForm
                 End If
 
                 'This is a one-time use flag
-                rkCommonRoot.SetValue("CorrectAndReconstruct", "False")
+                If rkCommonRoot IsNot Nothing Then
+                    rkCommonRoot.SetValue("CorrectAndReconstruct", "False")
 
-                rkCommonRoot.Close()
+                    rkCommonRoot.Close()
+                End If
 
                 Dim rkAutoLoaderRoot As Microsoft.Win32.RegistryKey
                 rkAutoLoaderRoot = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\AutoLoader", True)
@@ -399,6 +405,7 @@ Partial Public Class MainForm
 
                                 If gbDone = True Then
 
+                                    rkAutoLoaderRoot.Close()
                                     Exit Sub
 
                                 End If
