@@ -38,7 +38,7 @@ Partial Public Class MainForm
             ' A line counts only if it has a non-empty keyword before its first "=". Lines without
             ' "=", or starting with it, are skipped.
             iIndex = InStr(1, strTextLine, "=", CompareMethod.Text)
-            iIndex2 = InStr(1, strTextLine, Chr(9), CompareMethod.Text)
+            iIndex2 = InStr(iIndex + 1, strTextLine, Chr(9), CompareMethod.Text)
             If iIndex > 1 Then
                 strKeyWord = Trim(VB.Left(strTextLine, iIndex - 1))
                 ' The value stops at the first tab, so "START_NUMBER=5" followed by a tab and a
@@ -136,7 +136,7 @@ Partial Public Class MainForm
                         End If
 
                     Case "BED_NUM_POS"
-                        EvolverLog.iNumberOfScans = CShort(strValue)
+                        If IsNumeric(strValue) Then EvolverLog.iNumberOfScans = CShort(strValue)
 
                     Case "HIGH_END_OUTLIER"
                         If LCase(strValue) = "yes" Then
@@ -261,9 +261,14 @@ L0:
             sStr = "\.."
             Resume
         End If
+        CloseTextStream(tsParamFile)
         ReadParameterDirectory = False
         Exit Function
     End Function
+    Private Sub CloseTextStream(ByVal objStream As Object)
+        On Error Resume Next
+        If Not objStream Is Nothing Then objStream.Close()
+    End Sub
     '///////////////////////////////////////////////
     Private Sub cmdAdvanced_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAdvanced.Click
         '///////////////////////////////////////////////
