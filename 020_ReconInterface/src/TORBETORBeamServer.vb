@@ -51,10 +51,10 @@ Module TORBETORBeamServer
                         ' entry is dropped. If the URL setter throws, the entry stays with only
                         ' the fields set before it.
                         colServerInfo.Add(New TORBETORBeamServerInfo(), arrServerInfo(1))
-                        colServerInfo.Item(iIndex + 1).strURL = arrServerInfo(0)
-                        colServerInfo.Item(iIndex + 1).strComputerName = arrServerInfo(1)
-                        colServerInfo.Item(iIndex + 1).strComputerDescription = arrServerInfo(2)
-                        colServerInfo.Item(iIndex + 1).strVersion = arrServerInfo(3)
+                        colServerInfo.Item(colServerInfo.Count).strURL = arrServerInfo(0)
+                        colServerInfo.Item(colServerInfo.Count).strComputerName = arrServerInfo(1)
+                        colServerInfo.Item(colServerInfo.Count).strComputerDescription = arrServerInfo(2)
+                        colServerInfo.Item(colServerInfo.Count).strVersion = arrServerInfo(3)
                     Catch eErr As Exception
                         'do nothing
                     End Try
