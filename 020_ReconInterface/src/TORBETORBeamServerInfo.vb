@@ -20,14 +20,22 @@ Class TORBETORBeamServerInfo
 			Dim iStartPort As Int16
 			Dim lIPAddressLength As Int16
 			Dim iStrLenValueMinusIPAddressMinusPort As Int16
+			Dim iEnd As Int16
 
 			mvarstrURL = Value
 			iStart = InStr(1, Value, "http://") + Len("http://")
+			iEnd = InStr(iStart, Value, "/")
+			If iEnd = 0 Then iEnd = Len(Value) + 1
 			iStartPort = InStr(iStart, Value, ":") + 1
+			If iStartPort = 1 OrElse iStartPort > iEnd Then iStartPort = iEnd + 1
 			lIPAddressLength = iStartPort - 1 - Len("http://") - 1
-			iStrLenValueMinusIPAddressMinusPort = Len(Value) - iStartPort + 1
+			iStrLenValueMinusIPAddressMinusPort = iEnd - iStartPort
 			mvarstrIPAddress = Mid(Value, iStart, lIPAddressLength)
-			lPortNumber = CInt(Mid(Value, iStartPort, iStrLenValueMinusIPAddressMinusPort))
+			If iStrLenValueMinusIPAddressMinusPort > 0 Then
+				lPortNumber = CInt(Mid(Value, iStartPort, iStrLenValueMinusIPAddressMinusPort))
+			Else
+				lPortNumber = 80
+			End If
 
 		End Set
 	End Property
