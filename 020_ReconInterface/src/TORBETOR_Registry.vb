@@ -123,15 +123,14 @@ errhandler:
     End Function
 
     ''' <summary>
-    ''' Defaults to the HKLM key. Errors are swallowed and the result is always True, so callers
-    ''' cannot detect a failed write.
+    ''' Defaults to the HKLM key. A failed write returns False.
     ''' </summary>
     Public Function WriteString(ByRef strKey As String, ByRef strValue As String, Optional ByRef iMachineOrUser As Short = 0) As Boolean
 
         ' WriteString sets a registry key to a string value.
         ' It uses the registry key root that was already set in the initialize method.
 
-        On Error Resume Next
+        On Error GoTo ErrHandler
 
         WriteString = True
 
@@ -142,6 +141,11 @@ errhandler:
             Err.Clear()
             m_objRegKeyCurrentUser_App.SetValue(strKey, strValue)
         End If
+
+        Exit Function
+
+ErrHandler:
+        WriteString = False
 
     End Function
 
