@@ -58,7 +58,7 @@ Public Class WELVIVEXLogging
             ' No LogDirectory or too little free space leaves m_LogFile as Nothing and creates no
             ' file. Space is checked before Persistent is appended.
             If m_fullPath.Length = 0 Then Return
-            If GetFreeSpace(m_fullPath) < m_MinDiskSpace Then Return
+            If GetFreeSpace(System.IO.Directory.GetDirectoryRoot(m_fullPath)) < m_MinDiskSpace Then Return
             If bPersistent Then
                 m_fullPath &= "\Persistent"
             End If
@@ -188,6 +188,6 @@ Public Class WELVIVEXLogging
                 ByVal lpDirectoryName As String, _
                 ByRef lpFreeBytesAvailableToCaller As Long, _
                 ByRef lpTotalNumberOfBytes As Long, _
-                ByRef lpTotalNumberOfFreeBytes As Long) As Long
+                ByRef lpTotalNumberOfFreeBytes As Long) As Integer
 
 End Class
