@@ -15,7 +15,7 @@ Friend Class MainForm
 	''' </summary>
 	Private gClient As ReconServerProxy 'ActiveX object ReconServerClient
 	''' <summary>
-	''' Handle of the latest server job, used by cmdStop_Click.
+	''' Handle of the current server job, or -1 while a job runs locally; used by cmdStop_Click.
 	''' </summary>
 	Private giReconHandle As Short
 	Private gstrLaunch As String
@@ -128,6 +128,7 @@ Friend Class MainForm
 		Dim Output As System.IO.StreamWriter
 		Dim iFileNumber As Short
 		Dim iFileNumberToRemove As Short
+		Dim j As Short
 		On Error Resume Next
         Dim LBIdx As Short = 0
 		If ReconInfo Is Nothing Then
@@ -172,15 +173,19 @@ Friend Class MainForm
 		'Instantiate the destination file for writing:
 		Output = New System.IO.StreamWriter(gsQueueFileName)
 		
-		' Each job is taken as exactly two lines in the queue file, a header and one command line.
+		' Each job is taken as a header line followed by its iNumCommandLines command lines.
 		' All iNumVolumes + 1 jobs are copied except the one at the selected list position.
 		For iFileNumber = 0 To iNumVolumes
 			strLine1 = Input.ReadLine
-			strLine2 = Input.ReadLine
 			If iFileNumber <> iFileNumberToRemove Then
 				Output.WriteLine(strLine1)
-				Output.WriteLine(strLine2)
 			End If
+			For j = 1 To ReconInfo(iFileNumber).iNumCommandLines
+				strLine2 = Input.ReadLine
+				If iFileNumber <> iFileNumberToRemove Then
+					Output.WriteLine(strLine2)
+				End If
+			Next
 		Next 
 		
 		Input.Close()
@@ -374,8 +379,8 @@ errorhandler:
         Dim strMessage As String
         ' For this error number only, a failed remote host is retried once on localhost with the
         ' same port. Resume re-runs the statement that raised the error with the new URL, and a
-        ' second failure then takes the localhost branch. Any other error carries on at the next
-        ' statement.
+        ' second failure then takes the localhost branch. Any other error falls back to local
+        ' command lines.
         If Err.Number = &H8000FFFF Then
             If strHostName = "remotehost" Then
                 strMessage = "The remote reconstruction server could not be found." & vbCrLf & vbCrLf
@@ -396,7 +401,7 @@ errorhandler:
                 gbUseTORBETORBeamServer = False
             End If
         Else
-            Resume Next
+            gbUseTORBETORBeamServer = False
         End If
         ' Any path that reaches here uses local command lines only.
         SetupXMLRPC = 3 'Use DOS box only
@@ -443,6 +448,8 @@ errorhandler:
         Dim iNumVolumes As Short = UBound(ReconInfo)
         If Err.Number <> 0 Then
             MsgBox("There are no jobs in the Queue.", MsgBoxStyle.Information, "Reconstruction Job Manager")
+            cmdStart.Enabled = True
+            cmdStop.Enabled = False
             gbRunning = False
             Return
         End If
@@ -535,6 +542,7 @@ errorhandler:
 				End If
 			Else
 				'Regular DOS box method
+				giReconHandle = -1
 				If Not (ReconInfo(iVolume).bSkip) Then
 					Dim iNumIterationsTimesNumCPUs As Short
 					' One CPU steps through the lines one at a time. Any other CPU count steps in
@@ -570,6 +578,8 @@ errorhandler:
                             ' line is passed through its own temporary file with -F.
                             strFirstMetaCommand = Compatibility.VB6.GetPath & "\evsbeam.exe -F """ & strEVSBEAM1Filename & """"
                             ExecuteCommand.ExecCmd(strFirstMetaCommand)
+                            System.IO.File.Delete(strEVSBEAM1Filename)
+                            System.IO.File.Delete(strEVSBEAM2Filename)
                         End If
 
                         If iNumIterationsTimesNumCPUs = 2 Then
@@ -588,6 +598,8 @@ errorhandler:
                             Dim strSecondMetaCommand As String
                             strSecondMetaCommand = Compatibility.VB6.GetPath & "\evsbeam.exe -F """ & strEVSBEAM2Filename & """"
                             ExecuteCommand.Exec2Cmds(strFirstMetaCommand, strSecondMetaCommand)
+                            System.IO.File.Delete(strEVSBEAM1Filename)
+                            System.IO.File.Delete(strEVSBEAM2Filename)
 
                             ' Each flag's value is the next space-separated token. A flag given as
                             ' the last token has no value and raises an error.
@@ -661,6 +673,7 @@ errorhandler:
                                 DeleteFile(strMetaOutputFilesOnly, True)
                                 On Error Resume Next
                                 DeleteFile(strMetaOutputFilesWA, True)
+                                On Error GoTo 0
                             End If
                         End If
                     Next
@@ -706,7 +719,7 @@ errorhandler:
 		DefInstance.Text = "Reconstruction Job Manager"
 		' Without a server, local jobs stop only through the gbStopNow checks between command
 		' lines.
-		If gbUseTORBETORBeamServer Then
+		If gbUseTORBETORBeamServer And giReconHandle <> -1 Then
 			rc = gClient.stopReconstruction(giReconHandle)
 		End If
 		lblStatusMessage.Text = ""
@@ -764,6 +777,10 @@ errorhandler:
                 End If
             End If
         End If
+		
+		If gbRunning Then
+			Exit Sub
+		End If
 		
 		If NewWriteTime.CompareTo(LastWriteTime) = 0 Then
 			'The time has not changed
