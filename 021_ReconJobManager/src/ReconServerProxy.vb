@@ -10,7 +10,7 @@ Public Class ReconServerProxy
 
         'get the url and port of the reconstruction server
         'get the registration key that contains the version #
-        regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ReconServer", True)
+        regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ReconServer", False)
         Dim sPort As String
         Dim URL As String
         Dim rServerURL As String
