@@ -36,9 +36,9 @@ Module ScannerType
         Dim oRegistry As RegistryKey
         Dim sValue As String
 
-        ' A missing key leaves all defaults in place; the key is opened writable though it is only
+        ' A missing key leaves all defaults in place; the key is opened read-only as it is only
         ' read here.
-        oRegistry = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ScannerParams", True)
+        oRegistry = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ScannerParams", False)
         If oRegistry Is Nothing Then
             Exit Sub
         End If
