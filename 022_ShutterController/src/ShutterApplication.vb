@@ -149,7 +149,7 @@ Partial Public Class ShutterApplication
 
         'make sure the exposure time is a number
 
-        If IsNumeric(txtExposureTime.Text) = False Then
+        If IsNumeric(txtExposureTime.Text) = False OrElse Math.Abs(CDbl(txtExposureTime.Text)) > Integer.MaxValue Then
             MsgBox("Invalid exposure time", 16, "Error")
             Exit Sub
         End If
