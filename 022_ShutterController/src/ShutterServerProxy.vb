@@ -9,18 +9,28 @@ Public Class ShutterServerProxy
         Dim appName As String
 
         ' Opened writable because a missing address is written back below as the default.
-        regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
-        appName = regVersion.GetValue("ClientUrl")
+        Try
+            regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
+        Catch eSec As System.Security.SecurityException
+            regVersion = Nothing
+        Catch eAccess As UnauthorizedAccessException
+            regVersion = Nothing
+        End Try
+        If regVersion Is Nothing Then
+            appName = ""
+        Else
+            appName = regVersion.GetValue("ClientUrl")
+        End If
         ' GetValue returns Nothing when the value is absent, and VB treats Nothing as equal to "",
         ' so a missing or empty value both fall back to the default.
         If appName = "" Then
             appName = "http://localhost:8100"
-            regVersion.SetValue("ClientUrl", appName)
+            If regVersion IsNot Nothing Then regVersion.SetValue("ClientUrl", appName)
         End If
         Me.Url = appName
         ' Milliseconds: a call gives up after 10 seconds.
         Me.Timeout = 10000
-        regVersion.Close()
+        If regVersion IsNot Nothing Then regVersion.Close()
     End Sub
 
     ''' <summary>
