@@ -121,53 +121,58 @@ Partial Friend Class frmVFFCat
         ' Split of an empty command line still returns one empty element, so index 0 exists when
         ' no argument is given.
         If (mstrCommandArray(0).Trim().Length > 0) Then
-            Dim inputFilesStream As New System.IO.StreamReader(mstrCommandArray(0))
-            Dim filePathName As String
-            Dim file As System.IO.FileInfo
-            Dim bstm As IO.StreamReader
+            Using inputFilesStream As New System.IO.StreamReader(mstrCommandArray(0))
+                Dim filePathName As String
+                Dim file As System.IO.FileInfo
+                Dim bstm As IO.StreamReader
 
-            Try
-                ' The first path is read ahead of the loop because it seeds the output folder and
-                ' the matrix fields.
-                filePathName = CStr(inputFilesStream.ReadLine())
-                file = New System.IO.FileInfo(filePathName)
-            Catch ex As Exception
-                MsgBox("Error reading file: " + mstrCommandArray(0), MsgBoxStyle.Exclamation)
-            End Try
+                Try
+                    ' The first path is read ahead of the loop because it seeds the output folder and
+                    ' the matrix fields.
+                    filePathName = CStr(inputFilesStream.ReadLine())
+                    file = New System.IO.FileInfo(filePathName)
+                Catch ex As Exception
+                    MsgBox("Error reading file: " + mstrCommandArray(0), MsgBoxStyle.Exclamation)
+                    Exit Sub
+                End Try
 
-            If (lbxInputFiles.Items.Count = 0) Then
-                txtStitchOutputMulti.Text = file.DirectoryName & "\Stitched.vff"
+                If (lbxInputFiles.Items.Count = 0) Then
+                    txtStitchOutputMulti.Text = file.DirectoryName & "\Stitched.vff"
 
-                Dim mbFile As Object
-                ' The matrix for an image sits beside it, named as the full image path plus
-                ' ".MultiBedMatrix.txt".
-                mbFile = New System.IO.FileInfo(file.FullName + ".MultiBedMatrix.txt")
-                If (mbFile.Exists) Then
-                    bstm = New IO.StreamReader(CStr(mbFile.FullName))
-                    Dim strText As String
-                    ' The sidecar line holds 16 numbers separated by single spaces, and items 3, 7
-                    ' and 11 are the X, Y and Z translation. Fix truncates toward zero and Z is
-                    ' made positive, so "1 0 0 12.7 0 1 0 -3.4 0 0 1 -85.9 0 0 0 1" yields X 12, Y
-                    ' -3 and Z 85.
-                    If (mstrStitchMethod = "Simple") Then
-                        strText = bstm.ReadLine()
-                        txtMatrixMulti.Text = CStr(Math.Abs(Fix(CDbl(strText.Split(" "c)(11)))))
-                        txtXShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(3))))
-                        txtYShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(7))))
-                    Else
-                        txtMatrixMulti.Text = bstm.ReadLine()
+                    Dim mbFile As Object
+                    ' The matrix for an image sits beside it, named as the full image path plus
+                    ' ".MultiBedMatrix.txt".
+                    mbFile = New System.IO.FileInfo(file.FullName + ".MultiBedMatrix.txt")
+                    If (mbFile.Exists) Then
+                        bstm = New IO.StreamReader(CStr(mbFile.FullName))
+                        Try
+                            Dim strText As String
+                            ' The sidecar line holds 16 numbers separated by single spaces, and items 3, 7
+                            ' and 11 are the X, Y and Z translation. Fix truncates toward zero and Z is
+                            ' made positive, so "1 0 0 12.7 0 1 0 -3.4 0 0 1 -85.9 0 0 0 1" yields X 12, Y
+                            ' -3 and Z 85.
+                            If (mstrStitchMethod = "Simple") Then
+                                strText = bstm.ReadLine()
+                                txtMatrixMulti.Text = CStr(Math.Abs(Fix(CDbl(strText.Split(" "c)(11)))))
+                                txtXShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(3))))
+                                txtYShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(7))))
+                            Else
+                                txtMatrixMulti.Text = bstm.ReadLine()
+                            End If
+                        Finally
+                            bstm.Close()
+                        End Try
                     End If
-                    bstm.Close()
                 End If
-            End If
 
-            ' filePathName still holds the first line here, so that path is added too. The loop
-            ' ends when ReadLine returns Nothing at end of file.
-            Do While Not filePathName Is Nothing
-                lbxInputFiles.Items.Add(filePathName)
-                filePathName = CStr(inputFilesStream.ReadLine())
-            Loop
-            inputFilesStream.Close()
+                ' filePathName still holds the first line here, so that path is added too. The loop
+                ' ends when ReadLine returns Nothing at end of file.
+                Do While Not filePathName Is Nothing
+                    lbxInputFiles.Items.Add(filePathName)
+                    filePathName = CStr(inputFilesStream.ReadLine())
+                Loop
+                inputFilesStream.Close()
+            End Using
             Application.DoEvents()
 
 
@@ -189,8 +194,11 @@ Partial Friend Class frmVFFCat
         Cursor.Current = Cursors.WaitCursor
         DefInstance.Text = mstrAppTitle + " - Processing..."
         ' CShort throws on text that is not a number within the Short range.
-        vffAppendMany16BitFiles(txtOutputFile.Text, txtFileSpec.Text, CShort(txtStartNumber.Text), CShort(txtEndNumber.Text))
-        DefInstance.Text = mstrAppTitle & " - Finished"
+        If vffAppendMany16BitFiles(txtOutputFile.Text, txtFileSpec.Text, CShort(txtStartNumber.Text), CShort(txtEndNumber.Text)) = 0 Then
+            DefInstance.Text = mstrAppTitle & " - Finished"
+        Else
+            DefInstance.Text = mstrAppTitle & " - Error"
+        End If
         ' The tick handler turns the timer off and restores the plain title, so the status shows
         ' for 2 s.
         Timer_Renamed.Interval = 2000
@@ -273,8 +281,8 @@ Partial Friend Class frmVFFCat
 
     Private Sub txtEndNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEndNumber.KeyPress
         Dim iKeyChar As Short = Asc(e.KeyChar)
-        ' Any key that is not a digit is swallowed, Backspace included.
-        If Not IsNumeric(Chr(iKeyChar)) Then
+        ' Any key that is not a digit or Backspace is swallowed.
+        If Not IsNumeric(Chr(iKeyChar)) AndAlso iKeyChar <> 8 Then
             iKeyChar = 0
             e.Handled = True
         End If
@@ -296,7 +304,7 @@ Partial Friend Class frmVFFCat
 
     Private Sub txtStartNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStartNumber.KeyPress
         Dim iKeyChar As Short = Asc(e.KeyChar)
-        If Not IsNumeric(Chr(iKeyChar)) Then
+        If Not IsNumeric(Chr(iKeyChar)) AndAlso iKeyChar <> 8 Then
             iKeyChar = 0
             e.Handled = True
         End If
@@ -434,17 +442,18 @@ Partial Friend Class frmVFFCat
                     imageFile = New IO.FileInfo(strFileNameWithPath + ".MultiBedMatrix.txt")
 
                     If imageFile.Exists Then
-                        Dim mbStream As New IO.StreamReader(strFileNameWithPath + ".MultiBedMatrix.txt")
-                        Dim strText As String
-                        If (mstrStitchMethod = "Simple") Then
-                            strText = CStr(mbStream.ReadLine())
-                            txtMatrixMulti.Text = CStr(Math.Abs(Fix(CDbl(strText.Split(" "c)(11)))))
-                            txtXShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(3))))
-                            txtYShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(7))))
-                        Else
-                            txtMatrixMulti.Text = CStr(mbStream.ReadLine())
-                        End If
-                        mbStream.Close()
+                        Using mbStream As New IO.StreamReader(strFileNameWithPath + ".MultiBedMatrix.txt")
+                            Dim strText As String
+                            If (mstrStitchMethod = "Simple") Then
+                                strText = CStr(mbStream.ReadLine())
+                                txtMatrixMulti.Text = CStr(Math.Abs(Fix(CDbl(strText.Split(" "c)(11)))))
+                                txtXShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(3))))
+                                txtYShift.Text = CStr(Fix(CDbl(strText.Split(" "c)(7))))
+                            Else
+                                txtMatrixMulti.Text = CStr(mbStream.ReadLine())
+                            End If
+                            mbStream.Close()
+                        End Using
                     End If
                 End If
             End If
@@ -531,7 +540,7 @@ Partial Friend Class frmVFFCat
         End If
         'Verify that all the files in the list exist.
         Dim i As Integer
-        For i = 0 To lbxInputFiles.Items.Count - 2
+        For i = 0 To lbxInputFiles.Items.Count - 1
             fImage = New IO.FileInfo(CStr(lbxInputFiles.Items(i)))
             If (Not fImage.Exists()) Then
                 MsgBox("The file " & lbxInputFiles.Items(i) & " does not exist.", MsgBoxStyle.Critical, "Stitching failed")
@@ -698,6 +707,7 @@ donebadfiles:
         Try
             iRetVal = CShort(stitchMultiSimple(txtStitchOutputMulti.Text(), strFileList, lbxInputFiles.Items.Count(), strMatrix))
         Catch ex As Exception
+            iRetVal = -1
 
         End Try
         Application.DoEvents()
