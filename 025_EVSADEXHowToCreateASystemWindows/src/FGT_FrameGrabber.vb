@@ -93,5 +93,6 @@ Public Class FGT_FrameGrabber
         Throw New ApplicationException("Could not reinitialize the Frame Grabber.")
       End If
 
+      Return True
     End Function
 End Class
