@@ -33,7 +33,7 @@ Public Class GEMSLogging
                 ByRef lpFreeBytesAvailableToCaller As Long, _
                 ByRef lpTotalNumberOfBytes As Long, _
                 ByRef lpTotalNumberOfFreeBytes As Long) _
-                As Long
+                As Integer
 
     'Constructor:  creates the log in the directory named in the registry, keeping a copy of the previous log.
     Public Sub New(ByVal logFileName As String)
@@ -66,7 +66,7 @@ Public Class GEMSLogging
             If m_fullPath.Length = 0 Then Exit Sub
 
             'If there's not enough free space, don't create the log file
-            If Me.GetFreeSpace(m_fullPath) < m_MinDiskSpace Then Exit Sub
+            If Me.GetFreeSpace(System.IO.Directory.GetDirectoryRoot(m_fullPath)) < m_MinDiskSpace Then Exit Sub
 
             'Create the directory if it doesn't exist
             If Not System.IO.Directory.Exists(m_fullPath) Then
