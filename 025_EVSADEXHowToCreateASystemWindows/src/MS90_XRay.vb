@@ -192,8 +192,9 @@ Public Class MS90_XRay
             Dim Warmingkey As RegistryKey
             Dim wait As String
 
-            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
             wait = CType(Warmingkey.GetValue("WarmUpWaitTime_PreWarm", ""), String).Trim
+            Warmingkey.Close()
             If wait.Length = 0 Then
                 'Use a default wait time of two minutes since this wasn't given
                 Return 2 * 60
@@ -209,9 +210,10 @@ Public Class MS90_XRay
             Dim Warmingkey As RegistryKey
             Dim wait As String
 
-            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
             ' Read from WarmUpWaitTime_Warming, with the same 120-second default.
             wait = CType(Warmingkey.GetValue("WarmUpWaitTime_Warming", ""), String).Trim
+            Warmingkey.Close()
             If wait.Length = 0 Then
                 'Use a default wait time of two minutes since this wasn't given
                 Return 2 * 60
@@ -227,10 +229,11 @@ Public Class MS90_XRay
             Dim Warmingkey As RegistryKey
             Dim wait As String
 
-            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            Warmingkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
             ' Full power reads WarmUpWaitTime, without a suffix; blank or absent gives 600
             ' seconds.
             wait = CType(Warmingkey.GetValue("WarmUpWaitTime", ""), String).Trim
+            Warmingkey.Close()
             If wait.Length = 0 Then
                 'Use a default wait time of 10 minutes since this wasn't given
                 Return 10 * 60
