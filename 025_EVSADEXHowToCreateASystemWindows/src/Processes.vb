@@ -1,7 +1,7 @@
 Friend Module Processes
     ''' <summary>
     ''' Counts each same-name process only when this assembly's location, with forward slashes
-    ''' turned into backslashes, equals the current main module path. The string comparison is case
+    ''' turned into backslashes, equals that process's main module path. The string comparison is case
     ''' sensitive.
     ''' </summary>
     Public Function NumberOfApplicationInstances() As Integer
@@ -13,7 +13,7 @@ Friend Module Processes
             Dim assemblylocation As String = System.Reflection.Assembly.GetExecutingAssembly.Location
             Dim processLocation As String = assemblylocation.Replace("/", "\")
 
-            If processLocation = current.MainModule.FileName Then
+            If processLocation = runningProcess.MainModule.FileName Then
                 instances += 1
             End If
 
