@@ -91,6 +91,7 @@ Public Class RS80_XRay : Inherits XRayTube
                                 Throw New ApplicationException("Maximum power was exceeded.")
                             End If
                         End If
+                        Return True
                     Else
                         Throw New ApplicationException("The Current and/or voltage values are not valid.")
                     End If
@@ -170,9 +171,10 @@ Public Class RS80_XRay : Inherits XRayTube
             Dim RegistrySettings As RegistryKey
             Dim WaitString As String
             ' Get the acquisition registry settings
-            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
 
             WaitString = CStr(RegistrySettings.GetValue("WarmUpWaitTime_PreWarm", "")).Trim
+            RegistrySettings.Close()
 
             If WaitString.Length = 0 Then
                 'default
@@ -189,9 +191,10 @@ Public Class RS80_XRay : Inherits XRayTube
             Dim RegistrySettings As RegistryKey
             Dim WaitString As String
             ' Get the acquisition registry settings
-            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
 
             WaitString = CStr(RegistrySettings.GetValue("WarmUpWaitTime_Warming", "")).Trim
+            RegistrySettings.Close()
 
             If WaitString.Length = 0 Then
                 'default
@@ -211,9 +214,10 @@ Public Class RS80_XRay : Inherits XRayTube
             Dim RegistrySettings As RegistryKey
             Dim WaitString As String
             ' Get the acquisition registry settings
-            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            RegistrySettings = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
 
             WaitString = CStr(RegistrySettings.GetValue("WarmUpWaitTime", "")).Trim
+            RegistrySettings.Close()
 
             If WaitString.Length = 0 Then
                 'default
