@@ -11,7 +11,7 @@ Public Class ShutterServerProxy : Inherits XmlRpcClientProtocol
     Private regVersion As RegistryKey
     Sub New()
         ' Get the shutter server part of the registry
-        regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
+        regVersion = Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\ShutterServer")
         Dim protocol As String = CStr(regVersion.GetValue("ClientUrl"))
 
         ' A missing value also lands here, because CStr(Nothing) is an empty string. The
