@@ -83,8 +83,14 @@ Public Class TCS_Camera
         End If
 
         ' Every setting goes through SendData, so a driver error during start-up throws out of the
-        ' constructor.
-        InitializeCameraSettings()
+        ' constructor after the session is disconnected.
+        Try
+            InitializeCameraSettings()
+        Catch
+            Dim szDisconnInfo As String = New String(" "c, 100)
+            TCS_Disconn(szDisconnInfo)
+            Throw
+        End Try
     End Sub 'New
     Public Function Close() As Boolean
         Dim szTextInfo As String = New String(" "c, 100)
