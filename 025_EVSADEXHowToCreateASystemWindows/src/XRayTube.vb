@@ -7,13 +7,13 @@ Public Module Time
         base = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\TimeZoneInformation")
         Dim Bias As Long = CLng(base.GetValue("ActiveTimeBias", 0))
         ' 621355968000000000 ticks is 1970-01-01 00:00.
-        d = New Date(621355968000000000L)
+        Dim epoch As Date = New Date(621355968000000000L)
         ' ActiveTimeBias is the number of minutes added to local time to get UTC. Shifting the
-        ' epoch by -Bias expresses it in local time, so its difference from the local Now is
+        ' epoch by -Bias expresses it in local time, so its difference from the local d is
         ' UTC-based. For example, with a bias of -60 the base is 01:00, and an hour more is
         ' subtracted.
-        d = d.AddMinutes(-Bias)
-        Return DateDiff(DateInterval.Second, d, Now)
+        epoch = epoch.AddMinutes(-Bias)
+        Return DateDiff(DateInterval.Second, epoch, d)
     End Function 'GetTimeSince1970InSeconds
 End Module 'Time
     
