@@ -37,6 +37,10 @@ Public Class frmCloseDoorWarning
 Me.TopMost = True
  End Sub
 
+ Private Sub frmCloseDoorWarning_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+   If Me.Visible Then ButtonPress = ClickResult.Sleep
+ End Sub
+
  Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
    ButtonPress = ClickResult.Ok
 ' Ending the dialog hides the form and keeps it alive, so ButtonPress can still be read
