@@ -224,44 +224,52 @@ Partial Public Class frmMain
         SetStatusText("Initializing the shutter")
 
         m_Logging.Write("Initializing the shutter", 0)
-        m_ShutterControl = New ShutterServerProxy()
-        ' The shutter counts as initialized only when InitialShutter returns exactly 1.
-        If m_ShutterControl.InitialShutter() <> 1 Then
-            m_Logging.Write("Error:  The shutter could not be initialized", 0)
-            m_MSNPopup.ShowModal("The shutter could not be initialized." & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
-            FreeDevices()
-            SetStatusText("Scan Mode")
-            Throw New ApplicationException("The shutter could not be initialized.")
-        End If
-
-        '================================
-        Application.DoEvents()
-        SetStatusText("Initializing camera")
-
-        Dim retCode As Integer
-        Dim errorText As String = Nothing
-
-        m_Logging.Write("Initializing the Detector", 0)
-        m_imageAcquisition_ObjPtr = CreateImageAcquisitionDLL()
-        m_Logging.Write("Initializing the Detector at binmode = " & CStr(GetPreviousScanSettings.binMode), 0)
-        InitializeImageAcquisitionDLL(m_imageAcquisition_ObjPtr, GetPreviousScanSettings.binMode)
-        m_Logging.Write("Initializing the Detector 2", 0)
-        retCode = StartImageAcquisitionDLL(m_imageAcquisition_ObjPtr)
-
-        ' Any negative return aborts initialization. Only -1 and -2 are mapped to a specific
-        ' message.
-        If retCode < 0 Then
-            If retCode = -1 Then
-                errorText = "Could not connect to the Detector"
-            ElseIf retCode = -2 Then
-                errorText = "Could not connect to the Frame Grabber"
+        Try
+            m_ShutterControl = New ShutterServerProxy()
+            ' The shutter counts as initialized only when InitialShutter returns exactly 1.
+            If m_ShutterControl.InitialShutter() <> 1 Then
+                m_Logging.Write("Error:  The shutter could not be initialized", 0)
+                m_MSNPopup.ShowModal("The shutter could not be initialized." & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
+                FreeDevices()
+                SetStatusText("Scan Mode")
+                Throw New ApplicationException("The shutter could not be initialized.")
             End If
-            m_Logging.Write("Error:  " & errorText, 0)
-            m_MSNPopup.ShowModal(errorText & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
+
+            '================================
+            Application.DoEvents()
+            SetStatusText("Initializing camera")
+
+            Dim retCode As Integer
+            Dim errorText As String = Nothing
+
+            m_Logging.Write("Initializing the Detector", 0)
+            m_imageAcquisition_ObjPtr = CreateImageAcquisitionDLL()
+            m_Logging.Write("Initializing the Detector at binmode = " & CStr(GetPreviousScanSettings.binMode), 0)
+            InitializeImageAcquisitionDLL(m_imageAcquisition_ObjPtr, GetPreviousScanSettings.binMode)
+            m_Logging.Write("Initializing the Detector 2", 0)
+            retCode = StartImageAcquisitionDLL(m_imageAcquisition_ObjPtr)
+
+            ' Any negative return aborts initialization. Only -1 and -2 are mapped to a specific
+            ' message.
+            If retCode < 0 Then
+                If retCode = -1 Then
+                    errorText = "Could not connect to the Detector"
+                ElseIf retCode = -2 Then
+                    errorText = "Could not connect to the Frame Grabber"
+                End If
+                m_Logging.Write("Error:  " & errorText, 0)
+                m_MSNPopup.ShowModal(errorText & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
+                FreeDevices()
+                SetStatusText("Scan Mode")
+                Throw New ApplicationException(errorText)
+            End If
+        Catch ex As Exception When m_XrayTube IsNot Nothing
+            m_Logging.Write("Error:  " & ex.Message, 0)
+            m_MSNPopup.ShowModal(ex.Message & vbNewLine & vbNewLine & "X-rays cannot be turned on at this time.", 0)
             FreeDevices()
             SetStatusText("Scan Mode")
-            Throw New ApplicationException(errorText)
-        End If
+            Throw New ApplicationException(ex.Message)
+        End Try
 
         '================================
         m_Logging.Write("Initializing the Detector 3", 0)
