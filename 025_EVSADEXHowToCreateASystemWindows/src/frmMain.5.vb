@@ -250,10 +250,14 @@ Partial Public Class frmMain
          ' Only a turn-off from full power is recorded, once as seconds since 1970 and once as
          ' text.
          If m_State = STATES.XRAY_FULL_POWER Then
-            rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\GEMS\Acquisition", True)
-            rk.SetValue("LastXRayTurnOffTime", Time.GetTimeSince1970InSeconds(Now))
-            rk.SetValue("LastXRayTurnOffTime2", Now.ToString)
-            rk.Close()
+            Try
+               rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\GEMS\Acquisition", True)
+               rk.SetValue("LastXRayTurnOffTime", Time.GetTimeSince1970InSeconds(Now))
+               rk.SetValue("LastXRayTurnOffTime2", Now.ToString)
+               rk.Close()
+            Catch
+               m_Logging.Write("Could not record the X-ray turn-off time in the registry", 0)
+            End Try
          End If
 
          Call SetStatusText("Turning off the X-rays")
@@ -420,7 +424,7 @@ Partial Public Class frmMain
 
 
          ' Ramp down the X-ray voltage.  Don't set it to IDLE until it's time.  Just command it to WARMING
-         If m_State >= STATES.XRAY_FULL_POWER Then
+         If m_State >= STATES.XRAY_PRE_FULL_POWER Then
 
             ' it's time to ramp down the X-ray voltage
             Call SetStatusText("Ramping X-rays down")
