@@ -27,47 +27,50 @@ Partial Public Class frmMain
 
         m_Logging.Write("----- GetPreviousScanSettings -----")
 
-        RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
-        If RegKey IsNot Nothing Then
-            tmp = CType(RegKey.GetValue("binMode", ""), String)
-            sKE = CType(RegKey.GetValue("exposureTime", ""), String)
-        End If
-
-        ' Or does not short-circuit, so all three tests run; tmp and sKE start as "" so the trims
-        ' never hit Nothing when RegKey is Nothing.
-        If (RegKey Is Nothing) Or (tmp.Trim.Length = 0) Or (sKE.Trim.Length() = 0) Then
-
-            'set default values...
-            If m_ShutterControl IsNot Nothing Then
-                With pss
-                    .binMode = 2
-                    ' For example, a minimum exposure of 50 gives a default of 100.
-                    .exposureTime = m_ShutterControl.getMinExposureTime(pss.binMode) * 2
-                End With
-            Else
-
-                Throw New ApplicationException("Shutter is not initialized.")
-
+        RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", False)
+        Try
+            If RegKey IsNot Nothing Then
+                tmp = CType(RegKey.GetValue("binMode", ""), String)
+                sKE = CType(RegKey.GetValue("exposureTime", ""), String)
             End If
 
-            m_Logging.Write("Registry error:  could not find \HKLM\SOFTWARE\\GEMS\\ShutterServer\binMode")
-            m_Logging.Write("Registry error:  could not find \HKLM\SOFTWARE\\GEMS\\ShutterServer\exposureTime")
-            m_Logging.Write("Using default:  binMode = " & pss.binMode.ToString)
-            m_Logging.Write("Using default:  exposureTime = " & pss.exposureTime.ToString)
-        Else
+            ' Or does not short-circuit, so all three tests run; tmp and sKE start as "" so the trims
+            ' never hit Nothing when RegKey is Nothing.
+            If (RegKey Is Nothing) Or (tmp.Trim.Length = 0) Or (sKE.Trim.Length() = 0) Then
 
-            With pss
-                ' A non-numeric registry value makes CType throw InvalidCastException to the
-                ' caller.
-                .binMode = CType(tmp, Integer)
-                .exposureTime = CType(sKE, Integer)
-            End With
+                'set default values...
+                If m_ShutterControl IsNot Nothing Then
+                    With pss
+                        .binMode = 2
+                        ' For example, a minimum exposure of 50 gives a default of 100.
+                        .exposureTime = m_ShutterControl.getMinExposureTime(pss.binMode) * 2
+                    End With
+                Else
 
-            m_Logging.Write("binMode = " & tmp)
-            m_Logging.Write("exposureTime = " & sKE)
+                    Throw New ApplicationException("Shutter is not initialized.")
 
-        End If
-        If RegKey IsNot Nothing Then RegKey.Close()
+                End If
+
+                m_Logging.Write("Registry error:  could not find \HKLM\SOFTWARE\\GEMS\\ShutterServer\binMode")
+                m_Logging.Write("Registry error:  could not find \HKLM\SOFTWARE\\GEMS\\ShutterServer\exposureTime")
+                m_Logging.Write("Using default:  binMode = " & pss.binMode.ToString)
+                m_Logging.Write("Using default:  exposureTime = " & pss.exposureTime.ToString)
+            Else
+
+                With pss
+                    ' A non-numeric registry value makes CType throw InvalidCastException to the
+                    ' caller.
+                    .binMode = CType(tmp, Integer)
+                    .exposureTime = CType(sKE, Integer)
+                End With
+
+                m_Logging.Write("binMode = " & tmp)
+                m_Logging.Write("exposureTime = " & sKE)
+
+            End If
+        Finally
+            If RegKey IsNot Nothing Then RegKey.Close()
+        End Try
 
         Return pss
     End Function
