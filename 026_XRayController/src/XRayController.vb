@@ -83,7 +83,7 @@ Partial Friend Class XRayController
 	''' Unlike PostMessage, this call blocks until the target handles the message or the timeout
 	''' runs out. The ANSI alias matches the ANSI forms of the other two declarations.
 	''' </summary>
-	Declare Function SendMessageTimeout Lib "user32"  Alias "SendMessageTimeoutA"(ByVal hwnd As Long, ByVal msg As Long, ByVal wParam As Long, ByVal lParam As Long, ByVal fuFlags As Long, ByVal uTimeout As Long, ByVal lpdwResult As Long) As Long
+	Declare Function SendMessageTimeout Lib "user32"  Alias "SendMessageTimeoutA"(ByVal hwnd As System.IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer, ByVal fuFlags As Integer, ByVal uTimeout As Integer, ByRef lpdwResult As System.IntPtr) As Integer
 	
 	Public gCounter As Integer
 	Public gWM_SHUTTER_CHANGED As Long
