@@ -113,7 +113,7 @@ Friend Class MainForm
 
 			' XRayOnTime is entered in 0.1 ms units (see its label), so dividing by 10 gives
 			' milliseconds. For example, 2500 is sent as 250.0.
-			Shutter.StartShutter(CInt(txtBinMode.Text), CDbl(txtXRayOnTime.Text) / 10, CShort(txtNumExposures.Text))
+			Shutter.StartShutter(CInt(txtBinMode.Text), CDbl(txtXRayOnTime.Text) / 10, CInt(txtNumExposures.Text))
 
 		Else
 			MsgBox("One of the values entered is not a number.", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
@@ -171,36 +171,39 @@ Friend Class MainForm
 		'save the settings
 
 		Dim settingsKey As RegistryKey
-		settingsKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
-		settingsKey.SetValue("XRayShutterApp_NumExposures", txtNumExposures.Text)
-		settingsKey.SetValue("XRayShutterApp_XRayOnTime", txtXRayOnTime.Text)
-		settingsKey.SetValue("XRayShutterApp_BinMode", txtBinMode.Text)
-		settingsKey.SetValue("XRayShutterApp_XRayDecayTime", txtXRayDecayTime.Text)
-		settingsKey.SetValue("XRayShutterApp_Divider", txtDivider.Text)
-		Dim strModeCode As String
-		' These codes must match the Select Case values that MainForm_Load reads back.
-		If optInternal.Checked Then
-			strModeCode = "1"
-		ElseIf optExternal.Checked Then
-			strModeCode = "2"
-		ElseIf optGatingInternal.Checked Then
-			strModeCode = "3"
-		Else
-			strModeCode = "???"
-		End If
-		settingsKey.SetValue("XRayShutterApp_Mode", strModeCode)
-		If optCameraOnly.Checked Then
-			strModeCode = "1"
-		ElseIf optCameraAndTube.Checked Then
-			strModeCode = "2"
-		Else
-			strModeCode = "???"
-		End If
-		settingsKey.SetValue("XRayShutterApp_CameraMode", strModeCode)
-		settingsKey.Close()
+		Try
+			settingsKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
+			settingsKey.SetValue("XRayShutterApp_NumExposures", txtNumExposures.Text)
+			settingsKey.SetValue("XRayShutterApp_XRayOnTime", txtXRayOnTime.Text)
+			settingsKey.SetValue("XRayShutterApp_BinMode", txtBinMode.Text)
+			settingsKey.SetValue("XRayShutterApp_XRayDecayTime", txtXRayDecayTime.Text)
+			settingsKey.SetValue("XRayShutterApp_Divider", txtDivider.Text)
+			Dim strModeCode As String
+			' These codes must match the Select Case values that MainForm_Load reads back.
+			If optInternal.Checked Then
+				strModeCode = "1"
+			ElseIf optExternal.Checked Then
+				strModeCode = "2"
+			ElseIf optGatingInternal.Checked Then
+				strModeCode = "3"
+			Else
+				strModeCode = "???"
+			End If
+			settingsKey.SetValue("XRayShutterApp_Mode", strModeCode)
+			If optCameraOnly.Checked Then
+				strModeCode = "1"
+			ElseIf optCameraAndTube.Checked Then
+				strModeCode = "2"
+			Else
+				strModeCode = "???"
+			End If
+			settingsKey.SetValue("XRayShutterApp_CameraMode", strModeCode)
+			settingsKey.Close()
 
-		' The settings are saved before the shutter is stopped.
-		Shutter.StopShutter()
+		Finally
+			' The settings are saved before the shutter is stopped.
+			Shutter.StopShutter()
+		End Try
 
 	End Sub
 	Private Sub HighlightControl(ByRef ctrl As System.Windows.Forms.Control)
@@ -275,6 +278,7 @@ Friend Class MainForm
 		ComandsForm.Close()
 
 L0:
+		If Not settingsKey Is Nothing Then settingsKey.Close()
 	End Sub
 
 	Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
