@@ -16,7 +16,7 @@ Public Class ShutterServerProxy
     Public Sub New()
 
         ' Opened writable because a missing URL is written back below.
-        regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ShutterServer", True)
+        regVersion = Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\ShutterServer")
 
         Dim ClientUrl As String = regVersion.GetValue("ClientUrl")
 
