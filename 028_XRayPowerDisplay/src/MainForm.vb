@@ -118,7 +118,10 @@ Partial Friend Class MainForm
 
         If (gbBackwardCompatability = False) Then
 
-            regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\XRayPowerDisplay", True)
+            regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\XRayPowerDisplay", False)
+            If regKey Is Nothing Then
+                Exit Sub
+            End If
 
             dbl_kv = CDbl(regKey.GetValue("kVp", 0.0#))
             dbl_uA = CDbl(regKey.GetValue("uA", 0.0#))
@@ -126,8 +129,8 @@ Partial Friend Class MainForm
             regKey.Close()
 
         Else
-            ' Any read or parse failure is swallowed, leaving both readings at 0 and the display
-            ' at OFF until a later tick succeeds.
+            ' A file that cannot be read keeps the labels' last values. A parse failure is swallowed,
+            ' leaving both readings at 0 and the display at OFF until a later tick succeeds.
             Try
                 If IO.File.Exists(gstrXraySettingsFile) Then
                     Dim fXray As System.IO.TextReader = IO.File.OpenText(gstrXraySettingsFile)
@@ -143,6 +146,8 @@ Partial Friend Class MainForm
                         dbl_uA = data(1)
                     End If
                 End If
+            Catch excLocked As IO.IOException
+                Exit Sub
             Catch excXray As Exception
 
             End Try
