@@ -92,7 +92,7 @@ Friend Class frmOptions
             frm.Height = frm.Height * sFactor
             frm.Left = frm.Left * sFactor
             frm.Top = frm.Top * sFactor
-            frm.Font.Size = frm.Font.Size * sFactor
+            frm.Font = VB6.FontChangeSize(frm.Font, frm.Font.Size * sFactor)
         Next frm
     End Sub
 
