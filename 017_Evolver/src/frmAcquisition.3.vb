@@ -586,8 +586,8 @@ Partial Friend Class frmAcquisition
         End If
 
         ' On scanner type 2 the object position always comes from MagDiff, or "0" if that value is
-        ' absent. This replaces any OBJECT_POS from the file.
-        If gTypeOfScanner = 2 Then
+        ' absent. This replaces any OBJECT_POS from the file, unless the key is missing.
+        If gTypeOfScanner = 2 AndAlso Not key Is Nothing Then
 
             ' Get the Object position from the registry
             key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
