@@ -719,7 +719,7 @@ ErrorHandler:
         If File.Exists(strExe) = True Then
             ' The current folder's evolver.log path is passed as the program's argument, joined with
             ' this machine's separator (where "/" is, a "\" would not survive the argument split).
-            Shell(strExe & " " & lblDiskLocation.Text & Path.DirectorySeparatorChar & "evolver.log", AppWinStyle.NormalFocus)
+            Shell("""" & strExe & """ " & lblDiskLocation.Text & Path.DirectorySeparatorChar & "evolver.log", AppWinStyle.NormalFocus)
         Else
             MsgBox("Reconstruction Utility software is not installed on this computer.", MsgBoxStyle.Critical, "Error")
         End If
