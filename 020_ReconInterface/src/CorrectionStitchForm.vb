@@ -116,10 +116,10 @@ Public Class CorrectionStitchForm
             dirInfo = New System.IO.DirectoryInfo(gstrScanDirectory & "\.." & "\" & CStr(i) & "\Corrected")
 
             If (dirInfo.Exists) Then
-                ' Full means one file per acquisition in the inclusive range, so iStartNumber 3
+                ' Full means one .vff file per acquisition in the inclusive range, so iStartNumber 3
                 ' and iEndNumber 12 need 10 files. Any full folder triggers the warning, whether
                 ' its box is ticked or not.
-                If dirInfo.GetFiles.Length >= (gEvolverLog.iEndNumber - gEvolverLog.iStartNumber + 1) Then
+                If dirInfo.GetFiles("*.vff").Length >= (gEvolverLog.iEndNumber - gEvolverLog.iStartNumber + 1) Then
                     bResponse = True
                 End If
             End If
