@@ -717,7 +717,7 @@ EventExitSub:
         Dim strExtraInfo As String
         Dim regKey As RegistryKey
 
-        regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS", True)
+        regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS", False)
         If regKey Is Nothing = False Then
             InstallPath = regKey.GetValue("InstallPath", "")
             regKey.Close()
