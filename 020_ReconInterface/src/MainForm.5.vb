@@ -422,7 +422,7 @@ GetLocationOfEvolverLogFile_Exit:
             iRightOffset = 0
 
             ' Use registry enteries from entech calculated offset if they are present
-            RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
 
             If Not RegKey Is Nothing Then
                 ' Offsets are stored per bin mode and divided by the bin mode, dropping any
