@@ -215,8 +215,11 @@ Partial Friend Class frmVFFCat
         ' "C:\d\scan3.vff" and "C:\d\scan4.vff".
         Dim strFileOne As String = txtFileSpec.Text + txtStartNumber.Text + ".vff"
         Dim strFileTwo As String = txtFileSpec.Text + txtEndNumber.Text + ".vff"
-        vffAppend16BitFiles(txtOutputFile.Text, strFileOne, strFileTwo)
-        DefInstance.Text = mstrAppTitle & " - Finished"
+        If vffAppend16BitFiles(txtOutputFile.Text, strFileOne, strFileTwo) = 0 Then
+            DefInstance.Text = mstrAppTitle & " - Finished"
+        Else
+            DefInstance.Text = mstrAppTitle & " - Error"
+        End If
         Timer_Renamed.Interval = 2000
         Timer_Renamed.Enabled = True
         Cursor.Current = Cursors.Default
