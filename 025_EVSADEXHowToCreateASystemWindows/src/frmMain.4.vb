@@ -96,7 +96,7 @@ Partial Public Class frmMain
 
         '--- Open the Scanner Params key in the Registry
         Dim key As RegistryKey
-        key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ScannerParams", True)
+        key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\ScannerParams", False)
         If key IsNot Nothing Then
             ' A missing value reads as "", which the check below reports.
             m_ScannerType = CStr(key.GetValue("ScannerType", ""))
