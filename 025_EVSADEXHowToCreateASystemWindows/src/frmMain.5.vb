@@ -492,7 +492,7 @@ Partial Public Class frmMain
                         ' When the key is missing, OpenSubKey returns Nothing and the next line
                         ' throws. A missing key and a failed Shell therefore end in the same
                         ' message.
-                        rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", True)
+                        rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", False)
                         strPath = rk.GetValue("AppPath", "") & System.IO.Path.DirectorySeparatorChar & "Evolver.exe"
                         rk.Close()
                         Call Shell(ControlChars.Quote & strPath & ControlChars.Quote, AppWinStyle.NormalFocus, False, -1)
@@ -632,7 +632,7 @@ Partial Public Class frmMain
                      mnuShutdownXrays_Click(Nothing, Nothing)
 
                      Try
-                        rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", True)
+                        rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Evolver", False)
                         strPath = rk.GetValue("AppPath", "") & System.IO.Path.DirectorySeparatorChar & "Evolver.exe"
                         rk.Close()
                         Call Shell(ControlChars.Quote & strPath & ControlChars.Quote, AppWinStyle.NormalFocus, False, -1)
