@@ -119,6 +119,7 @@ Public Class MS90_XRay
             Throw New ApplicationException("X-ray tube is not initialized.")
         End If
 
+        Return True
     End Function
 
     Public Overrides Function TurnOff() As Boolean
