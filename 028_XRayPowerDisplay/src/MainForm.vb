@@ -50,7 +50,7 @@ Partial Friend Class MainForm
 
         Dim TORBETOR_Key As Microsoft.Win32.RegistryKey
 
-        TORBETOR_Key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+        TORBETOR_Key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", False)
 
         ' A missing value reads as 0, so file mode is used only when the key exists and the value
         ' is exactly 1.
