@@ -255,7 +255,7 @@ Partial Friend Class frmVFFCat
         e.Effect = DragDropEffects.Copy
     End Sub
     Private Sub txtOutputFile_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtOutputFile.DragEnter
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
     Private Sub txtFileSpec_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFileSpec.DragDrop
         ' Any failure below is skipped silently, which can leave the fields partly filled.
@@ -390,7 +390,7 @@ Partial Friend Class frmVFFCat
     End Sub
 
     Private Sub txtStitchInput2_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtStitchInput2.DragEnter
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
     Private Sub txtStitchInput2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtStitchInput2.DragDrop
         txtStitchInput2.Text = CType(e.Data.GetData(DataFormats.FileDrop), Object)(0).ToString()
@@ -416,7 +416,7 @@ Partial Friend Class frmVFFCat
         lRetVal = ShellExecute(lDesktopWindow, "Open", txtStitchOutput.Text, "", "C:\", 1)
     End Sub
     Private Sub lbxInputFiles_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lbxInputFiles.DragEnter
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
 
     Private Sub lbxInputFiles_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lbxInputFiles.DragDrop
