@@ -18,6 +18,7 @@ Partial Module ExecuteCommand
 			ret = WaitForSingleObject(proc.hProcess, INFINITE)
 		End If
 		ret = CloseHandle(proc.hProcess)
+		ret = CloseHandle(proc.hThread)
 
 	End Sub
 End Module
