@@ -252,7 +252,7 @@ ErrHandler:
 			Exit Sub
 		End If
 		
-		If Not IsNumeric(txtExposureTime.Text) Then
+		If Not IsNumeric(txtExposureTime.Text) OrElse Math.Abs(CDbl(txtExposureTime.Text)) > Integer.MaxValue Then
 			MsgBox("Invalid exposure time", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
 			Exit Sub
 		End If
