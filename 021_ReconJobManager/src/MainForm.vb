@@ -662,18 +662,19 @@ errorhandler:
 
                                 ' The first part and the appended part are joined, in that order,
                                 ' into strMergedFile.
-                                vffAppend16BitFiles(strMergedFile, strMetaOutputFilesOnly, strMetaOutputFilesWA)
+                                If vffAppend16BitFiles(strMergedFile, strMetaOutputFilesOnly, strMetaOutputFilesWA) = 0 Then
 
-                                'Delete unnecessary tempfiles
-                                On Error Resume Next
-                                DeleteFile(strMetaOutputFilesWF, True)
-                                On Error Resume Next
-                                DeleteFile(strMergedFileWA, True)
-                                On Error Resume Next
-                                DeleteFile(strMetaOutputFilesOnly, True)
-                                On Error Resume Next
-                                DeleteFile(strMetaOutputFilesWA, True)
-                                On Error GoTo 0
+                                    'Delete unnecessary tempfiles
+                                    On Error Resume Next
+                                    DeleteFile(strMetaOutputFilesWF, True)
+                                    On Error Resume Next
+                                    DeleteFile(strMergedFileWA, True)
+                                    On Error Resume Next
+                                    DeleteFile(strMetaOutputFilesOnly, True)
+                                    On Error Resume Next
+                                    DeleteFile(strMetaOutputFilesWA, True)
+                                    On Error GoTo 0
+                                End If
                             End If
                         End If
                     Next
