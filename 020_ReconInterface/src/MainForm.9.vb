@@ -52,10 +52,10 @@ Partial Public Class MainForm
 			'check if corrected data is already present
 			IDirectory = New System.IO.DirectoryInfo(gstrScanDirectory & "\Corrected")
 			If IDirectory.Exists Then
-				' A Corrected folder with fewer files than projections (iEndNumber - iStartNumber
+				' A Corrected folder with fewer .vff files than projections (iEndNumber - iStartNumber
 				' + 1, so 0..359 needs 360) counts as incomplete and is overwritten without
 				' asking.
-				If IDirectory.GetFiles.Length < gEvolverLog.iEndNumber - gEvolverLog.iStartNumber + 1 Then
+				If IDirectory.GetFiles("*.vff").Length < gEvolverLog.iEndNumber - gEvolverLog.iStartNumber + 1 Then
 					bDoCorrection = False
 				End If
 			Else
