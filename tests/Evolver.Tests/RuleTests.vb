@@ -56,7 +56,7 @@ Public Class RuleTests
     End Sub
 
     ' Error path: an integration time under the shutter server's minimum for the bin mode stops
-    ' the start with the minimum shown; nothing is written.
+    ' the start with the minimum shown; nothing is written and the start button comes back.
     <Fact>
     Public Sub IntegrationTimeUnderTheShutterMinimumIsRefused()
         fx.WriteProtocol("Fast", Protocol("INTEGRATION_TIME=250", "INTEGRATION_TIME=150"))
@@ -68,6 +68,7 @@ Public Class RuleTests
         End Using
         Assert.False(File.Exists(Path.Combine(fx.ScanFolder, "Parameters.txt")))
         Assert.False(f.cmdStopScan.Enabled)
+        Assert.True(f.cmdStartScan.Enabled)
     End Sub
 
     ' Error path: when the data drive lacks room for the scan (here for the bin mode's map file, a
@@ -221,7 +222,7 @@ Public Class RuleTests
     End Sub
 
     ' Error path: with Recon after scan, a ReconInterface that isn't there is reported when the
-    ' scan ends, and the program stays.
+    ' scan ends, and the program stays with Quit enabled.
     <Fact>
     Public Sub MissingReconInterfaceIsReportedAtTheEnd()
         fx.SetValue("Recon", "ReconInterfaceExe", Path.Combine(fx.Root, "none.exe"))
@@ -233,6 +234,6 @@ Public Class RuleTests
             Assert.Contains("Could not find Reconstruction Utility here:", answers.Texts(1))
         End Using
         Assert.False(f.IsDisposed)
-        Assert.False(f.cmdQuit.Enabled)
+        Assert.True(f.cmdQuit.Enabled)
     End Sub
 End Class
