@@ -407,6 +407,30 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' Rule: All files takes the scan's folder, and its subject's folder only with no other scan
+    ' left in it.
+    <Fact>
+    Public Sub CleanUpOfAllFilesKeepsTheSubjectsOtherScans()
+        Dim d As String = NewFolder()
+        Dim log As String = CorrectedScan(d & "/Mouse12/016")
+        CorrectedScan(d & "/Mouse12/017")
+        Using a As New MessageBoxAnswerer()
+            a.OnDialog("CleanUpForm", Sub(dlg)
+                                          Dim c As CleanUpForm = CType(dlg, CleanUpForm)
+                                          c.chkAllFiles.Checked = True
+                                          c.cmdDelete.PerformClick()
+                                      End Sub)
+            Dim f As MainForm = StartForm(log)
+            Try
+                f.cmdCleanUp.PerformClick()
+                Assert.False(Directory.Exists(d & "/Mouse12/016"))
+                Assert.True(File.Exists(d & "/Mouse12/017/evolver.log"))
+            Finally
+                CloseForm(f)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CorrectsAndReconstructsInBatchMode()
         Dim d As String = NewFolder()
