@@ -213,7 +213,8 @@ Public Class MainFormTests
         Assert.False(File.Exists(Vol("a.vff")))
     End Sub
 
-    ' An empty queue is reported at start and at GO; Cancel at the disk space warning runs nothing.
+    ' An empty queue is reported at start and at GO, which gives GO back; Cancel at the disk space
+    ' warning runs nothing.
     <Fact>
     Public Sub EmptyQueueAndCancelRunNothing()
         Dim f As MainForm
@@ -222,6 +223,8 @@ Public Class MainFormTests
             f.cmdStart.PerformClick()
             Assert.Equal(New String() {"The are no reconstruction jobs in the Queue.", "There are no jobs in the Queue."}, answers.Texts.ToArray())
         End Using
+        Assert.True(f.cmdStart.Enabled)
+        Assert.False(f.cmdStop.Enabled)
         WriteQueue(ServerJob("a"))
         f = StartProgram()
         Using answers As New MessageBoxAnswerer("Cancel")
@@ -251,6 +254,17 @@ Public Class MainFormTests
         Next
         Assert.Empty(Items(f))
         Assert.False(File.Exists(mQueue))
+    End Sub
+
+    ' Rule: a removal keeps every command line (CPUs times iterations) of the jobs that stay.
+    <Fact>
+    Public Sub RemoveSelectedKeepsEveryLineOfTheOtherJobs()
+        Dim jobA As String = "2 1 127.0.0.1 8000 " & Vol("a") & vbCrLf & "1" & vbCrLf & "2" & vbCrLf
+        WriteQueue(jobA, ServerJob("b"), ServerJob("c"))
+        Dim f As MainForm = StartProgram()
+        f.lstQueue.SelectedIndex = 1
+        f.cmdRemoveItem.PerformClick()
+        Assert.Equal((jobA & ServerJob("c")).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries), File.ReadAllLines(mQueue))
     End Sub
 
     ' Job: Remove All (after OK) deletes the queue and empties the list; GO is then disabled.
