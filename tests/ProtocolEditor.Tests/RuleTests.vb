@@ -40,6 +40,17 @@ Public Class RuleTests
         Assert.Equal(If(expected, CStr(f.cmbProtocol.Items(0))), f.cmbProtocol.Text)
     End Sub
 
+    ' Error path: a protocol folder without protocols still opens the editor, with an empty list.
+    <Fact>
+    Public Sub EmptyProtocolFolderOpensWithAnEmptyList()
+        For Each p As String In Directory.GetFiles(ProtocolDir, "*.protocol")
+            File.Delete(p)
+        Next
+        Dim f As frmProtocolEditor = StartEditor()
+        Assert.True(f.Visible)
+        Assert.Equal(0, f.cmbProtocol.Items.Count)
+    End Sub
+
     ' Every field shows the chosen protocol's value, the trigger divider included.
     <Fact>
     Public Sub ChosenProtocolShowsItsDivider()
