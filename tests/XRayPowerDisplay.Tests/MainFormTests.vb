@@ -108,6 +108,7 @@ Public Class MainFormTests
     Public Sub TitleDoubleClickOpensOptionsThatResizeTheDisplay()
         Dim f As MainForm = ShowDisplay()
         Dim width As Integer = f.Width
+        Dim size As Single = f.lblXRayOnOff.Font.Size
         Raise(f, "lblTitle_DoubleClick")
         Dim o As frmOptions = frmOptions.DefInstance
         Assert.True(o.Visible)
@@ -117,6 +118,7 @@ Public Class MainFormTests
         Assert.Equal(1.1, CDbl(o.lblSizeFactor.Text), 5)
         Assert.InRange(f.Width, CInt(width * 1.1) - 1, CInt(width * 1.1) + 1)
         Assert.Equal(GetDesktopDimensions().Right_Renamed - f.Width, f.Left)
+        Assert.Equal(size * 1.1, f.lblXRayOnOff.Font.Size, 1)
 
         o.cmdShrink.PerformClick()
         Assert.Equal(0.99, CDbl(o.lblSizeFactor.Text), 5)
