@@ -55,6 +55,15 @@ Public Class MainFormTests
         Assert.Equal(1, mServer.getStatus())
     End Sub
 
+    ' Rule: the number of exposures is sent as the full integer the shutter server takes.
+    <Fact>
+    Public Sub StartTakesMoreThan32767Exposures()
+        Dim f As MainForm = StartProgram()
+        f.txtNumExposures.Text = "40000"
+        f.cmdStart.PerformClick()
+        Assert.Equal(2, mServer.getStatus() And 2)
+    End Sub
+
     ' Job: stop the shutter.
     <Fact>
     Public Sub StopHaltsTheShutter()
