@@ -455,6 +455,18 @@ Public Class WarmUpTests
         Assert.Equal("XRAY_FULL_POWER", f.lblState.Text)
     End Sub
 
+    ' Idle while the tube waits for full power ramps it down to warming power, as from full power.
+    <Fact>
+    Public Sub IdleBeforeFullPowerRampsDownToIdle()
+        SetValue("Acquisition", "WarmUpWaitTime", "60")
+        Dim f As frmMain = StartProgram()
+        f.btnLessThanXX.PerformClick()
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_PRE_FULL_POWER"))
+        f.btnIdle.PerformClick()
+        Assert.True(PumpUntil(Function() f.lblState.Text = "XRAY_WARMING" AndAlso f.lblCommand.Text = "NOP"))
+        Assert.Equal(45.0, f.m_XRayControl.evsMaMonitor())
+    End Sub
+
     ' Exit asks first: No leaves everything as it was.
     <Fact>
     Public Sub ExitAnsweredNoKeepsTheProgram()
