@@ -36,7 +36,6 @@ Public Class frmProtocolEditor
     Private m_sCurrentProtocolFile As String
 
     Private m_sBeforeText As String
-    Private m_sWorkingText As String
     Private m_WorkingTexts As New System.Collections.Generic.Dictionary(Of Object, String)
 
     ''' <summary>
@@ -510,23 +509,22 @@ Public Class frmProtocolEditor
     End Sub
     Private Sub TextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngleOfIncrement.TextChanged, txtKVP.TextChanged, txtMA.TextChanged, txtIntegrationTime.TextChanged, txtHighUA.TextChanged, txtLowUA.TextChanged, txtFramesToAverage.TextChanged, txtFOVRequired.TextChanged, txtObjectPosition.TextChanged, txtDivider.TextChanged, txtScansRequired.TextChanged
         Dim sError As String
+        Dim sWorkingText As String = Nothing
 
         ' Text that IsNumeric rejects, or that contains "-", "$" or a space, is replaced by the
-        ' last accepted text in m_sWorkingText. A lone "." is kept so a decimal can be started,
+        ' box's last accepted text in m_WorkingTexts. A lone "." is kept so a decimal can be started,
         ' and empty text is left as it is.
         Try
             If (sender.Text = ".") Then
-                m_sWorkingText = CStr(sender.Text)
-                m_WorkingTexts(sender) = m_sWorkingText
+                m_WorkingTexts(sender) = CStr(sender.Text)
             ElseIf Not (IsNumeric(sender.Text)) Or (InStr(sender.Text, "-") > 0) Or (InStr(sender.Text, "$") > 0) Or (InStr(sender.Text, " ") > 0) Then
                 If (sender.Text.Length > 0) Then
                     ' Assigning Text raises this handler again with the restored value.
-                    m_WorkingTexts.TryGetValue(sender, m_sWorkingText)
-                    sender.Text = m_sWorkingText
+                    m_WorkingTexts.TryGetValue(sender, sWorkingText)
+                    sender.Text = sWorkingText
                 End If
             Else
-                m_sWorkingText = CStr(sender.Text)
-                m_WorkingTexts(sender) = m_sWorkingText
+                m_WorkingTexts(sender) = CStr(sender.Text)
             End If
 
             If sender.Name = txtAngleOfIncrement.Name Then
@@ -616,7 +614,7 @@ Public Class frmProtocolEditor
     ''' </summary>
     Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngleOfIncrement.Enter, txtKVP.Enter, txtMA.Enter, txtIntegrationTime.Enter, txtHighUA.Enter, txtLowUA.Enter, txtFramesToAverage.Enter, txtFOVRequired.Enter, txtObjectPosition.Enter, txtDivider.Enter, txtScansRequired.Enter
         m_sBeforeText = CStr(sender.Text)
-        m_sWorkingText = CStr(sender.Text)
+        m_WorkingTexts(sender) = CStr(sender.Text)
 
         If sender.Name = txtKVP.Name Then
             lblHelp.Text = m_HelpText_KV
