@@ -112,7 +112,7 @@ namespace XRAYACTIVEXCONTROLLib {
       MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern int evsReadComm(
       int lLength, 
-      [MarshalAs(UnmanagedType.BStr)] string sReply);
+      [MarshalAs(UnmanagedType.BStr)] ref string sReply);
     
     [DispId(5)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, 

@@ -36,12 +36,12 @@ namespace XRAYACTIVEXCONTROLLib
 		int evsWriteComm(int lLength, [MarshalAs(UnmanagedType.BStr)] string sText);
 
 		/// <summary>
-		/// sReply is marshalled as an input BSTR by value, so text the control writes into it never
-		/// comes back to the managed string.
+		/// sReply is passed by reference, so the text the control writes into it comes back to the
+		/// caller's string.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
 		[DispId(4)]
-		int evsReadComm(int lLength, [MarshalAs(UnmanagedType.BStr)] string sReply);
+		int evsReadComm(int lLength, [MarshalAs(UnmanagedType.BStr)] ref string sReply);
 
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
 		[DispId(5)]

@@ -579,16 +579,16 @@ namespace AxXRAYACTIVEXCONTROLLib
 		}
 
 		/// <summary>
-		/// sReply is a .NET string passed by value, so whatever the control writes into it is not
-		/// returned to the caller through this parameter; only the int result comes back.
+		/// sReply is passed by reference, so the text the control writes into it is returned to the
+		/// caller beside the int result.
 		/// </summary>
-		public virtual int evsReadComm(int lLength, string sReply) 
+		public virtual int evsReadComm(int lLength, ref string sReply) 
 		{
 			if (ocx == null) 
 			{
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("evsReadComm", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			return ocx.evsReadComm(lLength, sReply);
+			return ocx.evsReadComm(lLength, ref sReply);
 		}
 
 		/// <summary>

@@ -63,7 +63,7 @@ namespace Devices
             return linkOpen ? passed : failure;
         }
 
-        public int evsReadComm(int lLength, string sReply)
+        public int evsReadComm(int lLength, ref string sReply)
         {
             return linkOpen ? passed : failure;
         }
