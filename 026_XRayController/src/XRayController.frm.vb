@@ -113,6 +113,7 @@ Partial Friend Class XRayController
 		
 ErrHandler: 
 		MsgBox("Error Number: " & CStr(Err.Number) & vbCrLf & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error")
+		Timer_Renamed.Enabled = True
 		
 	End Sub
 	
@@ -122,7 +123,7 @@ ErrHandler:
 		Dim iBinMode As Integer
 		
 		'Put Fluoro Parameters into the registry
-		Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+		Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\\GEMS\\Acquisition")
 		
 		If (cmbBinMode.Text = "1 x 1") Then iBinMode = 1
 		If (cmbBinMode.Text = "2 x 2") Then iBinMode = 2
@@ -567,7 +568,7 @@ ErrHandler:
 			'No X-Ray On/Off control for the RS80
 			cmdXRayOnOff.Enabled = False
 		End If
-		cmbMotor.SelectedIndex = 0
+		If cmbMotor.Items.Count > 0 Then cmbMotor.SelectedIndex = 0
 		
 		System.Windows.Forms.Application.DoEvents()
 		XRayMotor.evsChangeMot((CShort(CStr(cmbMotor.SelectedIndex))))

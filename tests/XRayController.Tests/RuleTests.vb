@@ -20,6 +20,18 @@ Public Class RuleTests
         Assert.False(Highlighted(f.lblXRayStatus(1)))
     End Sub
 
+    ' A scanner type that is missing or unknown is warned of; the form starts without motors.
+    <Fact>
+    Public Sub AnUnknownScannerTypeStartsWithoutMotors()
+        SetValue("ScannerParams", "ScannerType", Nothing)
+        Using answers As New MessageBoxAnswerer("OK")
+            Dim f As XRayController = StartProgram()
+            Assert.Equal({"Warning.  Scanner type is not known."}, answers.Texts.ToArray())
+            Assert.True(f.Visible)
+            Assert.Equal(0, f.cmbMotor.Items.Count)
+        End Using
+    End Sub
+
     ' With the door open the X-rays stay off, without a message, and the timer shows the door open.
     <Fact>
     Public Sub AnOpenDoorKeepsTheXRaysOff()
@@ -128,6 +140,19 @@ Public Class RuleTests
             Next
             Assert.Equal({"Final Speed must be a number", "Initial Speed must be a number", "Acceleration must be a number"}, answers.Texts.ToArray())
         End Using
+    End Sub
+
+    ' A speed that is no number ends the back-and-forth test with a message; the status timer runs
+    ' again.
+    <Fact>
+    Public Sub ABadSpeedEndsTheBackAndForthTestWithTheTimerOn()
+        Dim f As XRayController = StartProgram()
+        f.txtTopSpeed.Text = "x"
+        Using answers As New MessageBoxAnswerer("OK")
+            Raise(f, "cmdBackAndForth_Click")
+            Assert.Equal(1, answers.Count)
+        End Using
+        Assert.True(f.Timer_Renamed.Enabled)
     End Sub
 
     ' The limit switches are read only while the motor panel is shown.
