@@ -199,6 +199,7 @@ Partial Friend Class frmAcquisition
                     ElseIf txtBinMode.Text = "4 x 4" Then
                         EVS_FGT_Camera.protocolBinMode = 4
                     End If
+                    EVS_FGT_Camera.HomeStages()
 
                     ' The dirty flag is cleared only on this homing path. DeleteValue with False
                     ' does not throw when the value is already gone, and Flush commits the

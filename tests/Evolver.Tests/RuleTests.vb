@@ -116,6 +116,7 @@ Public Class RuleTests
         fx.WriteProtocol("Beds", Protocol("VIEWS=20", "VIEWS=5") & "BED_NUM_POS=2" & vbCrLf)
         Dim f As frmAcquisition = fx.Choose(fx.ShowAcquisition(), "Beds")
         f.chkHomeAllStages.Checked = False
+        f.EVS_FGT_Camera.MagPosition = 7
         Using answers As New MessageBoxAnswerer("OK", "OK")
             Raise(f, "cmdStartScan_Click")
             Assert.True(PumpUntil(Function() answers.Count = 2))
@@ -131,6 +132,7 @@ Public Class RuleTests
             Assert.Equal(New String() {"90", "0", "0"}, File.ReadAllLines(Path.Combine(folder, "uAs")))
             Assert.Equal("1 0 0 0 0 1 0 0 0 0 1 1400 0 0 0 1", File.ReadAllLines(Path.Combine(folder, "MultiBedMatrix.txt"))(0))
         Next
+        Assert.Equal(0.0, f.EVS_FGT_Camera.MagPosition)
         Assert.Null(GetKey("Acquisition", "MotorDirtyFlag"))
     End Sub
 
