@@ -83,9 +83,13 @@ Partial Friend Class frmAcquisition
                 lblExposureTime.Text = "Exposure time:"
             End If
 
-            ' Spacing and positions are whatever the last protocol file and registry read left on
-            ' the camera. The detector position is not reselected for the new binning here, only
-            ' the binning factor changes.
+            ' Spacing and object position are whatever the last protocol file and registry read
+            ' left on the camera. The detector position is reselected for the new binning.
+            Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition")
+            If Not key Is Nothing Then
+                If key.GetValue("DetectorPosition", "") <> "" Then EVS_FGT_Camera.protocolDetectorPosition = Split(key.GetValue("DetectorPosition", ""), " ")(Index)
+                key.Close()
+            End If
             dPixelsPerMM = CalculatePixelSize()
             lblPixelsPerMM.Text = VB6.Format(dPixelsPerMM, "###0.000")
             EVS_FGT_Camera.PixelSize = dPixelsPerMM
@@ -161,8 +165,8 @@ Partial Friend Class frmAcquisition
 
         Dim key As RegistryKey
         ' OpenSubKey returns Nothing when the key is absent, and every registry override below is
-        ' then skipped. The key is opened for writing, though this method only reads from it.
-        key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+        ' then skipped. The key is opened read-only, as this method only reads from it.
+        key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition")
         If Not key Is Nothing Then
             ' Only base the distance on the BIN_MODE value (1,2 or 4)
             EVS_FGT_Camera.protocolBedInc = key.GetValue("MultiBedDistance_" & CStr(m_lBinningMultiple), "0")
@@ -590,7 +594,7 @@ Partial Friend Class frmAcquisition
         If gTypeOfScanner = 2 AndAlso Not key Is Nothing Then
 
             ' Get the Object position from the registry
-            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition", True)
+            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition")
             ' Note we now only use a single X-Ray Magnification scanner, and add the differences
             EVS_FGT_Camera.protocolObjectPosition = key.GetValue("MagDiff", "0")  'Was .329 for wrist
             gLogging.Write("121110: EVS_FGT_Camera.protocolObjectPosition = " & EVS_FGT_Camera.protocolObjectPosition, 0)
