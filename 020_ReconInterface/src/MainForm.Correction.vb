@@ -249,8 +249,17 @@ Partial Public Class MainForm
 			End If
 			
 			If bNeedToCreateDarkVFFa = True Then
-				' This rename has no error trap, so a missing dark file raises an error here.
+				' As for MS-8, a failed rename means there is no dark reference, so the run stops.
+				On Error Resume Next
+				Err.Clear()
 				gFileSystem.MoveFile(sTrueDarkPath, sTrueDarkPath & "a")
+				If Err.Number <> 0 Then
+					If Not m_bAutoLoaderMode Then
+						MsgBox("This file does not exist: " & Chr(13) & Chr(10) & Chr(13) & Chr(10) & sTrueDarkPath, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error")
+					End If
+					Exit Sub
+				End If
+				On Error GoTo 0
 			End If
 			
 			If DoesFileExist(gstrScanDirectory & "\SpecialuA") Then
@@ -293,11 +302,13 @@ Partial Public Class MainForm
 						End If
 						
 						' Writes the make_dark command line to a batch file. The same command is
-						' then run directly below.
+						' then run directly below, also when the file can't be written.
+						On Error Resume Next
 						tsFile = gFileSystem.CreateTextFile("C:\make_dark_cmdline.bat", True)
 						tsFile.WriteLine(sCorrectScaCmd & " > make_dark_result.txt")
 						tsFile.WriteLine("Command")
 						tsFile.Close()
+						On Error GoTo 0
 						
 						If EnoughDiskSpaceForDarkFile() Then
 							ExecCmd(VB6.GetPath() & "\make_dark.exe """ & sDarkPath & """ " & iStart & " """ & sTrueDarkPath & "a"" " & iEnd)

@@ -373,6 +373,25 @@ Public Class RuleTests
         End Using
     End Sub
 
+    ' Error path: an RS-9 scan whose dark reference is missing is refused with the file named, and
+    ' nothing is corrected.
+    <Fact>
+    Public Sub AnRS9ScanWithoutItsDarkIsRefused()
+        Dim d As String = NewFolder()
+        Using a As New MessageBoxAnswerer("OK")
+            Dim f As MainForm = StartForm(WriteScan(d & "/Mouse12/116", scanner:="RS-9"))
+            File.Delete(d & "/Mouse12/116/dark.vff")
+            Try
+                f.cmdCorrect.PerformClick()
+                Assert.Equal(1, a.Count)
+                Assert.StartsWith("This file does not exist", a.Texts(0))
+                Assert.Empty(Directory.GetFiles(d & "/Mouse12/116/Corrected"))
+            Finally
+                CloseForm(f)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub StoppingTheCorrectionLeavesItUnfinished()
         Dim d As String = NewFolder()
