@@ -864,125 +864,128 @@ EventExitSub:
             Dim lBone As Int64
 
             ' The main form's crop, bin and 32-bit state is saved here because each pass below
-            ' overwrites it. RestoreCoordinates near the end puts it back. The flag stays True
-            ' until the same point.
+            ' overwrites it. RestoreCoordinates at the end puts it back, also when a pass fails. The
+            ' flag stays True until the same point.
             gbAirWaterBoneCalibration = True
             SaveCoordinates()
+            Try
 
-            ' Disable autocalibration so values are returned
-            txtAir.Text = "-1"
-            txtBoneHU.Text = "-1"
-            txtWater.Text = "-1"
+                ' Disable autocalibration so values are returned
+                txtAir.Text = "-1"
+                txtBoneHU.Text = "-1"
+                txtWater.Text = "-1"
 
-            gAdvancedOptions.dAir = -1
-            gAdvancedOptions.dWater = -1
-            gAdvancedOptions.lBoneHU = -1
+                gAdvancedOptions.dAir = -1
+                gAdvancedOptions.dWater = -1
+                gAdvancedOptions.lBoneHU = -1
 
-            ' Fixed bin sizes for the calibration passes. The user's values were captured by
-            ' SaveCoordinates just above and come back with RestoreCoordinates.
-            MainForm.DefInstance.UpDownXBinSize.Text = "3"
-            MainForm.DefInstance.UpDownYBinSize.Text = "5"
-            MainForm.DefInstance.UpDownViewIncrement.Text = "1"
-            MainForm.DefInstance.CalculateVolumePropertiesFrame()
+                ' Fixed bin sizes for the calibration passes. The user's values were captured by
+                ' SaveCoordinates just above and come back with RestoreCoordinates.
+                MainForm.DefInstance.UpDownXBinSize.Text = "3"
+                MainForm.DefInstance.UpDownYBinSize.Text = "5"
+                MainForm.DefInstance.UpDownViewIncrement.Text = "1"
+                MainForm.DefInstance.CalculateVolumePropertiesFrame()
 
-            gAdvancedOptions.b32BitChecked = True
+                gAdvancedOptions.b32BitChecked = True
 
-            ' Air and water are reconstructed as 32-bit per-slice files matching this %04d
-            ' pattern. The mean is then taken over that file sequence.
-            gstr32BitFileName = gstrScanDirectory & "\Volumes\air%04d.vff"
+                ' Air and water are reconstructed as 32-bit per-slice files matching this %04d
+                ' pattern. The mean is then taken over that file sequence.
+                gstr32BitFileName = gstrScanDirectory & "\Volumes\air%04d.vff"
 
-            MainForm.DefInstance.LoadCrop(gstrScanDirectory & "\Volumes\CropCoordinates.air")
+                MainForm.DefInstance.LoadCrop(gstrScanDirectory & "\Volumes\CropCoordinates.air")
 
-            ' Caps the Y bin at the crop's Z size so Int(size/bin) in the range below is at least
-            ' 1. With size 3 and bin 5 it would be 0; the cap makes the bin 3, giving 1.
-            If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
-                MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
-            End If
+                ' Caps the Y bin at the crop's Z size so Int(size/bin) in the range below is at least
+                ' 1. With size 3 and bin 5 it would be 0; the cap makes the bin 3, giving 1.
+                If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
+                    MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
+                End If
 
-            MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "air.vff", False)
+                MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "air.vff", False)
 
-            ' clever stuff is done by autocalibration - let's not interfere
-            Dim slice As Integer, slicespercall As Integer
+                ' clever stuff is done by autocalibration - let's not interfere
+                Dim slice As Integer, slicespercall As Integer
 
-            ' Gives the binned slice range handed to getImageSequenceMean. Example: origin Z 10, Y
-            ' bin 5, size Z 20 gives slice Int(10/5) = 2 and slicespercall 2 + Int(20/5) - 1 = 5.
-            slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
-            slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
-            dAir = MainForm.DefInstance.gClient.getImageSequenceMean(UniversalPath(gstrScanDirectory) & "\Volumes\air%04d.vff", slice, slicespercall)
+                ' Gives the binned slice range handed to getImageSequenceMean. Example: origin Z 10, Y
+                ' bin 5, size Z 20 gives slice Int(10/5) = 2 and slicespercall 2 + Int(20/5) - 1 = 5.
+                slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
+                slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
+                dAir = MainForm.DefInstance.gClient.getImageSequenceMean(UniversalPath(gstrScanDirectory) & "\Volumes\air%04d.vff", slice, slicespercall)
 
-            gstr32BitFileName = gstrScanDirectory & "\Volumes\water%04d.vff"
+                gstr32BitFileName = gstrScanDirectory & "\Volumes\water%04d.vff"
 
-            MainForm.DefInstance.LoadCrop(gstrScanDirectory & "\Volumes\CropCoordinates.water")
+                MainForm.DefInstance.LoadCrop(gstrScanDirectory & "\Volumes\CropCoordinates.water")
 
-            If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
-                MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
-            End If
+                If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
+                    MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
+                End If
 
-            MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "water.vff", False)
+                MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "water.vff", False)
 
-            slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
-            slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
-            dWater = MainForm.DefInstance.gClient.getImageSequenceMean(UniversalPath(gstrScanDirectory) & "\Volumes\water%04d.vff", slice, slicespercall)
+                slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
+                slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
+                dWater = MainForm.DefInstance.gClient.getImageSequenceMean(UniversalPath(gstrScanDirectory) & "\Volumes\water%04d.vff", slice, slicespercall)
 
-            gstr32BitFileName = gstrScanDirectory & "\Volumes\bone%04d.vff"
+                gstr32BitFileName = gstrScanDirectory & "\Volumes\bone%04d.vff"
 
-            MainForm.DefInstance.LoadCrop(UniversalPath(gstrScanDirectory) & "\Volumes\CropCoordinates.bone")
+                MainForm.DefInstance.LoadCrop(UniversalPath(gstrScanDirectory) & "\Volumes\CropCoordinates.bone")
 
-            If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
-                MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
-            End If
+                If CInt(MainForm.DefInstance.txtSize_Z.Text) < CInt(MainForm.DefInstance.UpDownYBinSize.Text) Then
+                    MainForm.DefInstance.UpDownYBinSize.Text = CStr(CInt(MainForm.DefInstance.txtSize_Z.Text))
+                End If
 
-            ' 32-bit output is switched off before the bone pass. The bone mean is therefore read
-            ' from bone.vff itself with slice range 0 to 0, not from a %04d sequence.
-            gAdvancedOptions.b32BitChecked = False
+                ' 32-bit output is switched off before the bone pass. The bone mean is therefore read
+                ' from bone.vff itself with slice range 0 to 0, not from a %04d sequence.
+                gAdvancedOptions.b32BitChecked = False
 
-            ' Air and water are stored before the bone pass rather than at the end. Moving these
-            ' below the bone reconstruction would leave -1 in place while bone is reconstructed.
-            gAdvancedOptions.dAir = dAir
+                ' Air and water are stored before the bone pass rather than at the end. Moving these
+                ' below the bone reconstruction would leave -1 in place while bone is reconstructed.
+                gAdvancedOptions.dAir = dAir
 
-            txtAir.Text = CStr(dAir)
-            gAdvancedOptions.dWater = dWater
-            txtWater.Text = VB6.Format(dWater, "0.0000")
+                txtAir.Text = CStr(dAir)
+                gAdvancedOptions.dWater = dWater
+                txtWater.Text = VB6.Format(dWater, "0.0000")
 
-            MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "bone.vff", False)
+                MainForm.DefInstance.ReconstructVolume(gstrScanDirectory & "\Volumes", "bone.vff", False)
 
-            slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
-            slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
-            Dim MyDirectory As System.IO.DirectoryInfo
-            Dim MyFile As System.IO.FileInfo
-            ' The mean is kept as a whole number in lBone and narrowed with CInt. A value outside
-            ' the Integer range raises an overflow here.
-            lBone = MainForm.DefInstance.gClient.getImageSequenceMean(gstrScanDirectory & "\Volumes\bone.vff", 0, 0)
-            gAdvancedOptions.lBoneHU = CInt(lBone)
-            txtBoneHU.Text = VB6.Format(gAdvancedOptions.lBoneHU, "0.0000")
+                slice = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text))
+                slicespercall = Int(Int(MainForm.DefInstance.txtOrigin_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) + Int(Int(MainForm.DefInstance.txtSize_Z.Text) / Int(MainForm.DefInstance.UpDownYBinSize.Text)) - 1
+                Dim MyDirectory As System.IO.DirectoryInfo
+                Dim MyFile As System.IO.FileInfo
+                ' The mean is kept as a whole number in lBone and narrowed with CInt. A value outside
+                ' the Integer range raises an overflow here.
+                lBone = MainForm.DefInstance.gClient.getImageSequenceMean(UniversalPath(gstrScanDirectory) & "\Volumes\bone.vff", 0, 0)
+                gAdvancedOptions.lBoneHU = CInt(lBone)
+                txtBoneHU.Text = VB6.Format(gAdvancedOptions.lBoneHU, "0.0000")
 
-            ' Delete air*.vff, water*.vff and bone*.vff files
-            MyDirectory = New System.IO.DirectoryInfo(gstrScanDirectory & "\Volumes")
+                ' Delete air*.vff, water*.vff and bone*.vff files
+                MyDirectory = New System.IO.DirectoryInfo(gstrScanDirectory & "\Volumes")
 
-            ' Every file in Volumes matching these patterns is deleted, not only those written by
-            ' this run.
-            For Each MyFile In MyDirectory.GetFiles("air*.vff")
-                System.IO.File.Delete(MyFile.FullName)
-            Next MyFile
-            For Each MyFile In MyDirectory.GetFiles("water*.vff")
-                System.IO.File.Delete(MyFile.FullName)
-            Next MyFile
-            For Each MyFile In MyDirectory.GetFiles("bone*.vff")
-                System.IO.File.Delete(MyFile.FullName)
-            Next MyFile
+                ' Every file in Volumes matching these patterns is deleted, not only those written by
+                ' this run.
+                For Each MyFile In MyDirectory.GetFiles("air*.vff")
+                    System.IO.File.Delete(MyFile.FullName)
+                Next MyFile
+                For Each MyFile In MyDirectory.GetFiles("water*.vff")
+                    System.IO.File.Delete(MyFile.FullName)
+                Next MyFile
+                For Each MyFile In MyDirectory.GetFiles("bone*.vff")
+                    System.IO.File.Delete(MyFile.FullName)
+                Next MyFile
 
-            ' Restores the state saved at the start. 32-bit option and checkbox return to their
-            ' previous values, undoing the forced True above.
-            RestoreCoordinates()
+            Finally
+                ' Restores the state saved at the start. 32-bit option and checkbox return to their
+                ' previous values, undoing the forced True above.
+                RestoreCoordinates()
 
-            gbAirWaterBoneCalibration = False
+                gbAirWaterBoneCalibration = False
 
-            MainForm.DefInstance.ProgressBar.Value = 0
-            MainForm.DefInstance.lblPercentDone.Text = "0 %"
-            MainForm.DefInstance.lblStatusMessage.Text = ""
-            MainForm.DefInstance.lblTimeRemaining.Text = ""
+                MainForm.DefInstance.ProgressBar.Value = 0
+                MainForm.DefInstance.lblPercentDone.Text = "0 %"
+                MainForm.DefInstance.lblStatusMessage.Text = ""
+                MainForm.DefInstance.lblTimeRemaining.Text = ""
 
-            frmCalibrate.Close()
+                frmCalibrate.Close()
+            End Try
 
         End If
 

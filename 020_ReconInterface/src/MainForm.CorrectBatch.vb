@@ -27,6 +27,12 @@ Partial Public Class MainForm
 		messageForm.Show()
 		' Lets the message form paint before the search blocks.
 		System.Windows.Forms.Application.DoEvents()
+		' The host the error handler reports on: the local server or the remote one.
+		If gAdvancedOptions.bLocalHost Then
+			strTempHost = "localhost"
+		Else
+			strTempHost = "remotehost"
+		End If
 		gClient = TORBETORBeamServer.GetPreviousServer() 'Connect to the server here
 		' With no server answering, the local DOS box method is forced and its checkbox locked so
 		' it cannot be switched back.
