@@ -87,7 +87,8 @@ Partial Friend Class frmAcquisition
             ' left on the camera. The detector position is reselected for the new binning.
             Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\GEMS\\Acquisition")
             If Not key Is Nothing Then
-                If key.GetValue("DetectorPosition", "") <> "" Then EVS_FGT_Camera.protocolDetectorPosition = Split(key.GetValue("DetectorPosition", ""), " ")(Index)
+                Dim strRegValue As String = key.GetValue("DetectorPosition", "")
+                If strRegValue <> "" Then EVS_FGT_Camera.protocolDetectorPosition = Split(strRegValue, " ")(Index)
                 key.Close()
             End If
             dPixelsPerMM = CalculatePixelSize()
